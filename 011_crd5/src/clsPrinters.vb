@@ -1,0 +1,214 @@
+Imports System.Runtime.InteropServices
+Imports System.ServiceProcess
+Imports System.Management
+Imports Microsoft.Win32
+
+Public Class clsPrinters
+
+    Private oUI As New clsMarsUI
+
+    Private Structure DOCINFO
+        Public pDocName As String
+        Public pOutputFile As String
+        Public pDatatype As String
+    End Structure
+
+    Private Declare Function ClosePrinter Lib "winspool.drv" (ByVal hPrinter As Long) As Long
+    Private Declare Function EndDocPrinter Lib "winspool.drv" (ByVal hPrinter As Long) As Long
+    Private Declare Function EndPagePrinter Lib "winspool.drv" (ByVal hPrinter As Long) As Long
+    Private Declare Function OpenPrinter Lib "winspool.drv" Alias "OpenPrinterA" (ByVal pPrinterName As String, ByVal phPrinter As Long, ByVal pDefault As Long) As Long
+    Private Declare Function StartDocPrinter Lib "winspool.drv" Alias "StartDocPrinterA" (ByVal hPrinter As Long, ByVal Level As Long, ByVal pDocInfo As DOCINFO) As Long
+    Private Declare Function StartPagePrinter Lib "winspool.drv" (ByVal hPrinter As Long) As Long
+    Private Declare Function WritePrinter Lib "winspool.drv" (ByVal hPrinter As Long, ByVal pBuf As Object, ByVal cdBuf As Long, ByVal pcWritten As Long) As Long
+
+
+    Public Sub SetDefaultPrinter(ByVal sPrinterName As String)
+        Dim queryCollection As ManagementObjectCollection
+        Dim search As ManagementObjectSearcher
+        Dim sPrinter As String
+        Dim sTemp As String
+        Dim sDriver As String
+        Dim sPort As String
+
+        sPrinterName = sPrinterName.Replace("\", "\\").Replace("'", "\'")
+
+        search = New System.Management.ManagementObjectSearcher("Select * from Win32_Printer WHERE Name = '" & sPrinterName & "'")
+        queryCollection = search.Get()
+
+        For Each m As ManagementObject In queryCollection
+            sPrinter = m("Name")
+            sDriver = m("DriverName")
+            sPort = m("PortName")
+
+            sTemp = sPrinter & "," & sDriver & "," & sPort
+
+
+            oUI._SaveRegistry(Registry.CurrentUser, "Software\Microsoft\Windows NT\CurrentVersion\Windows", "Device", sTemp)
+
+        Next
+
+        _Delay(5)
+
+    End Sub
+    Public Function GetDefaultPrinter() As String
+
+        Dim sValue As String = oUI._ReadRegistry(Registry.CurrentUser, "Software\Microsoft\Windows NT\CurrentVersion\Windows", "Device", "")
+
+        Return sValue
+
+    End Function
+
+    Public Function GetPrinterDetails(ByVal sPrinterName As String) As String
+
+        Dim queryCollection As ManagementObjectCollection
+        Dim search As ManagementObjectSearcher
+        Dim sDriver, sResult, sPort, sName As String
+        Dim sKey As String = "SYSTEM\ControlSet001\Control\Print\Printers\" & sPrinterName
+
+        sName = ""
+
+        sPrinterName = sPrinterName.Replace("\", "\\").Replace("'", "\'")
+
+        Try
+            search = New System.Management.ManagementObjectSearcher("Select * from Win32_Printer WHERE Name = '" & sPrinterName & "'")
+            queryCollection = search.Get()
+
+            For Each m As ManagementObject In queryCollection
+                sName = m("Name")
+                sDriver = m("DriverName")
+                sPort = m("PortName")
+
+            Next
+
+            If sName.Length = 0 Then
+                sName = oUI._ReadRegistry(Registry.LocalMachine, sKey, "Name", "")
+                sDriver = oUI._ReadRegistry(Registry.LocalMachine, sKey, "Printer Driver", "")
+                sPort = oUI._ReadRegistry(Registry.LocalMachine, sKey, "Port", "")
+            End If
+        Catch
+            sName = oUI._ReadRegistry(Registry.LocalMachine, sKey, "Name", "")
+            sDriver = oUI._ReadRegistry(Registry.LocalMachine, sKey, "Printer Driver", "")
+            sPort = oUI._ReadRegistry(Registry.LocalMachine, sKey, "Port", "")
+        End Try
+
+        sResult = sName & "," & sDriver & "," & sPort
+
+        Return sResult
+
+    End Function
+
+    Public Function _PrintReportFile(ByVal sFileName As String, ByVal nPrinterID As Integer) As Boolean
+        Dim oData As New clsMarsData
+        Dim sPrinterName As String
+        Dim sSQL As String
+        Dim oRs As ADODB.Recordset
+        Dim nCopies As Int32
+        Dim i As Integer
+        Dim oProcess As New System.Diagnostics.Process()
+        Dim nPages As Long
+        Dim nDelay As Long
+        Dim oldPrinter As String
+
+        Try
+            oldPrinter = Me.GetDefaultPrinter
+
+            sSQL = "SELECT * FROM PrinterAttr WHERE PrinterID = " & nPrinterID
+
+            oRs = oData._GetData(sSQL)
+
+            If oRs.EOF = False Then
+                nCopies = oRs("copies").Value
+                sPrinterName = oRs("printername").Value
+                nPages = oRs("pagesperreport").Value
+            End If
+
+            Me.SetDefaultPrinter(sPrinterName)
+
+            MarsGlobal._Delay(5)
+
+            If InitPrinter(GetDelimitedWord(sPrinterName, 1, ",")) = False Then
+                Err.Raise(-2147072600, , "Could initialise the selected printer (" & sPrinterName & ")")
+                Return False
+            End If
+
+            For i = 1 To nCopies
+
+                oProcess.StartInfo.FileName = sFileName
+                oProcess.StartInfo.Verb = "print"
+                oProcess.StartInfo.CreateNoWindow = True
+                oProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                oProcess.Start()
+
+            Next
+
+            nDelay = 10 * nPages / 12
+
+            If nDelay < 10 Then nDelay = 10
+
+            _Delay((nDelay * nCopies) + 10)
+
+            Me.SetDefaultPrinter(oldPrinter.Split(",")(0))
+
+
+            For Each oProcess In System.Diagnostics.Process.GetProcesses
+                If oProcess.ProcessName.ToLower = "acrord32" Then
+                    oProcess.CloseMainWindow()
+                End If
+            Next
+
+
+            For Each oProcess In System.Diagnostics.Process.GetProcesses
+                If oProcess.ProcessName.ToLower = "acrord32" Then
+                    oProcess.Kill()
+                End If
+            Next
+
+            Return True
+        Catch ex As Exception
+
+            gErrorDesc = ex.Message
+            gErrorNumber = Err.Number
+            gErrorSource = Reflection.MethodBase.GetCurrentMethod.Name
+            gErrorLine = _GetLineNumber(ex.StackTrace)
+
+
+            Return False
+        End Try
+    End Function
+
+
+    Public Function InitPrinter(ByVal sPrinterName As String) As Boolean
+        On Error GoTo err_handler
+        Dim hPrinter As Long, lJobNumber As Long
+        Dim PrinterOK As Long
+        Dim DocName As String
+        Dim tDocInfo As DOCINFO
+
+        PrinterOK = OpenPrinter(sPrinterName, hPrinter, 0)
+
+        If PrinterOK = False Then
+            Return False
+        End If
+
+        DocName = "Crystal Reports Distributor Spooler..."
+
+        tDocInfo.pDocName = DocName
+        tDocInfo.pOutputFile = vbNullString
+        tDocInfo.pDatatype = vbNullString
+
+        lJobNumber = StartDocPrinter(hPrinter, 1, tDocInfo)
+
+        Dim sChar As String = " "
+
+        PrinterOK = WritePrinter(hPrinter, sChar, Len(sChar), 0) 'write one empty space to the doc
+
+        'close the printer handle
+        PrinterOK = ClosePrinter(hPrinter)
+
+        Return True
+
+err_handler:
+        Return False
+
+    End Function
+End Class

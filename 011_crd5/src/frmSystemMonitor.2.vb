@@ -1,0 +1,4 @@
+Partial Public Class frmSystemMonitor
+    Inherits System.Windows.Forms.Form
+
+End Class
