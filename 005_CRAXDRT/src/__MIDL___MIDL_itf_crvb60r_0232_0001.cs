@@ -7,7 +7,7 @@ namespace CRAXDRT
     /// <summary>
     /// No member has code 0, so a default or uninitialized value of this enum names no field kind.
     /// </summary>
-    public enum __MIDL___MIDL_itf_crvb60r_0232_0001
+    public enum CRFieldValueType
     {
         crInt8sField = 1,
         crInt8uField = 2,
