@@ -20,14 +20,12 @@ namespace PRINTCTRLLib
 	  /// Receives the printed file name, a status value and the page count when a job ends.
 	  /// </summary>
 	  [ComVisible(false)]	
-	  [TypeLibType(TypeLibTypeFlags.FDispatchable)]
 	  public delegate void IFmPrintEvents_PrintCompleteEventHandler([In][MarshalAs(UnmanagedType.BStr)] string PrintFileName,short Status, int Pages);
 	  /// <summary>
 	  /// The file name is marshaled in and out by reference, so a value the handler assigns is
 	  /// returned to the component as the callback's out argument.
 	  /// </summary>
 	  [ComVisible(false)]	
-	  [TypeLibType(TypeLibTypeFlags.FDispatchable)]
 	  public delegate void IFmPrintEvents_PrintStartEventHandler([In][Out][MarshalAs(UnmanagedType.BStr)] ref string PrintFileName);
 	#endregion
 	  
@@ -201,7 +199,6 @@ namespace PRINTCTRLLib
 			}
 	       public void Dispose()
 	       {
-		     Finalize();
 		     System.GC.SuppressFinalize(this);
 	       }
 	    }
@@ -221,6 +218,9 @@ namespace PRINTCTRLLib
              [MethodImpl(MethodImplOptions.InternalCall)]
              [DispId(-552)]
              public virtual extern void About();
+
+             public virtual extern event IFmPrintEvents_PrintStartEventHandler PrintStart;
+             public virtual extern event IFmPrintEvents_PrintCompleteEventHandler PrintComplete;
            }
 	    #endregion
 
