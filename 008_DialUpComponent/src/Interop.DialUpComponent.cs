@@ -94,7 +94,7 @@ public sealed class DDialUpConnectionEvents_SinkHelper : DDialUpConnectionEvents
 /// is removed. Every add and remove locks the provider, so the list and the connection point change
 /// together.
 /// </summary>
-sealed class DDialUpConnectionEvents_EventProvider : DDialUpConnectionEvents_Event, IDisposable
+sealed partial class DDialUpConnectionEvents_EventProvider : DDialUpConnectionEvents_Event, IDisposable
 {
   /// <summary>
   /// Cast from the object passed to the constructor; Init asks it for the event connection point.
@@ -421,7 +421,6 @@ sealed class DDialUpConnectionEvents_EventProvider : DDialUpConnectionEvents_Eve
 
   public void Dispose()
   {
-    this.Finalize();
     GC.SuppressFinalize(this);
   }
 };
@@ -469,27 +468,21 @@ public interface DDialUpConnectionEvents
 /// delegate below mirrors Error's parameters.
 /// </summary>
 [ComVisible(false)]
-[TypeLibType(TypeLibTypeFlags.FHidden)]
 public delegate void DDialUpConnectionEvents_InitialisingEventHandler();
 
-[TypeLibType(TypeLibTypeFlags.FHidden)]
 [ComVisible(false)]
 public delegate void DDialUpConnectionEvents_DialingEventHandler();
 
 [ComVisible(false)]
-[TypeLibType(TypeLibTypeFlags.FHidden)]
 public delegate void DDialUpConnectionEvents_AuthenticatingEventHandler();
 
 [ComVisible(false)]
-[TypeLibType(TypeLibTypeFlags.FHidden)]
 public delegate void DDialUpConnectionEvents_ConnectedEventHandler();
 
-[TypeLibType(TypeLibTypeFlags.FHidden)]
 [ComVisible(false)]
 public delegate void DDialUpConnectionEvents_DisconnectedEventHandler();
 
 [ComVisible(false)]
-[TypeLibType(TypeLibTypeFlags.FHidden)]
 public delegate void DDialUpConnectionEvents_ErrorEventHandler([In] int Code, [In][MarshalAs(UnmanagedType.BStr)] string Description);
 
 /// <summary>
@@ -519,6 +512,17 @@ public class DialUpConnectionClass : IDialUpConnection, DialUpConnection, DDialU
   [DispId(1610743833)]
   [MethodImplAttribute(MethodImplOptions.InternalCall)]
   public virtual extern void HangUp();
+
+  public virtual extern string PhoneNumber { [MethodImplAttribute(MethodImplOptions.InternalCall)][return: MarshalAs(UnmanagedType.BStr)] get; }
+
+  public virtual extern string IPAddress { [MethodImplAttribute(MethodImplOptions.InternalCall)][return: MarshalAs(UnmanagedType.BStr)] get; }
+
+  public virtual extern event DDialUpConnectionEvents_InitialisingEventHandler Initialising;
+  public virtual extern event DDialUpConnectionEvents_DialingEventHandler Dialing;
+  public virtual extern event DDialUpConnectionEvents_AuthenticatingEventHandler Authenticating;
+  public virtual extern event DDialUpConnectionEvents_ConnectedEventHandler Connected;
+  public virtual extern event DDialUpConnectionEvents_DisconnectedEventHandler Disconnected;
+  public virtual extern event DDialUpConnectionEvents_ErrorEventHandler Error;
 };
 
 /// <summary>
@@ -558,6 +562,13 @@ public class DialUpSessionClass : IDialUpSession, DialUpSession
   [MethodImplAttribute(MethodImplOptions.InternalCall)]
   [DispId(1610743815)]
   public virtual extern void About();
+
+  public virtual extern string LicenseKey { [MethodImplAttribute(MethodImplOptions.InternalCall)][param: In][param: MarshalAs(UnmanagedType.BStr)] set; }
+
+  /// <summary>
+  /// The dial-up entries there are, each a DialUpConnectionName.
+  /// </summary>
+  public virtual extern System.Collections.IEnumerable Connections { [MethodImplAttribute(MethodImplOptions.InternalCall)] get; }
 };
 
 /// <summary>
@@ -581,6 +592,10 @@ public interface IDialUpConnection
   [DispId(1610743833)]
   [MethodImplAttribute(MethodImplOptions.InternalCall)]
   void HangUp();
+
+  string PhoneNumber { [MethodImplAttribute(MethodImplOptions.InternalCall)][return: MarshalAs(UnmanagedType.BStr)] get; }
+
+  string IPAddress { [MethodImplAttribute(MethodImplOptions.InternalCall)][return: MarshalAs(UnmanagedType.BStr)] get; }
 };
 
 /// <summary>
@@ -608,5 +623,9 @@ public interface IDialUpSession
   [DispId(1610743815)]
   [MethodImplAttribute(MethodImplOptions.InternalCall)]
   void About();
+
+  string LicenseKey { [MethodImplAttribute(MethodImplOptions.InternalCall)][param: In][param: MarshalAs(UnmanagedType.BStr)] set; }
+
+  System.Collections.IEnumerable Connections { [MethodImplAttribute(MethodImplOptions.InternalCall)] get; }
 };
 }
