@@ -6,7 +6,7 @@
  * FaxStatusObj. Message passes a BSTR text and a short flag, while Ring has an out short through
  * which the handler hands an action value back to the component. Each delegate copies one
  * interface method's signature so managed code can subscribe to that event. It is hidden from COM
- * through ComVisible(false) and FHidden. The event-kind numbers do not line up with the DispIds
+ * through ComVisible(false). The event-kind numbers do not line up with the DispIds
  * (EVENT_COMPLETE is 6 while CompletionStatus is DispId 7; EVENT_TIMEOUT has no callback and Ring
  * has no kind), so never convert one into the other by value.
  */
@@ -34,7 +34,7 @@ namespace FaxmanJr
         ///</remarks>
         [System.Runtime.InteropServices.DispIdAttribute(1)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        void Status([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+        void Status([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
         
         /// <summary>
         ///The _FaxManJrEvents.Message method.
@@ -57,7 +57,7 @@ namespace FaxmanJr
         ///</remarks>
         [System.Runtime.InteropServices.DispIdAttribute(3)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        void NegotiatedParms([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+        void NegotiatedParms([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
         
         /// <summary>
         ///The _FaxManJrEvents.Pages method.
@@ -68,7 +68,7 @@ namespace FaxmanJr
         ///</remarks>
         [System.Runtime.InteropServices.DispIdAttribute(4)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        void Pages([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+        void Pages([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
         
         /// <summary>
         ///The _FaxManJrEvents.StartTime method.
@@ -79,7 +79,7 @@ namespace FaxmanJr
         ///</remarks>
         [System.Runtime.InteropServices.DispIdAttribute(5)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        void StartTime([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+        void StartTime([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
         
         /// <summary>
         ///The _FaxManJrEvents.EndTime method.
@@ -90,7 +90,7 @@ namespace FaxmanJr
         ///</remarks>
         [System.Runtime.InteropServices.DispIdAttribute(6)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        void EndTime([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+        void EndTime([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
         
         /// <summary>
         ///The _FaxManJrEvents.CompletionStatus method.
@@ -101,7 +101,7 @@ namespace FaxmanJr
         ///</remarks>
         [System.Runtime.InteropServices.DispIdAttribute(7)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        void CompletionStatus([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+        void CompletionStatus([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
         
         /// <summary>
         ///The _FaxManJrEvents.Ring method.
@@ -123,71 +123,62 @@ namespace FaxmanJr
         ///</remarks>
         [System.Runtime.InteropServices.DispIdAttribute(9)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        void ReceiveFileName([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+        void ReceiveFileName([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
     }
     
     /// <summary>
     ///The _FaxManJrEvents_CompletionStatusEventHandler EventHandler.
     ///</summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
-    public delegate void _FaxManJrEvents_CompletionStatusEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+    public delegate void _FaxManJrEvents_CompletionStatusEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
     
     /// <summary>
     ///The _FaxManJrEvents_EndTimeEventHandler EventHandler.
     ///</summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
-    public delegate void _FaxManJrEvents_EndTimeEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+    public delegate void _FaxManJrEvents_EndTimeEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
     
     /// <summary>
     ///The _FaxManJrEvents_MessageEventHandler EventHandler.
     ///</summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     public delegate void _FaxManJrEvents_MessageEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string bsMsg, [System.Runtime.InteropServices.InAttribute()] short bNewLine);
     
     /// <summary>
     ///The _FaxManJrEvents_NegotiatedParmsEventHandler EventHandler.
     ///</summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
-    public delegate void _FaxManJrEvents_NegotiatedParmsEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+    public delegate void _FaxManJrEvents_NegotiatedParmsEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
     
     /// <summary>
     ///The _FaxManJrEvents_PagesEventHandler EventHandler.
     ///</summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
-    public delegate void _FaxManJrEvents_PagesEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+    public delegate void _FaxManJrEvents_PagesEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
     
     /// <summary>
     ///The _FaxManJrEvents_ReceiveFileNameEventHandler EventHandler.
     ///</summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
-    public delegate void _FaxManJrEvents_ReceiveFileNameEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+    public delegate void _FaxManJrEvents_ReceiveFileNameEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
     
     /// <summary>
     ///The _FaxManJrEvents_RingEventHandler EventHandler.
     ///</summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     public delegate void _FaxManJrEvents_RingEventHandler(out short pnAction);
     
     /// <summary>
     ///The _FaxManJrEvents_StartTimeEventHandler EventHandler.
     ///</summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
-    public delegate void _FaxManJrEvents_StartTimeEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+    public delegate void _FaxManJrEvents_StartTimeEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
     
     /// <summary>
     ///The _FaxManJrEvents_StatusEventHandler EventHandler.
     ///</summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
-    public delegate void _FaxManJrEvents_StatusEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxmanJr.FaxStatusObj pStatObj);
+    public delegate void _FaxManJrEvents_StatusEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] FaxStatusObj pStatObj);
     
     /// <summary>
     ///The _GENERIC_FAX_ERROR enumeration.
