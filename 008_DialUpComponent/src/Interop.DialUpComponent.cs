@@ -12,6 +12,7 @@ using System;
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using System.Reflection;
+using System.Net.NetworkInformation;
 
 /// <summary>
 /// Receives the component's outgoing dispatch calls. The provider's add methods set only one
@@ -487,50 +488,75 @@ public delegate void DDialUpConnectionEvents_ErrorEventHandler([In] int Code, [I
 
 /// <summary>
 /// Creatable connection coclass. Name is its default member, and DDialUpConnectionEvents is the
-/// interface it raises events through.
+/// interface it raises events through. Made here as a plain class (no COM component on this
+/// machine): the connection is one of the machine's network interfaces.
 /// </summary>
 [DefaultMember("Name")]
 [ComSourceInterfaces("DialUpComponent.DDialUpConnectionEvents\0\0")]
 [ClassInterface(ClassInterfaceType.None)]
 [Guid("16CDC803-7A6D-46BB-ACB3-5656294F7116")]
 [TypeLibType(TypeLibTypeFlags.FCanCreate)]
-[ComImport]
 public class DialUpConnectionClass : IDialUpConnection, DialUpConnection, DDialUpConnectionEvents_Event
 {
+  // On this machine a connection is one of its network interfaces, already joined to its network.
+  private readonly NetworkInterface nic;
+
+  internal DialUpConnectionClass(NetworkInterface nic) { this.nic = nic; }
+
   /// <summary>
   /// Save, Dial and HangUp carry the same DispIds as in IDialUpConnection, so calls through the
   /// class and through the interface reach the same component members.
   /// </summary>
   [DispId(1610743831)]
-  [MethodImplAttribute(MethodImplOptions.InternalCall)]
-  public virtual extern void Save();
+  public virtual void Save() { }
 
-  [MethodImplAttribute(MethodImplOptions.InternalCall)]
   [DispId(1610743832)]
-  public virtual extern void Dial();
+  public virtual void Dial()
+  {
+    if (Initialising != null) Initialising();
+    if (Dialing != null) Dialing();
+    if (nic.OperationalStatus == OperationalStatus.Down)
+    {
+      if (Error != null) Error(668, "The connection " + nic.Name + " is down.");
+      if (Disconnected != null) Disconnected();
+      return;
+    }
+    if (Authenticating != null) Authenticating();
+    if (Connected != null) Connected();
+  }
 
   [DispId(1610743833)]
-  [MethodImplAttribute(MethodImplOptions.InternalCall)]
-  public virtual extern void HangUp();
+  public virtual void HangUp()
+  {
+    if (Disconnected != null) Disconnected();
+  }
 
-  public virtual extern string PhoneNumber { [MethodImplAttribute(MethodImplOptions.InternalCall)][return: MarshalAs(UnmanagedType.BStr)] get; }
+  public virtual string PhoneNumber { get { return ""; } }
 
-  public virtual extern string IPAddress { [MethodImplAttribute(MethodImplOptions.InternalCall)][return: MarshalAs(UnmanagedType.BStr)] get; }
+  public virtual string IPAddress
+  {
+    get
+    {
+      foreach (UnicastIPAddressInformation address in nic.GetIPProperties().UnicastAddresses)
+        if (address.Address.AddressFamily == System.Net.Sockets.AddressFamily.InterNetwork) return address.Address.ToString();
+      return "";
+    }
+  }
 
-  public virtual extern event DDialUpConnectionEvents_InitialisingEventHandler Initialising;
-  public virtual extern event DDialUpConnectionEvents_DialingEventHandler Dialing;
-  public virtual extern event DDialUpConnectionEvents_AuthenticatingEventHandler Authenticating;
-  public virtual extern event DDialUpConnectionEvents_ConnectedEventHandler Connected;
-  public virtual extern event DDialUpConnectionEvents_DisconnectedEventHandler Disconnected;
-  public virtual extern event DDialUpConnectionEvents_ErrorEventHandler Error;
+  public virtual event DDialUpConnectionEvents_InitialisingEventHandler Initialising;
+  public virtual event DDialUpConnectionEvents_DialingEventHandler Dialing;
+  public virtual event DDialUpConnectionEvents_AuthenticatingEventHandler Authenticating;
+  public virtual event DDialUpConnectionEvents_ConnectedEventHandler Connected;
+  public virtual event DDialUpConnectionEvents_DisconnectedEventHandler Disconnected;
+  public virtual event DDialUpConnectionEvents_ErrorEventHandler Error;
 };
 
 /// <summary>
 /// Creatable session coclass with no event source of its own; progress events come from the
-/// connection objects it returns.
+/// connection objects it returns. Made here as a plain class: its entries are the machine's
+/// network interfaces.
 /// </summary>
 [ClassInterface(ClassInterfaceType.None)]
-[ComImport]
 [Guid("16CDC804-7A6D-46BB-ACB3-5656294F7116")]
 [TypeLibType(TypeLibTypeFlags.FCanCreate)]
 public class DialUpSessionClass : IDialUpSession, DialUpSession  
@@ -539,36 +565,57 @@ public class DialUpSessionClass : IDialUpSession, DialUpSession
   /// Returns a connection for a new entry with the given name, marshalled back as an interface
   /// pointer.
   /// </summary>
-  [MethodImplAttribute(MethodImplOptions.InternalCall)]
   [return: MarshalAs(UnmanagedType.Interface)]
   [DispId(1610743812)]
-  public virtual extern DialUpConnection CreateConnection([In][MarshalAs(UnmanagedType.BStr)] string Name);
+  public virtual DialUpConnection CreateConnection([In][MarshalAs(UnmanagedType.BStr)] string Name)
+  {
+    throw new NotSupportedException("No dial-up entry can be made on this machine.");
+  }
 
   /// <summary>
   /// Returns a connection for an existing entry looked up by name.
   /// </summary>
-  [MethodImplAttribute(MethodImplOptions.InternalCall)]
   [return: MarshalAs(UnmanagedType.Interface)]
   [DispId(1610743813)]
-  public virtual extern DialUpConnection OpenConnection([In][MarshalAs(UnmanagedType.BStr)] string Name);
+  public virtual DialUpConnection OpenConnection([In][MarshalAs(UnmanagedType.BStr)] string Name)
+  {
+    foreach (NetworkInterface nic in NetworkInterface.GetAllNetworkInterfaces())
+      if (string.Equals(nic.Name, Name, StringComparison.OrdinalIgnoreCase)) return new DialUpConnectionClass(nic);
+    throw new ArgumentException("There is no connection named " + Name + ".");
+  }
 
   /// <summary>
   /// Deletes the named entry by name alone, so no connection object is needed.
   /// </summary>
-  [MethodImplAttribute(MethodImplOptions.InternalCall)]
   [DispId(1610743814)]
-  public virtual extern void RemoveConnection([In][MarshalAs(UnmanagedType.BStr)] string Name);
+  public virtual void RemoveConnection([In][MarshalAs(UnmanagedType.BStr)] string Name)
+  {
+    throw new NotSupportedException("No dial-up entry can be removed on this machine.");
+  }
 
-  [MethodImplAttribute(MethodImplOptions.InternalCall)]
   [DispId(1610743815)]
-  public virtual extern void About();
+  public virtual void About() { }
 
-  public virtual extern string LicenseKey { [MethodImplAttribute(MethodImplOptions.InternalCall)][param: In][param: MarshalAs(UnmanagedType.BStr)] set; }
+  public virtual string LicenseKey { set { } }
 
   /// <summary>
   /// The dial-up entries there are, each a DialUpConnectionName.
   /// </summary>
-  public virtual extern System.Collections.IEnumerable Connections { [MethodImplAttribute(MethodImplOptions.InternalCall)] get; }
+  public virtual System.Collections.IEnumerable Connections
+  {
+    get
+    {
+      var names = new System.Collections.ArrayList();
+      foreach (NetworkInterface nic in NetworkInterface.GetAllNetworkInterfaces()) names.Add(new ConnectionName(nic.Name));
+      return names;
+    }
+  }
+
+  private sealed class ConnectionName : DialUpConnectionName
+  {
+    internal ConnectionName(string name) { Name = name; }
+    public string Name { get; private set; }
+  }
 };
 
 /// <summary>

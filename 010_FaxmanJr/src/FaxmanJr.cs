@@ -87,30 +87,71 @@ namespace FaxmanJr
     }
 
     /// <summary>
-    ///The creatable fax control.
+    ///The creatable fax control. On this machine there is no fax modem: the fax goes to a file,
+    ///"Fax &lt;number&gt; &lt;time&gt;.fax" beside the fax file, holding the call's details and then the fax
+    ///file's data.
     ///</summary>
     [System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)]
     public class FaxmanJrClass : FaxmanJr
     {
-        public virtual extern short Port { [MethodImpl(MethodImplOptions.InternalCall)] set; }
-        public virtual extern FAX_DEV_CLASS Class { [MethodImpl(MethodImplOptions.InternalCall)] set; }
-        public virtual extern string FaxNumber { [MethodImpl(MethodImplOptions.InternalCall)] set; }
-        public virtual extern Resolution FaxResolution { [MethodImpl(MethodImplOptions.InternalCall)] set; }
-        public virtual extern string UserCompany { [MethodImpl(MethodImplOptions.InternalCall)] set; }
-        public virtual extern string FaxCompany { [MethodImpl(MethodImplOptions.InternalCall)] set; }
-        public virtual extern string FaxComments { [MethodImpl(MethodImplOptions.InternalCall)] set; }
-        public virtual extern string FaxFiles { [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        public virtual short Port { get; set; }
+        public virtual FAX_DEV_CLASS Class { get; set; } = FAX_DEV_CLASS.CD_1;
+        public virtual string FaxNumber { get; set; } = "";
+        public virtual Resolution FaxResolution { get; set; }
+        public virtual string UserCompany { get; set; } = "";
+        public virtual string FaxCompany { get; set; } = "";
+        public virtual string FaxComments { get; set; } = "";
+        public virtual string FaxFiles { get; set; } = "";
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern void ImportFiles(string bsFaxFile, string bsFiles);
+        public virtual void ImportFiles(string bsFaxFile, string bsFiles)
+        {
+            System.Text.RegularExpressions.MatchCollection quoted = System.Text.RegularExpressions.Regex.Matches(bsFiles, "\"([^\"]*)\"");
+            using (var fax = new System.IO.FileStream(bsFaxFile, System.IO.FileMode.Create))
+            {
+                if (quoted.Count == 0) Import(fax, bsFiles);
+                foreach (System.Text.RegularExpressions.Match m in quoted) Import(fax, m.Groups[1].Value);
+            }
+        }
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern void SendFax();
+        private static void Import(System.IO.Stream fax, string file)
+        {
+            using (var input = System.IO.File.OpenRead(file)) input.CopyTo(fax);
+        }
 
-        [method: MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern event _FaxManJrEvents_StatusEventHandler Status;
+        public virtual void SendFax()
+        {
+            if (Status != null) Status(new FaxStatus(0, "", "Sending fax to " + FaxNumber));
+            FaxStatus result;
+            if (string.IsNullOrEmpty(FaxFiles) || !System.IO.File.Exists(FaxFiles))
+                result = new FaxStatus((int)__MIDL___MIDL_itf_newjr_0000_0001.FAXJR_ERR_NO_FILELIST, "No fax file to send", "Failed");
+            else if (string.IsNullOrEmpty(FaxNumber))
+                result = new FaxStatus((int)_GENERIC_FAX_ERROR.GEN_FAXERR_DIAL, "No fax number to dial", "Failed");
+            else
+            {
+                string name = "Fax " + string.Join("_", FaxNumber.Split(System.IO.Path.GetInvalidFileNameChars())) + " " + System.DateTime.Now.ToString("yyyyMMddHHmmssfff") + ".fax";
+                string sent = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FaxFiles)), name);
+                using (var output = new System.IO.FileStream(sent, System.IO.FileMode.Create))
+                {
+                    byte[] head = System.Text.Encoding.UTF8.GetBytes("To: " + FaxCompany + " <" + FaxNumber + ">\r\nFrom: " + UserCompany +
+                        "\r\nComments: " + FaxComments + "\r\nPort: " + Port + ", Class: " + Class + ", Resolution: " + FaxResolution + "\r\n\r\n");
+                    output.Write(head, 0, head.Length);
+                    Import(output, FaxFiles);
+                }
+                result = new FaxStatus(0, "", "Fax sent");
+            }
+            if (CompletionStatus != null) CompletionStatus(result);
+        }
 
-        [method: MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern event _FaxManJrEvents_CompletionStatusEventHandler CompletionStatus;
+        public virtual event _FaxManJrEvents_StatusEventHandler Status;
+
+        public virtual event _FaxManJrEvents_CompletionStatusEventHandler CompletionStatus;
+
+        private sealed class FaxStatus : FaxStatusObj
+        {
+            internal FaxStatus(int code, string desc, string status) { ErrorCode = code; ErrorDesc = desc; CurrentStatusDesc = status; }
+            public int ErrorCode { get; private set; }
+            public string ErrorDesc { get; private set; }
+            public string CurrentStatusDesc { get; private set; }
+        }
     }
 }
