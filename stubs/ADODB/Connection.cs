@@ -3,7 +3,7 @@
 // string (Provider=Microsoft.Jet.OLEDB.4.0;Data Source=F) opens F; an ODBC DSN opens the file its
 // odbc.ini entry names under Database; a SQL Server provider fails as with no server to reach.
 // The Access and SQL Server forms the program's SQL holds (TOP n, Now(), GetDate(), DATEDIFF,
-// SELECT * INTO) are turned into SQLite's own.
+// Year/Month/Day, & joining text, SELECT * INTO) are turned into SQLite's own.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -39,6 +39,9 @@ namespace ADODB
             SqliteFunction.RegisterFunction(typeof(DateDiffFunction));
             SqliteFunction.RegisterFunction(typeof(NowFunction));
             SqliteFunction.RegisterFunction(typeof(GetDateFunction));
+            SqliteFunction.RegisterFunction(typeof(YearFunction));
+            SqliteFunction.RegisterFunction(typeof(MonthFunction));
+            SqliteFunction.RegisterFunction(typeof(DayFunction));
         }
 
         public string ConnectionString { get; set; } = "";
@@ -125,6 +128,7 @@ namespace ADODB
             if (top.Success)
                 sql = sql.Substring(0, top.Index) + "SELECT " + top.Groups[1].Value + sql.Substring(top.Index + top.Length).TrimEnd().TrimEnd(';') +
                     " LIMIT " + top.Groups[2].Value;
+            sql = Regex.Replace(sql, @"'(?:[^']|'')*'|&", m => m.Value == "&" ? "||" : m.Value);
             return Regex.Replace(sql, @"\bDATEDIFF\s*\(\s*([A-Za-z]+)\s*,", "DATEDIFF('$1',", RegexOptions.IgnoreCase);
         }
     }
@@ -171,7 +175,9 @@ namespace ADODB
     {
         public override object Invoke(object[] args)
         {
-            if (args[1] == null || args[1] is DBNull || args[2] == null || args[2] is DBNull) return null;
+            var from = Date(args[1]);
+            var to = Date(args[2]);
+            if (from == null || to == null) return null;
             long unit;
             switch (Convert.ToString(args[0]).ToLowerInvariant())
             {
@@ -181,11 +187,30 @@ namespace ADODB
                 case "s": unit = TimeSpan.TicksPerSecond; break;
                 default: throw new ArgumentException("Invalid procedure call or argument");
             }
-            return Ticks(args[2]) / unit - Ticks(args[1]) / unit;
+            return to.Value.Ticks / unit - from.Value.Ticks / unit;
         }
 
-        static long Ticks(object v) =>
-            (v is DateTime d ? d : DateTime.Parse(Convert.ToString(v, CultureInfo.InvariantCulture), CultureInfo.InvariantCulture)).Ticks;
+        internal static DateTime? Date(object v) =>
+            v == null || v is DBNull ? (DateTime?)null : v is DateTime d ? d : DateTime.Parse(Convert.ToString(v, CultureInfo.InvariantCulture), CultureInfo.InvariantCulture);
+    }
+
+    // Year(), Month() and Day() of a date.
+    [SqliteFunction(Name = "YEAR", Arguments = 1, FuncType = FunctionType.Scalar)]
+    class YearFunction : SqliteFunction
+    {
+        public override object Invoke(object[] args) => DateDiffFunction.Date(args[0])?.Year;
+    }
+
+    [SqliteFunction(Name = "MONTH", Arguments = 1, FuncType = FunctionType.Scalar)]
+    class MonthFunction : SqliteFunction
+    {
+        public override object Invoke(object[] args) => DateDiffFunction.Date(args[0])?.Month;
+    }
+
+    [SqliteFunction(Name = "DAY", Arguments = 1, FuncType = FunctionType.Scalar)]
+    class DayFunction : SqliteFunction
+    {
+        public override object Invoke(object[] args) => DateDiffFunction.Date(args[0])?.Day;
     }
 
     // Now() and GetDate() give the local time in the text form the program stores its dates in.
