@@ -1,0 +1,241 @@
+// Stands in for the report engine's automation objects (CRAXDRT: Application, Report, Export,
+// PrintOut). A plain stand-in: it reads a report file in the small text format below, keeps the
+// parameter values, selection formulas, logins and printer set on it, and exports the title,
+// parameter values, selection formulas and rows into the asked format (a real PDF through PDFsharp).
+//
+// Report file format: one item a line, "key: value", fields split by "|"; blank lines and lines
+// starting with ";" are skipped.
+//   title: Sales by region
+//   comments: Monthly figures
+//   table: Orders | sales.mdb | OrderID, Region, Amount
+//   parameter: Region | string | discrete | multiple | North; South
+//       (name | kind: string, number, currency, boolean, date, time, datetime |
+//        discrete or range | single or multiple | default values split by ";")
+//   formula: Total | Sum({Orders.Amount})
+//   record selection: {Orders.Region} = "North"
+//   group selection: Sum({Orders.Amount}) > 0
+//   section: GH1 | North            (sections named GH... are group headers; the value is the
+//                                     group field the header shows)
+//   row: 1 | North | 10.5           (a data row; a report with no row is blank)
+//   [subreport Details]             (the lines after it, up to the next [subreport ...], make the
+//                                     subreport, placed in the last section named before it)
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using System.Text;
+
+namespace CRAXDRT
+{
+    public class Application
+    {
+        public Report OpenReport(string FilePathName, object OpenMethod = null)
+        {
+            if (!File.Exists(FilePathName)) throw new FileNotFoundException("File not found.", FilePathName);
+            return Report.Parse(File.ReadAllLines(FilePathName), FilePathName);
+        }
+
+        public bool CanClose() { return true; }
+    }
+
+    public class Report
+    {
+        internal string FilePath;
+        internal readonly List<string[]> Rows = new List<string[]>();
+        readonly Dictionary<string, Report> subreports = new Dictionary<string, Report>(StringComparer.OrdinalIgnoreCase);
+        string printer = "", printerPort = "";
+
+        public string ReportTitle { get; set; } = "";
+        public string ReportComments { get; set; } = "";
+        public string RecordSelectionFormula { get; set; } = "";
+        public string GroupSelectionFormula { get; set; } = "";
+        public CRFormulaSyntax FormulaSyntax { get; set; }
+        public bool DisplayProgressDialog { get; set; } = true;
+        public bool EnableParameterPrompting { get; set; } = true;
+        public CRPaperSize PaperSize { get; set; }
+        public CRPaperOrientation PaperOrientation { get; set; }
+        public Database Database { get; } = new Database();
+        public ParameterFieldDefinitions ParameterFields { get; } = new ParameterFieldDefinitions();
+        public FormulaFieldDefinitions FormulaFields { get; } = new FormulaFieldDefinitions();
+        public Sections Sections { get; } = new Sections();
+        public ExportOptions ExportOptions { get; } = new ExportOptions();
+        public PrintingStatus PrintingStatus { get { return new PrintingStatus(Render().Count / 50 + 1); } }
+        public int NumberOfGroup { get { return Sections.Count(s => s.Name.StartsWith("GH", StringComparison.OrdinalIgnoreCase)); } }
+
+        internal static Report Parse(IEnumerable<string> lines, string path)
+        {
+            var report = new Report { FilePath = path };
+            var current = report;
+            foreach (var raw in lines)
+            {
+                var line = raw.Trim();
+                if (line.Length == 0 || line.StartsWith(";")) continue;
+                if (line.StartsWith("[subreport ", StringComparison.OrdinalIgnoreCase) && line.EndsWith("]"))
+                {
+                    var name = line.Substring(11, line.Length - 12).Trim();
+                    if (report.Sections.Count == 0) report.Sections.Add(new Section("D"));
+                    report.Sections.Last().ReportObjects.Add(new SubreportObject(name));
+                    report.subreports[name] = current = new Report { FilePath = path };
+                    continue;
+                }
+                int colon = line.IndexOf(':');
+                if (colon < 0) throw new FormatException("Not a report line: " + line);
+                var key = line.Substring(0, colon).Trim().ToLowerInvariant();
+                var value = line.Substring(colon + 1).Trim();
+                var f = value.Split('|').Select(s => s.Trim()).ToArray();
+                switch (key)
+                {
+                    case "title": current.ReportTitle = value; break;
+                    case "comments": current.ReportComments = value; break;
+                    case "record selection": current.RecordSelectionFormula = value; break;
+                    case "group selection": current.GroupSelectionFormula = value; break;
+                    case "formula": current.FormulaFields.Add(new FormulaFieldDefinition(f[0], f.Length > 1 ? f[1] : "")); break;
+                    case "row": current.Rows.Add(f); break;
+                    case "table":
+                        current.Database.Tables.Add(new DatabaseTable(f[0], f.Length > 1 ? f[1] : "",
+                            f.Length > 2 ? f[2].Split(',').Select(s => s.Trim()).Where(s => s.Length > 0) : new string[0]));
+                        break;
+                    case "section":
+                        var section = new Section(f[0]);
+                        if (f.Length > 1) section.ReportObjects.Add(new FieldObject(f[1]));
+                        current.Sections.Add(section);
+                        break;
+                    case "parameter":
+                        current.ParameterFields.Add(new ParameterFieldDefinition(f[0], f.Length > 1 ? f[1] : "string",
+                            f.Length > 2 && f[2].Equals("range", StringComparison.OrdinalIgnoreCase),
+                            f.Length > 3 && f[3].Equals("multiple", StringComparison.OrdinalIgnoreCase),
+                            f.Length > 4 ? f[4].Split(';').Select(s => s.Trim()).Where(s => s.Length > 0) : new string[0]));
+                        break;
+                    default: throw new FormatException("Unknown report item: " + key);
+                }
+            }
+            return report;
+        }
+
+        public Report OpenSubreport(string pSubreportName)
+        {
+            Report sub;
+            if (!subreports.TryGetValue(pSubreportName, out sub)) throw new IndexOutOfRangeException("Subreport not found: " + pSubreportName);
+            return sub;
+        }
+
+        public void DiscardSavedData() { }
+
+        // A two-dimensional array [field, row]; a report with no rows gives one empty cell.
+        public object GetNextRows(int StartRowN, int NRows)
+        {
+            var rows = Rows.Skip(Math.Max(StartRowN, 0)).Take(NRows).ToList();
+            if (rows.Count == 0) return new object[1, 1];
+            var result = new object[rows.Max(r => r.Length), rows.Count];
+            for (int r = 0; r < rows.Count; r++)
+                for (int c = 0; c < rows[r].Length; c++) result[c, r] = rows[r][c];
+            return result;
+        }
+
+        public void SelectPrinter(string pDriverName, string pPrinterName, string pPortName)
+        {
+            printer = pPrinterName ?? "";
+            printerPort = pPortName ?? "";
+        }
+
+        // No printer device here: each copy of the pages asked for is added to a spool file named
+        // after the selected printer in the temporary folder.
+        public void PrintOut(object promptUser = null, object numberOfCopy = null, object collated = null, object startPageN = null, object stopPageN = null)
+        {
+            var lines = Render();
+            int from = Convert.ToInt32(startPageN ?? 0), to = Convert.ToInt32(stopPageN ?? 0);
+            if (from > 0) lines = lines.Skip((from - 1) * 50).Take((Math.Max(to, from) - from + 1) * 50).ToList();
+            var name = printer.Length > 0 ? printer : "default";
+            foreach (var c in Path.GetInvalidFileNameChars()) name = name.Replace(c, '_');
+            var spool = Path.Combine(Path.GetTempPath(), name + ".prn");
+            for (int i = 0; i < Convert.ToInt32(numberOfCopy ?? 1); i++)
+                File.AppendAllText(spool, string.Join(Environment.NewLine, lines) + Environment.NewLine + "\f");
+        }
+
+        public void Export(object promptUser = null)
+        {
+            var file = ExportOptions.DiskFileName;
+            if (ExportOptions.DestinationType != CRExportDestinationType.crEDTDiskFile || string.IsNullOrEmpty(file))
+                throw new InvalidOperationException("Export needs a disk file destination.");
+            var dir = Path.GetDirectoryName(Path.GetFullPath(file));
+            Directory.CreateDirectory(dir);
+            var lines = Render();
+            switch (ExportOptions.FormatType)
+            {
+                case CRExportFormatType.crEFTPortableDocFormat:
+                    PdfWriter.Write(file, ReportTitle, lines, PaperSize, PaperOrientation);
+                    break;
+                case CRExportFormatType.crEFTCrystalReport:
+                    File.Copy(FilePath, file, true);
+                    break;
+                case CRExportFormatType.crEFTRichText:
+                case CRExportFormatType.crEFTExactRichText:
+                case CRExportFormatType.crEFTEditableRichText:
+                case CRExportFormatType.crEFTWordForWindows:
+                    File.WriteAllText(file, "{\\rtf1\\ansi\\deff0{\\fonttbl{\\f0 Arial;}}\\f0\\fs20 " +
+                        string.Join("\\par\r\n", lines.Select(RtfEscape)) + "\\par\r\n}");
+                    break;
+                case CRExportFormatType.crEFTHTML32Standard:
+                case CRExportFormatType.crEFTHTML40:
+                case CRExportFormatType.crEFTExplorer32Extend:
+                case CRExportFormatType.crEFTNetScape20:
+                    File.WriteAllText(file, "<html><head><title>" + System.Net.WebUtility.HtmlEncode(ReportTitle) +
+                        "</title></head><body><pre>" + System.Net.WebUtility.HtmlEncode(string.Join("\n", lines)) + "</pre></body></html>");
+                    break;
+                default:
+                    File.WriteAllLines(file, lines);
+                    break;
+            }
+        }
+
+        static string RtfEscape(string s)
+        {
+            var b = new StringBuilder();
+            foreach (var ch in s)
+                if (ch == '\\' || ch == '{' || ch == '}') b.Append('\\').Append(ch);
+                else if (ch > 127) b.Append("\\u").Append((int)ch).Append('?');
+                else b.Append(ch);
+            return b.ToString();
+        }
+
+        // The report as text lines: title, comments, parameter values, selection formulas, rows.
+        internal List<string> Render()
+        {
+            var lines = new List<string> { ReportTitle };
+            if (ReportComments.Length > 0) lines.Add(ReportComments);
+            foreach (var p in ParameterFields) lines.Add("Parameter " + p.ParameterFieldName + " = " + p.DescribeValues());
+            if (RecordSelectionFormula.Length > 0) lines.Add("Record selection: " + RecordSelectionFormula);
+            if (GroupSelectionFormula.Length > 0) lines.Add("Group selection: " + GroupSelectionFormula);
+            foreach (var row in Rows) lines.Add(string.Join("\t", row));
+            foreach (var sub in subreports)
+                if (Sections.All(s => !s.Suppress || !s.ReportObjects.OfType<SubreportObject>().Any(o => o.SubReportName == sub.Key)))
+                    lines.AddRange(sub.Value.Render().Select(l => "  " + l));
+            return lines;
+        }
+
+        public override string ToString() { return string.Join(Environment.NewLine, Render()); }
+    }
+
+    public class ExportOptions
+    {
+        public CRExportDestinationType DestinationType { get; set; }
+        public CRExportFormatType FormatType { get; set; }
+        public string DiskFileName { get; set; } = "";
+    }
+
+    public class PrintingStatus
+    {
+        internal PrintingStatus(int pages) { NumberOfPages = pages; }
+        public int NumberOfPages { get; }
+    }
+
+    static class Text
+    {
+        internal static string Format(object v)
+        {
+            if (v is DateTime) return ((DateTime)v).ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture);
+            return Convert.ToString(v, CultureInfo.InvariantCulture);
+        }
+    }
+}
