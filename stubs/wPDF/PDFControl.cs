@@ -1,6 +1,7 @@
 // Stands in for the wPDF control (wPDF.PDFControl) as the program uses it: it rewrites an existing
 // PDF (InputFileName) into the file named at BeginDoc, with the document information set (title,
-// author, subject, keywords, producer, dates), through PDFsharp. No licence of its own.
+// author, subject, keywords, producer, dates), through PDFsharp. No licence of its own. PDFsharp
+// writes its own Producer entry, so the producer given goes into the Creator entry.
 using System;
 using PdfSharp.Pdf;
 using PdfSharp.Pdf.IO;
