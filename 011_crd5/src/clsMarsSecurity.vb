@@ -97,7 +97,7 @@ ByRef phToken As IntPtr) As Integer
         oRs = oData._GetData(SQL)
 
         If Not oRs Is Nothing AndAlso oRs.EOF = False Then
-            sTemp = Decrypt(IsNull(oRs(0).Value, ""), "DECRYPT_KEY_PLACEHOLDER")
+            sTemp = Decrypt(IsNull(oRs(0).Value, ""), "qwer][po")
 
             If sTemp = sPassword Then
                 gRole = oRs(1).Value
