@@ -158,8 +158,6 @@ namespace CRAXDRT
             var file = ExportOptions.DiskFileName;
             if (ExportOptions.DestinationType != CRExportDestinationType.crEDTDiskFile || string.IsNullOrEmpty(file))
                 throw new InvalidOperationException("Export needs a disk file destination.");
-            var dir = Path.GetDirectoryName(Path.GetFullPath(file));
-            Directory.CreateDirectory(dir);
             var lines = Render();
             switch (ExportOptions.FormatType)
             {
