@@ -125,7 +125,7 @@ Public Class clsMarsData
         sPath = System.Reflection.Assembly.GetExecutingAssembly.Location
         ' Turns C:\Svc\crd5svc.exe into C:\Svc, so the data source becomes C:\Svc\crdlive.dat. The
         ' match is case-sensitive, so a renamed executable keeps its full path.
-        sPath = sPath.Replace("\crd5svc.exe", String.Empty)
+        sPath = sPath.Replace(IO.Path.DirectorySeparatorChar & "crd5svc.exe", String.Empty)
 
         gCon = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sPath & "\crdlive.dat;Persist Security Info=False"
     End Sub

@@ -85,7 +85,7 @@ Public Class crd5svc
         Dim sPath As String = System.Reflection.Assembly.GetExecutingAssembly.Location
         Dim nPoll As Object
 
-        sPath = sPath.Replace("\crd5svc.exe", String.Empty)
+        sPath = sPath.Replace(IO.Path.DirectorySeparatorChar & "crd5svc.exe", String.Empty)
 
         nPoll = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "Poll", 30)
 
