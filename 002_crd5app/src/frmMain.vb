@@ -82,6 +82,8 @@ Public Class frmMain
 					For Each prcChck In prc
 						prcChck.Kill()
 					Next
+					' Under Mono the name lookup does not find crd5.exe, which runs as mono-sgen.
+					If Not sProc.HasExited Then sProc.Kill()
 					_CompactSystem()
 					' The next due time is one day after the old due time, not after now, and
 					' keeps its time of day: 03:15 becomes 03:15 the next day. If that time has

@@ -1,0 +1,110 @@
+Imports System.IO
+Imports Microsoft.Win32
+
+''' <summary>
+''' Runs the built crd5app.exe from a temporary install folder (it finds crd5.exe and crdlive.dat
+''' beside itself) with Poll set to one second. crd5.exe there is a stand-in that writes its process
+''' id and arguments to starts.txt and waits.
+''' </summary>
+Public Class WatchdogTests
+    Implements IDisposable
+    Private ReadOnly sDir As String = Path.Combine(Path.GetTempPath(), "crd5app" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly sKey As String = "Software\SelreTor\CRD"
+    Private ReadOnly oSaved As New Dictionary(Of String, Object)
+    Private oApp As Process
+    Private Const sStandIn As String = "class P { static void Main(string[] a) { System.IO.File.AppendAllText(System.AppDomain.CurrentDomain.BaseDirectory + ""starts.txt"", System.Diagnostics.Process.GetCurrentProcess().Id + "" "" + string.Join("" "", a) + ""\n""); System.Threading.Thread.Sleep(60000); } }"
+
+    Public Sub New()
+        Directory.CreateDirectory(sDir)
+        For Each f In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
+            If f.EndsWith(".dll") OrElse f.EndsWith("crd5app.exe") Then File.Copy(f, Path.Combine(sDir, Path.GetFileName(f)))
+        Next
+        Dim cp As New CodeDom.Compiler.CompilerParameters({"System.dll"}) With {.GenerateExecutable = True, .OutputAssembly = Path.Combine(sDir, "crd5.exe")}
+        Assert.False(New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(cp, sStandIn).Errors.HasErrors)
+        Dim k = Registry.LocalMachine.CreateSubKey(sKey)
+        For Each n In {"Poll", "AutoCompact", "CompactDue"}
+            oSaved(n) = k.GetValue(n)
+        Next
+        k.SetValue("Poll", "1")
+        k.Flush()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If oApp IsNot Nothing AndAlso Not oApp.HasExited Then oApp.Kill()
+        For Each s In Starts()
+            Try
+                Process.GetProcessById(CInt(s.Split(" "c)(0))).Kill()
+            Catch
+            End Try
+        Next
+        Dim k = Registry.LocalMachine.CreateSubKey(sKey)
+        For Each n In oSaved.Keys
+            If oSaved(n) Is Nothing Then k.DeleteValue(n, False) Else k.SetValue(n, oSaved(n))
+        Next
+        Directory.Delete(sDir, True)
+    End Sub
+
+    Private Sub StartApp()
+        Dim si As New ProcessStartInfo("mono", "crd5app.exe") With {.WorkingDirectory = sDir, .UseShellExecute = False}
+        si.EnvironmentVariables("MONO_IOMAP") = "all"
+        oApp = Process.Start(si)
+    End Sub
+
+    Private Function WaitFor(ByVal f As Func(Of Boolean)) As Boolean
+        Dim t = Date.Now.AddSeconds(30)
+        Do Until f() OrElse Date.Now > t
+            Threading.Thread.Sleep(200)
+        Loop
+        Return f()
+    End Function
+
+    Private Function Starts() As String()
+        Dim f = Path.Combine(sDir, "starts.txt")
+        Return If(File.Exists(f), File.ReadAllLines(f), {})
+    End Function
+
+    <Fact>
+    Public Sub StartsTheEditorHiddenAndRestartsItWhenItExits()
+        Dim k = Registry.LocalMachine.CreateSubKey(sKey)
+        k.SetValue("AutoCompact", 0)
+        k.Flush()
+        StartApp()
+        Assert.True(WaitFor(Function() Starts().Length = 1))
+        Assert.EndsWith(" -hide", Starts()(0))
+        Process.GetProcessById(CInt(Starts()(0).Split(" "c)(0))).Kill()
+        Assert.True(WaitFor(Function() Starts().Length = 2))
+    End Sub
+
+    <Fact>
+    Public Sub CompactsTheLiveDatabaseOnceWhenDue()
+        Dim sFile = Path.Combine(sDir, "crdlive.dat")
+        File.WriteAllBytes(sFile, {})
+        Dim oCon As New ADODB.Connection
+        oCon.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sFile)
+        oCon.Execute("CREATE TABLE ReportAttr (ReportID INTEGER, ReportTitle TEXT)")
+        For i = 1 To 100
+            oCon.Execute("INSERT INTO ReportAttr VALUES (" & i & ", '" & New String("x"c, 1000) & "')")
+        Next
+        oCon.Execute("DELETE FROM ReportAttr WHERE ReportID > 2")
+        oCon.Close()
+        Dim nSize = New FileInfo(sFile).Length
+        Dim dDue = Date.Now.AddHours(-1)
+        Dim k = Registry.LocalMachine.CreateSubKey(sKey)
+        k.SetValue("AutoCompact", 1)
+        k.SetValue("CompactDue", dDue.ToString("yyyy-MM-dd HH:mm"))
+        k.Flush()
+
+        StartApp()
+
+        ' The editor is stopped for the compaction and started again; with the due time moved to
+        ' tomorrow the next ticks neither compact again nor stop it.
+        Assert.True(WaitFor(Function() Starts().Length = 2))
+        Threading.Thread.Sleep(3000)
+        Assert.Equal(2, Starts().Length)
+        Assert.Equal(nSize, New FileInfo(Path.Combine(sDir, "crdlive.bak")).Length)
+        Assert.True(New FileInfo(sFile).Length < nSize)
+        oCon.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sFile)
+        Assert.Equal(2, CInt(oCon.Execute("SELECT COUNT(*) FROM ReportAttr").Fields(0).Value))
+        oCon.Close()
+    End Sub
+End Class
