@@ -86,7 +86,7 @@ Public Class clsMain
         _SaveRegistry(Registry.LocalMachine, sKey, "RegCo", RegCo)
         _SaveRegistry(Registry.LocalMachine, sKey, "RegUser", RegUser)
         _SaveRegistry(Registry.LocalMachine, sKey, "RegNo", RegNo)
-        _SaveRegistry(Registry.LocalMachine, sKey, "Poll", "30")
+        _SaveRegistry(Registry.LocalMachine, sKey, "Poll", Poll)
 
         sPath = Application.StartupPath
         If Not sPath.EndsWith("\") Then sPath &= "\"
