@@ -20,10 +20,9 @@ Public Class clsMarsSecurity
     Const LOGON32_PROVIDER_WINNT40 As Long = 2
     Const LOGON32_PROVIDER_WINNT35 As Long = 1
 
-    ' Placeholder key and IV; supply the deployment's own values
-    Private key() As Byte = {10, 20, 30, 40, 50, 60, 70, 80, 90, 100, 110, 120, _
-    130, 140, 150, 160, 170, 180, 190, 200, 210, 220, 230, 240}
-    Private iv() As Byte = {8, 7, 6, 5, 4, 3, 2, 1}
+    ' The key and IV the editor's options write the MAPI password with
+    Private key() As Byte = System.Text.Encoding.ASCII.GetBytes("REPLACE_WITH_24_BYTE_KEY")
+    Private iv() As Byte = System.Text.Encoding.ASCII.GetBytes("IV_8BYTE")
 
     Public Function _VerifyLogin(ByVal sUser As String, ByVal sPassword As String, ByVal sDomain As String) As Boolean
 
