@@ -75,6 +75,34 @@ Public Class WatchdogTests
         Assert.True(WaitFor(Function() Starts().Length = 2))
     End Sub
 
+    Private Sub Click(ByVal nButton As Integer, ByVal x As Integer, ByVal y As Integer)
+        Process.Start(New ProcessStartInfo("xdotool", "mousemove " & x & " " & y & " click " & nButton) With {.UseShellExecute = False}).WaitForExit()
+        Threading.Thread.Sleep(1000)
+    End Sub
+
+    ''' <summary>The tray icon docks in a tray (trayer) at the screen's top left corner.</summary>
+    <Fact>
+    Public Sub TrayMenuLoadsTheEditorAndExits()
+        Dim oTray = Process.Start(New ProcessStartInfo("trayer", "--edge top --align left --widthtype pixel --width 100 --heighttype pixel --height 24") With {.UseShellExecute = False})
+        Try
+            Dim k = Registry.LocalMachine.CreateSubKey(sKey)
+            k.SetValue("AutoCompact", 0)
+            k.Flush()
+            StartApp()
+            Assert.True(WaitFor(Function() Starts().Length = 1))
+            Threading.Thread.Sleep(1000)
+            Click(3, 12, 12)
+            Click(1, 30, 22)
+            Assert.True(WaitFor(Function() Starts().Length = 2))
+            Assert.Equal("", Starts()(1).Split(" "c)(1))
+            Click(3, 12, 12)
+            Click(1, 30, 42)
+            Assert.True(oApp.WaitForExit(10000))
+        Finally
+            oTray.Kill()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub CompactsTheLiveDatabaseOnceWhenDue()
         Dim sFile = Path.Combine(sDir, "crdlive.dat")
@@ -91,6 +119,8 @@ Public Class WatchdogTests
         Dim dDue = Date.Now.AddHours(-1)
         Dim k = Registry.LocalMachine.CreateSubKey(sKey)
         k.SetValue("AutoCompact", 1)
+        ' Two seconds give the stand-in time to note its start before the first tick stops it.
+        k.SetValue("Poll", "2")
         k.SetValue("CompactDue", dDue.ToString("yyyy-MM-dd HH:mm"))
         k.Flush()
 
