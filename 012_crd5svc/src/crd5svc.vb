@@ -152,15 +152,17 @@ Public Class crd5svc
             Dim doCompact As Boolean = Convert.ToBoolean(oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "AutoCompact", 0))
 
             If doCompact = True Then
-                tmMailer.Stop()
                 Dim sCompactDue As Date = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CompactDue", "")
 
                 If sCompactDue <= Now Then
+                    tmMailer.Stop()
                     Dim oProcess As System.Diagnostics.Process
 
                     For Each oProcess In System.Diagnostics.Process.GetProcessesByName("crd5")
                         oProcess.Kill()
                     Next
+                    ' Under Mono the name lookup does not find crd5.exe, which runs as mono-sgen.
+                    If Not sProc.HasExited Then sProc.Kill()
 
                     oUI._CompactSystem()
 
@@ -168,9 +170,9 @@ Public Class crd5svc
                     sNextDate = sCompactDue.AddDays(1).ToString("yyyy-MM-dd") & " " & sCompactDue.ToString("HH:mm")
 
                     oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CompactDue", sNextDate)
-                End If
 
-                tmMailer.Enabled = True
+                    tmMailer.Enabled = True
+                End If
             End If
         Catch
             tmMailer.Enabled = True
