@@ -1,4 +1,0 @@
-Partial Public Class frmSystemMonitor
-    Inherits System.Windows.Forms.Form
-
-End Class
