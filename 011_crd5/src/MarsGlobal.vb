@@ -62,6 +62,15 @@ Module MarsGlobal
         CORPORATE
     End Enum
 
+    '/// the program's own error numbers, raised with Err.Raise
+    Public Enum gErrNumber As Integer
+        mars_InvalidRecordset = vbObjectError + 513
+        mars_EmptyRecordset = vbObjectError + 514
+    End Enum
+
+    '/// settings are kept under HKEY_LOCAL_MACHINE (server install), so remote reads go there too
+    Public MarsServerMode As Boolean = True
+
     Public nMax As Integer
     Public nTimeLeft As String
     Public gsCon As String

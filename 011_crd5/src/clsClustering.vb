@@ -46,6 +46,74 @@ Public Class clsClustering
     End Sub
 
     ''' <summary>
+    ''' The master's pass: every due report or package schedule not yet queued in TaskManager is
+    ''' queued for the live slaves in turn (the slave runs it through _ScheduleForCluster), due
+    ''' automation schedules run here, and stale queued work is handed on by _CheckCluster. With
+    ''' no live slave the master runs the pass itself.
+    ''' </summary>
+    Public Sub _RunCluster()
+        Try
+            Dim oRs As ADODB.Recordset
+            Dim SQL As String
+            Dim slave() As String
+            Dim counter, nNext As Integer
+            Dim nReportID, nPackID, nAutoID As Integer
+            Dim oSch As New clsMarsScheduler
+
+            oRs = oData._GetData("SELECT SlaveName, SlavePath FROM Slaves WHERE SlavePath <> '' AND SlavePath IS NOT NULL")
+
+            Do While oRs.EOF = False
+                If _SlaveAlive(IsNull(oRs("slavepath").Value, "")) = True Then
+                    ReDim Preserve slave(counter)
+                    slave(counter) = oRs("slavename").Value
+                    counter += 1
+                End If
+
+                oRs.MoveNext()
+            Loop
+
+            oRs.Close()
+
+            If counter = 0 Then
+                oSch._Schedule(False)
+                Exit Sub
+            End If
+
+            If gConType = "DAT" Then
+                SQL = "SELECT * FROM ScheduleAttr WHERE NextRun <= Now() AND EndDate > Now() AND Status = 1 ORDER BY NextRun"
+            Else
+                SQL = "SELECT * FROM ScheduleAttr WHERE NextRun <= GetDate() AND EndDate > GetDate() AND Status = 1 ORDER BY NextRun"
+            End If
+
+            oRs = oData._GetData(SQL)
+
+            Do While oRs.EOF = False
+                nReportID = IsNull(oRs("ReportID").Value, 0)
+                nPackID = IsNull(oRs("PackID").Value, 0)
+                nAutoID = IsNull(oRs("AutoID").Value, 0)
+
+                If nReportID = 0 And nPackID = 0 Then
+                    If nAutoID > 0 Then oSch._ScheduleThread(nAutoID, clsMarsScheduler.enScheduleType.AUTOMATION)
+                ElseIf oData._IsDuplicate("TaskManager", IIf(nPackID > 0, "PackID", "ReportID"), IIf(nPackID > 0, nPackID, nReportID)) = False Then
+                    oData._WriteData("INSERT INTO TaskManager (MonitorID,ReportID,PackID,EntryDate,PCName,Status) VALUES (" & _
+                    oData._CreateDataID & "," & nReportID & "," & nPackID & ",'" & ConDateTime(Date.Now) & "','" & _
+                    SQLPrepare(slave(nNext)) & "','Pending')", True, False)
+
+                    nNext = (nNext + 1) Mod counter
+                End If
+
+                oRs.MoveNext()
+            Loop
+
+            oRs.Close()
+
+            _CheckCluster()
+        Catch ex As Exception
+            _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod().Name, _GetLineNumber(ex.StackTrace), "", False)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Treats a slave as live if the crdlive.dat file in the given folder can be opened and one
     ''' ReportAttr row read; any failure returns False. The folder parameter is rebuilt into a full
     ''' connection string.

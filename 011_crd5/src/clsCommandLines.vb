@@ -9,6 +9,14 @@ Imports System.Math
 ''' </summary>
 Public Class clsCommandLines
     ''' <summary>
+    ''' The ParType stored with a discrete parameter value: one value, or values joined by "|".
+    ''' </summary>
+    Public Enum ParameterTypes As Integer
+        SingleValue = 0
+        MultiValue = 1
+    End Enum
+
+    ''' <summary>
     ''' Shared by _Single and _Package for their lookups. _CreateSingleSchedule declares its own
     ''' local oData, which hides this field inside that method.
     ''' </summary>

@@ -108,7 +108,7 @@ Public Class clsMarsAutoSchedule
 
         ' Tasks hang off a ScheduleID rather than an AutoID, so the source job's schedule must be
         ' looked up to find which task rows to copy.
-        Dim nSource As Integer = oScheduler.GetScheduleID(AutoID:=nClipboard)
+        Dim nSource As Integer = oScheduler.GetScheduleID(nAutoID:=nClipboard)
 
         sCols = "TaskID,ScheduleID,TaskType,TaskName,ProgramPath,ProgramParameters," & _
         "WindowStyle,PrinterName,FileList,PauseInt,ReplaceFiles,Msg,SendTo,CC," & _

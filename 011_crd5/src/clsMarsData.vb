@@ -33,6 +33,36 @@ Partial Public Class clsMarsData
     End Function
 
     ''' <summary>
+    ''' Runs one action statement on the shared connection gCon and returns True when it ran. On a
+    ''' failure the error goes to _ErrorHandle when ShowError is set, and False is returned. With
+    ''' Retry set, a failing statement is tried up to five times a second apart first, for the
+    ''' scheduler's writes that other crd5 processes may meet on the same database.
+    ''' </summary>
+    Function _WriteData(ByVal sQuery As String, Optional ByVal ShowError As Boolean = True, Optional ByVal Retry As Boolean = False) As Boolean
+        Dim nTry As Integer = 0
+
+        Do
+            Try
+                gCon.Execute(sQuery)
+
+                Return True
+            Catch ex As Exception
+                nTry += 1
+
+                If Retry = False Or nTry >= 5 Then
+                    If ShowError = True Then
+                        _ErrorHandle(ex.Message, Err.Number, "clsMarsData._WriteData", _GetLineNumber(ex.StackTrace), sQuery)
+                    End If
+
+                    Return False
+                End If
+
+                Threading.Thread.Sleep(1000)
+            End Try
+        Loop
+    End Function
+
+    ''' <summary>
     ''' Sets only its own ByVal copy of the reference to Nothing, so the caller's variable still
     ''' refers to the same recordset.
     ''' </summary>
@@ -676,7 +706,7 @@ Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", 
     ''' </summary>
     Function _IsDuplicate(ByVal sTable As String, _
     ByVal sColumn As String, _
-    ByVal sValue As String, ByVal CheckOwner As Boolean) As Boolean
+    ByVal sValue As String, Optional ByVal CheckOwner As Boolean = False) As Boolean
         Dim oRs As ADODB.Recordset
         Dim sSQL As String
         Dim sCriteria As String

@@ -56,7 +56,7 @@ Public Class clsMarsMessaging
     ''' resolving tokens. It returns True on a successful send. Every failure returns False and
     ''' fills the gError* fields.
     ''' </summary>
-    Public Function SendSMS(ByVal sCellNumber As String, ByVal sMsg As String, ByVal sFile As String) As Boolean
+    Public Function SendSMS(ByVal sCellNumber As String, ByVal sMsg As String, Optional ByVal sFile As String = "") As Boolean
         Dim SMSDeviceType As String
         Dim oReg As RegistryKey = Registry.LocalMachine
         Dim oParser As New clsMarsParser
@@ -402,7 +402,7 @@ Public Class clsMarsMessaging
     ''' 3.
     ''' </summary>
     Public Function SendMAPI(ByVal Addresses As String, ByVal Subject As String, _
-    ByVal Body As String, ByVal SendType As String, _
+    ByVal Body As String, Optional ByVal SendType As String = "", _
     Optional ByVal Attach As String = "", _
     Optional ByVal Numattach As Integer = 0, _
     Optional ByVal Extras As String = "", _
@@ -650,7 +650,7 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, errDesc, "TEXT", True, "Default
     ''' and, when LogFailure and the EmailRetry setting allow, queues the mail. A successful send is
     ''' written to EmailLog. The variable a is updated before each step as a progress marker.
     ''' </summary>
-    Public Function SendSMTP(ByVal Addresses As String, ByVal Subject As String, ByVal Body As String, ByVal SendType As String, Optional ByVal Attach As String = "", _
+    Public Function SendSMTP(ByVal Addresses As String, ByVal Subject As String, ByVal Body As String, Optional ByVal SendType As String = "", Optional ByVal Attach As String = "", _
              Optional ByVal Numattach As Integer = 0, _
              Optional ByVal Extras As String = "", _
              Optional ByVal SendCC As String = "", _

@@ -275,6 +275,159 @@ Partial Public Class clsMarsReport
     End Sub
 
     ''' <summary>
+    ''' Exports the open report in sFormat to sPath plus the date stamp and the format's extension
+    ''' (or sCustomExt) and returns the file's path. sSelection, when given, becomes the record
+    ''' selection formula first. For a destination or package export, a report that its blank-report
+    ''' alert finds blank gives "{skip}" unless the alert type is "AlertandReport". An HTML export
+    ''' goes into a folder of its own and is kept in HTMLPath; a PDF that is not to be merged gets the
+    ''' PDF options saved for its destination. Any failure fills the global error fields and gives
+    ''' "{error}".
+    ''' </summary>
+    Public Function _ProcessReport(ByVal sFormat As String, ByVal oRpt As CRAXDRT.Report, _
+    ByVal sDateStamp As String, ByVal nReportID As Integer, ByVal sPath As String, _
+    Optional ByVal sCustomName As String = "", Optional ByVal sPackageName As String = "", _
+    Optional ByVal nDestinationID As Integer = 0, Optional ByVal sCustomExt As String = "", _
+    Optional ByVal sSelection As String = "", Optional ByVal UseSavedData As Boolean = False, _
+    Optional ByVal bDynamic As Boolean = False, Optional ByVal MergePDF As Boolean = False, _
+    Optional ByVal nPackID As Integer = 0) As String
+
+        Dim oType As CRAXDRT.CRExportFormatType
+        Dim sExt As String
+        Dim sFile As String
+        Dim oRs As ADODB.Recordset
+
+        Try
+            If UseSavedData = False Then oRpt.DiscardSavedData()
+
+            If Len(sSelection) > 0 Then oRpt.RecordSelectionFormula = sSelection
+
+            If nDestinationID > 0 Or nPackID > 0 Then
+                If nPackID > 0 Then
+                    oRs = oData._GetData("SELECT * FROM BlankReportAlert WHERE PackID =" & nPackID)
+                Else
+                    oRs = oData._GetData("SELECT * FROM BlankReportAlert WHERE ReportID =" & nReportID)
+                End If
+
+                If oRs.EOF = False Then
+                    If _BlankReport(oRpt, IIf(nPackID > 0, 0, nReportID), nPackID) = True And _
+                    oRs("type").Value <> "AlertandReport" Then
+                        oRs.Close()
+                        Return "{skip}"
+                    End If
+                End If
+
+                oRs.Close()
+            End If
+
+            Select Case sFormat.Split("(")(0).Trim.ToLower
+                Case "acrobat format"
+                    oType = CRAXDRT.CRExportFormatType.crEFTPortableDocFormat
+                Case "crystal reports"
+                    oType = CRAXDRT.CRExportFormatType.crEFTCrystalReport
+                Case "html"
+                    oType = CRAXDRT.CRExportFormatType.crEFTHTML40
+                Case "text"
+                    oType = CRAXDRT.CRExportFormatType.crEFTText
+                Case "tab seperated", "tab separated"
+                    oType = CRAXDRT.CRExportFormatType.crEFTTabSeparatedText
+                Case "csv"
+                    oType = CRAXDRT.CRExportFormatType.crEFTCommaSeparatedValues
+                Case "rich text format"
+                    oType = CRAXDRT.CRExportFormatType.crEFTRichText
+                Case "ms word"
+                    oType = CRAXDRT.CRExportFormatType.crEFTWordForWindows
+                Case "ms excel 97-2000", "microsoft excel"
+                    oType = CRAXDRT.CRExportFormatType.crEFTExcel97
+                Case "ms excel 8"
+                    oType = CRAXDRT.CRExportFormatType.crEFTExcel80
+                Case "ms excel 7"
+                    oType = CRAXDRT.CRExportFormatType.crEFTExcel70
+                Case "ms excel - data only"
+                    oType = CRAXDRT.CRExportFormatType.crEFTExcel80Tabular
+                Case "xml"
+                    oType = CRAXDRT.CRExportFormatType.crEFTXML
+                Case "data interchange format"
+                    oType = CRAXDRT.CRExportFormatType.crEFTDataInterchange
+                Case "odbc"
+                    oType = CRAXDRT.CRExportFormatType.crEFTODBC
+                Case "lotus 1-2-3"
+                    If sFormat.ToLower.IndexOf("wk1") > -1 Then
+                        oType = CRAXDRT.CRExportFormatType.crEFTLotus123WK1
+                    ElseIf sFormat.ToLower.IndexOf("wks") > -1 Then
+                        oType = CRAXDRT.CRExportFormatType.crEFTLotus123WKS
+                    Else
+                        oType = CRAXDRT.CRExportFormatType.crEFTLotus123WK3
+                    End If
+                Case Else
+                    oType = CRAXDRT.CRExportFormatType.crEFTNoFormat
+            End Select
+
+            ' The extension is the one the format names, e.g. "HTML (*.htm)" gives ".htm".
+            If Len(sCustomExt) > 0 Then
+                sExt = sCustomExt
+            Else
+                sExt = sFormat.Split("*")(sFormat.Split("*").GetUpperBound(0)).Replace(")", "").Trim
+            End If
+
+            If sExt.StartsWith(".") = False Then sExt = "." & sExt
+
+            sFile = sPath & sDateStamp & sExt
+
+            If oType = CRAXDRT.CRExportFormatType.crEFTHTML40 Then
+                sFile = GetDirectory(sPath) & oData._CreateDataID & "\" & ExtractFileName(sFile)
+
+                Directory.CreateDirectory(GetDirectory(sFile))
+
+                HTMLPath = sFile
+            End If
+
+            oUI._BusyProgress(70, "Exporting report...", False)
+
+            With oRpt
+                .DisplayProgressDialog = False
+                .ExportOptions.DestinationType = CRAXDRT.CRExportDestinationType.crEDTDiskFile
+                .ExportOptions.FormatType = oType
+                .ExportOptions.DiskFileName = sFile
+                .Export(False)
+            End With
+
+            If oType = CRAXDRT.CRExportFormatType.crEFTPortableDocFormat And MergePDF = False Then
+                If nDestinationID > 0 Then
+                    oRs = oData._GetData("SELECT * FROM ReportOptions WHERE DestinationID =" & nDestinationID)
+                Else
+                    oRs = oData._GetData("SELECT * FROM ReportOptions WHERE ReportID =" & nReportID)
+                End If
+
+                If oRs.EOF = False Then
+                    Dim oPDF As New clsMarsPDF
+
+                    oPDF._SetPDFSummary(IsNull(oRs("infotitle").Value, ""), IsNull(oRs("infoauthor").Value, ""), _
+                    IsNull(oRs("infosubject").Value, ""), IsNull(oRs("infokeywords").Value, ""), _
+                    IIf(IsDate(oRs("infocreated").Value), oRs("infocreated").Value, Now), IsNull(oRs("infoproducer").Value, ""), sFile)
+
+                    If IsNull(oRs("pdfsecurity").Value, "0") = "1" Then
+                        oPDF._EncryptPDF(sFile, IsNull(oRs("pdfpassword").Value, ""), IsNull(oRs("userpassword").Value, ""), _
+                        oPDF._CreatePermissions(oRs("canprint").Value, oRs("cancopy").Value, oRs("canedit").Value, _
+                        oRs("cannotes").Value, oRs("canfill").Value, oRs("canaccess").Value, oRs("canassemble").Value, _
+                        oRs("canprintfull").Value))
+                    End If
+                End If
+
+                oRs.Close()
+            End If
+
+            Return sFile
+        Catch ex As Exception
+            gErrorDesc = sPackageName & IIf(sPackageName.Length > 0, ": ", "") & ex.Message
+            gErrorNumber = Err.Number
+            gErrorSource = "clsMarsReport._ProcessReport"
+            gErrorLine = _GetLineNumber(ex.StackTrace)
+
+            Return "{error}"
+        End Try
+    End Function
+
+    ''' <summary>
     ''' Runs package nPackID to one destination: runs pre-tasks, reads package settings, exports
     ''' each active report through _RunSingle into rptFileNames, optionally merges PDFs,
     ''' PGP-encrypts and zips, then delivers by the destination's type. Returns True on reported

@@ -1214,7 +1214,7 @@ L0:
     End Function
 
 
-    Public Function _ReadRegistry(ByVal ParentKey As RegistryKey, ByVal SubKey As String, ByVal ValueName As String, ByRef Value As Object) As Object
+    Public Function _ReadRegistry(ByVal ParentKey As RegistryKey, ByVal SubKey As String, ByVal ValueName As String, Optional ByRef Value As Object = "") As Object
         Dim Si As Object = Value
         Dim RegKey As Microsoft.Win32.RegistryKey
         Dim oReg As New RemoteRegistry.clsRegistry

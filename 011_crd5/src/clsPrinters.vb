@@ -177,6 +177,65 @@ Public Class clsPrinters
     End Function
 
 
+    ''' <summary>
+    ''' Prints the open report through the report engine on the printer of PrinterAttr row
+    ''' nPrinterID, with its orientation, paper size, copies, collation and page range, as
+    ''' _PrintServer does for report files. A failure fills the global error fields and gives False.
+    ''' </summary>
+    Public Function _CrystalPrinter(ByVal nPrinterID As Integer, ByVal oReport As CRAXDRT.Report) As Boolean
+        Dim oData As New clsMarsData
+        Dim oRs As ADODB.Recordset
+        Dim sPaper As String
+
+        Try
+            oRs = oData._GetData("SELECT * FROM PrinterAttr WHERE PrinterID = " & nPrinterID)
+
+            If oRs.EOF = True Then
+                oRs.Close()
+                Err.Raise(-2147072600, , "Could not find the printer settings (" & nPrinterID & ")")
+            End If
+
+            oReport.DisplayProgressDialog = False
+            oReport.SelectPrinter(oRs("PrinterDriver").Value, oRs("PrinterName").Value, oRs("PrinterPort").Value)
+
+            Select Case IsNull(oRs("Orientation").Value, "")
+                Case "Potrait"
+                    oReport.PaperOrientation = CRAXDRT.CRPaperOrientation.crPortrait
+                Case "Landscape"
+                    oReport.PaperOrientation = CRAXDRT.CRPaperOrientation.crLandscape
+                Case Else
+                    oReport.PaperOrientation = CRAXDRT.CRPaperOrientation.crDefaultPaperOrientation
+            End Select
+
+            ' The stored names are the enum names without their "crPaper" prefix, e.g. "A4".
+            sPaper = IsNull(oRs("PaperSize").Value, "")
+
+            If sPaper = "" Or sPaper = "DefaultPaperSize" Then
+                oReport.PaperSize = CRAXDRT.CRPaperSize.crDefaultPaperSize
+            ElseIf [Enum].IsDefined(GetType(CRAXDRT.CRPaperSize), "crPaper" & sPaper) Then
+                oReport.PaperSize = [Enum].Parse(GetType(CRAXDRT.CRPaperSize), "crPaper" & sPaper)
+            End If
+
+            If oRs("PageFrom").Value = 0 And oRs("PageTo").Value = 0 Then
+                oReport.PrintOut(False, CInt(oRs("Copies").Value), Convert.ToBoolean(IsNull(oRs("Collate").Value, 0)))
+            Else
+                oReport.PrintOut(False, CInt(oRs("Copies").Value), Convert.ToBoolean(IsNull(oRs("Collate").Value, 0)), _
+                CInt(oRs("PageFrom").Value), CInt(oRs("PageTo").Value))
+            End If
+
+            oRs.Close()
+
+            Return True
+        Catch ex As Exception
+            gErrorDesc = ex.Message
+            gErrorNumber = Err.Number
+            gErrorSource = Reflection.MethodBase.GetCurrentMethod.Name
+            gErrorLine = _GetLineNumber(ex.StackTrace)
+
+            Return False
+        End Try
+    End Function
+
     Public Function InitPrinter(ByVal sPrinterName As String) As Boolean
         On Error GoTo err_handler
         Dim hPrinter As Long, lJobNumber As Long

@@ -335,6 +335,56 @@ Partial Public Class frmWindow
         Me.SaveColumnData()
     End Sub
 
+    ''' <summary>
+    ''' The last column layout written, so the timer writes only when the user has changed it.
+    ''' </summary>
+    Dim sColumnData As String = ""
+
+    ''' <summary>
+    ''' Keeps the list's column layout beside the window's size: each column as
+    ''' "caption|position|width", joined by ";". The captions are the UserColumns captions (plus
+    ''' Name), so a layout is restored onto whichever columns of it a view shows.
+    ''' </summary>
+    Public Sub SaveColumnData()
+        Dim sData As String = ""
+
+        Try
+            For Each oCol As ColumnHeader In lsvWindow.Columns
+                sData &= oCol.Text.Replace("> ", "").Replace("< ", "") & "|" & oCol.DisplayIndex & "|" & oCol.Width & ";"
+            Next
+
+            If sData.Length = 0 Or sData = sColumnData Then Return
+
+            oUI._SaveRegistry(Registry.LocalMachine, sKey, "frmWindowColumns", sData)
+
+            sColumnData = sData
+        Catch
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Puts back the saved position and width of each column whose caption the saved layout holds.
+    ''' </summary>
+    Public Sub RestoreColumnData()
+        Dim sData As String = oUI._ReadRegistry(Registry.LocalMachine, sKey, "frmWindowColumns", "")
+
+        For Each sEntry As String In sData.Split(";")
+            If sEntry.Split("|").Length = 3 Then
+                For Each oCol As ColumnHeader In lsvWindow.Columns
+                    If oCol.Text = sEntry.Split("|")(0) Then
+                        Try
+                            oCol.Width = sEntry.Split("|")(2)
+                            oCol.DisplayIndex = Math.Min(CInt(sEntry.Split("|")(1)), lsvWindow.Columns.Count - 1)
+                        Catch
+                        End Try
+                    End If
+                Next
+            End If
+        Next
+
+        sColumnData = sData
+    End Sub
+
 	Private Sub frmWindow_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
 		Try
 			' Resizes that happen while the form is hidden are not saved.
