@@ -217,9 +217,9 @@ Public Class clsPrinters
             End If
 
             If oRs("PageFrom").Value = 0 And oRs("PageTo").Value = 0 Then
-                oReport.PrintOut(False, CInt(oRs("Copies").Value), Convert.ToBoolean(IsNull(oRs("Collate").Value, 0)))
+                oReport.PrintOut(False, CInt(oRs("Copies").Value), CBool(IsNull(oRs("Collate").Value, 0)))
             Else
-                oReport.PrintOut(False, CInt(oRs("Copies").Value), Convert.ToBoolean(IsNull(oRs("Collate").Value, 0)), _
+                oReport.PrintOut(False, CInt(oRs("Copies").Value), CBool(IsNull(oRs("Collate").Value, 0)), _
                 CInt(oRs("PageFrom").Value), CInt(oRs("PageTo").Value))
             End If
 
