@@ -273,7 +273,7 @@ Partial Public Class frmOptions
             If UcLogin.chkLogin.Checked = True Then
                 ._SaveRegistry(oReg, sKey, "DefUse", "1")
                 ._SaveRegistry(oReg, sKey, "DefUsername", UcLogin.txtUserID.Text)
-                Dim enPass As String = oSec._Encrypt(UcLogin.txtPassword.Text)
+                Dim enPass As Byte() = oSec._Encrypt(UcLogin.txtPassword.Text)
                 ._SaveRegistry(oReg, sKey, "DefPassword", enPass)
                 ._SaveRegistry(oReg, sKey, "DefServer", UcLogin.txtServer.Text)
                 ._SaveRegistry(oReg, sKey, "DefDatabase", UcLogin.txtDatabase.Text)
