@@ -12,7 +12,7 @@ Public Class frmTaskPrint
         TaskType = "Print"
         Me.Text = "Print Document"
         _AddFiles("Documents to print", "FileList")
-        cmbPrinter = _AddCombo("Printer", "PrinterName", Nothing)
+        cmbPrinter = _AddCombo("Printer", "PrinterName", Nothing, False)
 
         For Each sPrinter As String In Drawing.Printing.PrinterSettings.InstalledPrinters
             cmbPrinter.Items.Add(sPrinter)
