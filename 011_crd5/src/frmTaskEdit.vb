@@ -29,7 +29,7 @@ Public Class frmTaskEdit
     ''' </summary>
     Dim oNeeded As New ArrayList
     ''' <summary>
-    ''' Where the next field goes; the buttons go below the last one.
+    ''' Where the next field goes.
     ''' </summary>
     Dim nTop As Integer = 56
 
@@ -262,10 +262,19 @@ Public Class frmTaskEdit
     Protected Overridable Sub _LoadTask(ByVal oRs As ADODB.Recordset)
     End Sub
 
+    ''' <summary>
+    ''' The buttons go under the lowest field, as the form has scaled them to its font.
+    ''' </summary>
     Private Sub frmTaskEdit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        cmdOK.Top = nTop + 8
-        cmdCancel.Top = nTop + 8
-        Me.ClientSize = New Size(472, nTop + 40)
+        Dim nBottom As Integer = 0
+
+        For Each oCtl As Control In Me.Controls
+            If oCtl Is cmdOK = False And oCtl Is cmdCancel = False Then nBottom = Math.Max(nBottom, oCtl.Bottom)
+        Next
+
+        cmdOK.Top = nBottom + 12
+        cmdCancel.Top = nBottom + 12
+        Me.ClientSize = New Size(Me.ClientSize.Width, cmdOK.Bottom + 8)
 
         FormatForWinXP(Me)
     End Sub

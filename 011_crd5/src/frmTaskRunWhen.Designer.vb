@@ -125,7 +125,7 @@ Partial Class frmTaskRunWhen
         '
         Me.AcceptButton = Me.cmdOK
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 14)
-        Me.ClientSize = New System.Drawing.Size(296, 144)
+        Me.ClientSize = New System.Drawing.Size(296, 168)
         Me.ControlBox = False
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.GroupBox2)
