@@ -53,8 +53,8 @@ Public Class frmFolders
             isCancel = False
             Return ret
         Else
-            ret(0) = tvFolders.SelectedNode.FullPath
-            ret(1) = GetDelimitedWord(tvFolders.SelectedNode.Tag, 2, ":")
+            ret(0) = oChosen.FullPath
+            ret(1) = GetDelimitedWord(oChosen.Tag, 2, ":")
 
             Return ret
         End If
@@ -90,8 +90,14 @@ Public Class frmFolders
         End If
     End Sub
 
-    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+    ''' <summary>
+    ''' The node chosen with OK, kept because a tree can lose its selection once the closed dialog's
+    ''' window is gone (Mono clears it).
+    ''' </summary>
+    Dim oChosen As TreeNode
 
+    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        oChosen = tvFolders.SelectedNode
         Me.Close()
     End Sub
 
