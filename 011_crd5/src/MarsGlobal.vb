@@ -294,9 +294,12 @@ Module MarsGlobal
             "Please make sure you are connected to the internet.")
             Return False
         Finally
-            oIE.Quit()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oIE)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oHead)
+            Try
+                oIE.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(oIE)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(oHead)
+            Catch
+            End Try
             oIE = Nothing
             oHead = Nothing
         End Try
@@ -788,7 +791,7 @@ Module MarsGlobal
                             Next
                             sValue = sValue.Trim
 
-                            oTools._BackupSystem(sValue.Split("/")(1), False)
+                            oTools._BackupSystem(sValue.Substring(sValue.IndexOf("/") + 1), False)
 
                         ElseIf sValue.StartsWith("-r") Then
                             Dim oSched As clsSystemTools
