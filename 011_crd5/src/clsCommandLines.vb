@@ -569,6 +569,9 @@ Public Class clsCommandLines
             ' then handles it after the report, schedule and parameter rows are already written.
             sdestination = destination.ToLower
 
+            ' The destination row's own columns lead, before those of its type.
+            SQLCols = "DestinationID,DestinationType,DestinationName,"
+
             Select Case sdestination
                 Case "email"
                     SQLCols &= "SendTo,CC,Bcc,Subject,Message,Extras,MailFormat,SMTPServer,"

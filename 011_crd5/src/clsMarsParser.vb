@@ -439,8 +439,11 @@ Public Class clsMarsParser
             Return True
         End If
 
+        ' A path written with / (as on this system) starts at the root /.
+        If sPath.StartsWith("/") Then s = "/"
+
         Try
-            For Each sSegment In sPath.Split("\")
+            For Each sSegment In sPath.Split("\"c, "/"c)
                 If sSegment.Length > 0 Then
 
                     ' Characters not allowed in folder names are stripped from each local segment.

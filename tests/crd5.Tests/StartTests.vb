@@ -1,0 +1,229 @@
+Imports System.IO
+Imports Microsoft.Win32
+
+''' <summary>
+''' The editor's starts, run as the built crd5.exe from a lower-case install folder made of this
+''' project's output (crd5.exe with crd.dat, crdupgrade.dll and link.exe beside it), on a database
+''' made from data/engine.sql: a single schedule Sales (report 1, due), a package Monthly (2) and an
+''' automation Tidy (4) that copies sales.rpt, each delivering into a folder of its own (the
+''' program makes the folders of its disk destinations).
+''' </summary>
+Public Class StartTests
+    Implements IDisposable
+    Private ReadOnly sDir As String = Path.Combine(Path.GetTempPath(), "crd5start" & Guid.NewGuid().ToString("N")) & "/"
+    Private ReadOnly sKey As String = "Software\SelreTor\CRD"
+    Private ReadOnly oSaved As New Dictionary(Of String, Object)
+
+    Public Sub New()
+        Dim sHere = AppDomain.CurrentDomain.BaseDirectory
+        Directory.CreateDirectory(sDir & "auto")
+        Directory.CreateDirectory(sDir & "Cache")
+        For Each f In Directory.GetFiles(sHere)
+            File.Copy(f, sDir & Path.GetFileName(f))
+        Next
+        File.Copy(Path.Combine(sHere, "../../data/sales.rpt"), sDir & "sales.rpt")
+        Using k = Registry.LocalMachine.CreateSubKey(sKey)
+            For Each n In {"HyperProc", "HyperCheck", "CustNo"}
+                oSaved(n) = k.GetValue(n)
+                k.DeleteValue(n, False)
+            Next
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Using k = Registry.LocalMachine.CreateSubKey(sKey)
+            For Each n In oSaved.Keys
+                If oSaved(n) Is Nothing Then k.DeleteValue(n, False) Else k.SetValue(n, oSaved(n))
+            Next
+        End Using
+        Directory.Delete(sDir, True)
+    End Sub
+
+    ''' <summary>crdlive.dat made as the editor makes it, holding the rows of data/engine.sql.</summary>
+    Private Sub MakeDatabase()
+        File.Copy(sDir & "crd.dat", sDir & "crdlive.dat")
+        Dim sSQL = File.ReadAllText(sDir & "crdupgrade.dll") & ";" & File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../data/engine.sql")).Replace("{dir}", sDir)
+        Dim oCon As New ADODB.Connection
+        oCon.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sDir & "crdlive.dat")
+        For Each s In sSQL.Split(";"c)
+            If s.Trim().Length > 0 Then oCon.Execute(s)
+        Next
+        oCon.Close()
+    End Sub
+
+    Private Function Query(ByVal sSQL As String) As Object
+        Dim oCon As New ADODB.Connection
+        oCon.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sDir & "crdlive.dat")
+        Dim oRs = oCon.Execute(sSQL)
+        Query = If(oRs.EOF, Nothing, oRs.Fields(0).Value)
+        oCon.Close()
+    End Function
+
+    Private Function Start(ByVal sExe As String, ByVal sArgs As String) As Process
+        Dim si As New ProcessStartInfo("mono", sExe & " " & sArgs) With {.WorkingDirectory = sDir, .UseShellExecute = False, .RedirectStandardError = True}
+        si.EnvironmentVariables("MONO_IOMAP") = "all"
+        Return Process.Start(si)
+    End Function
+
+    ''' <summary>Runs crd5.exe with the arguments and waits for it to end.</summary>
+    Private Sub Run(ByVal sArgs As String, Optional ByVal sExe As String = "crd5.exe")
+        Dim p = Start(sExe, sArgs)
+        p.StandardError.ReadToEnd()
+        Assert.True(p.WaitForExit(90000))
+    End Sub
+
+    ''' <summary>The ids of the X windows whose title is the given one.</summary>
+    Private Shared Function Windows(ByVal sTitle As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("xdotool", "search --name ^" & sTitle & "$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Windows = p.StandardOutput.ReadToEnd().Trim()
+        p.WaitForExit()
+    End Function
+
+    Private Shared Function WaitFor(ByVal f As Func(Of Boolean)) As Boolean
+        Dim t = Date.Now.AddSeconds(60)
+        Do Until f() OrElse Date.Now > t
+            Threading.Thread.Sleep(300)
+        Loop
+        Return f()
+    End Function
+
+    ''' <summary>
+    ''' The editor makes the live database from crd.dat, upgrades it with crdupgrade.dll, runs the
+    ''' edition tool (whose stand-in refuses) and shows its message box ("Could not validate system
+    ''' edition"); answering it ends the program.
+    ''' </summary>
+    <Fact>
+    Public Sub TheEditorEndsAtTheEditionCheck()
+        Dim sErr As New Text.StringBuilder
+        Dim p = Start("crd5.exe", "")
+        AddHandler p.ErrorDataReceived, Sub(s, e)
+                                            SyncLock sErr
+                                                sErr.AppendLine(e.Data)
+                                            End SyncLock
+                                        End Sub
+        p.BeginErrorReadLine()
+        Try
+            Assert.True(WaitFor(Function() Windows("CRD").Length > 0))
+            SyncLock sErr
+                Assert.Contains("the system edition is refused", sErr.ToString())
+            End SyncLock
+            Assert.Equal(0, CInt(Query("SELECT COUNT(*) FROM ScheduleAttr")))
+            Process.Start(New ProcessStartInfo("xdotool", "key Return") With {.UseShellExecute = False}).WaitForExit()
+            Assert.True(p.WaitForExit(20000))
+            Assert.Equal(0, p.ExitCode)
+        Finally
+            If Not p.HasExited Then p.Kill()
+        End Try
+    End Sub
+
+    ''' <summary>-hide: one pass over the due rows of ScheduleAttr (only Sales is due).</summary>
+    <Fact>
+    Public Sub HideRunsTheDueSchedulesOnce()
+        MakeDatabase()
+        Run("-hide")
+        Assert.True(File.Exists(sDir & "single/Sales.pdf"))
+        Assert.Equal(1, CInt(Query("SELECT Success FROM ScheduleHistory WHERE ReportID = 1")))
+        Assert.True(CDate(Query("SELECT NextRun FROM ScheduleAttr WHERE ScheduleID = 101")) > Date.Now)
+        Assert.False(File.Exists(sDir & "package/Packed.pdf"))
+    End Sub
+
+    ''' <summary>A refused subscription check ends the scheduler before its pass.</summary>
+    <Fact>
+    Public Sub HideEndsWhenTheSubscriptionCheckRefuses()
+        MakeDatabase()
+        Using k = Registry.LocalMachine.CreateSubKey(sKey)
+            k.SetValue("HyperProc", "1")
+            k.SetValue("HyperCheck", Date.Now.AddDays(-1).ToString("yyyy-MM-dd"))
+        End Using
+        Run("-hide")
+        Assert.False(File.Exists(sDir & "single/Sales.pdf"))
+        Assert.Equal("2020-01-01 09:00:00", CDate(Query("SELECT NextRun FROM ScheduleAttr WHERE ScheduleID = 101")).ToString("yyyy-MM-dd HH:mm:ss"))
+    End Sub
+
+    <Fact>
+    Public Sub SingleAndPackageRunByName()
+        MakeDatabase()
+        Run("-s schedulename=Sales")
+        Run("-p schedulename=Monthly")
+        Assert.True(File.Exists(sDir & "single/Sales.pdf"))
+        Assert.True(File.Exists(sDir & "package/Packed.pdf"))
+    End Sub
+
+    ''' <summary>!xs, !xp and !xa run one schedule by its report, package or automation id.</summary>
+    <Fact>
+    Public Sub ScheduleThreadsRunOneScheduleById()
+        MakeDatabase()
+        Run("!xs 1")
+        Run("!xp 2")
+        Run("!xa 4")
+        Assert.True(File.Exists(sDir & "single/Sales.pdf"))
+        Assert.True(File.Exists(sDir & "package/Packed.pdf"))
+        Assert.True(File.Exists(sDir & "auto/sales.rpt"))
+        Assert.Equal(1, CInt(Query("SELECT Success FROM ScheduleHistory WHERE PackID = 2 AND ReportID = 0")))
+        Assert.True(CDate(Query("SELECT NextRun FROM ScheduleAttr WHERE ScheduleID = 104")) < New Date(2099, 1, 1))
+    End Sub
+
+    <Fact>
+    Public Sub BackupCopiesTheDatabaseAndCacheIntoTheFolderGiven()
+        MakeDatabase()
+        File.WriteAllText(sDir & "Cache/sales.rpt", "title: Sales")
+        Run("-b/" & sDir & "backup")
+        Dim sBackup = Directory.GetDirectories(sDir & "backup").Single()
+        Assert.True(File.Exists(Path.Combine(sBackup, "crdlive.dat")))
+        Assert.True(File.Exists(Path.Combine(sBackup, "Cache", "sales.rpt")))
+    End Sub
+
+    ''' <summary>-r caches each report again and reads its selection formula.</summary>
+    <Fact>
+    Public Sub RefreshCachesTheReportsAgain()
+        MakeDatabase()
+        Run("-r")
+        Assert.Equal("{Orders.Region} = ""North""", Query("SELECT SelectionFormula FROM ReportAttr WHERE ReportID = 1"))
+        Assert.Contains("Cache", CStr(Query("SELECT CachePath FROM ReportAttr WHERE ReportID = 1")))
+        Assert.Single(Directory.GetFiles(sDir & "Cache"))
+    End Sub
+
+    <Fact>
+    Public Sub UsageIsShownAndEndsTheProgram()
+        MakeDatabase()
+        Dim p = Start("crd5.exe", "/?")
+        Try
+            Assert.True(WaitFor(Function() Windows("CRD").Length > 0))
+            Process.Start(New ProcessStartInfo("xdotool", "key Return") With {.UseShellExecute = False}).WaitForExit()
+            Assert.True(p.WaitForExit(20000))
+            Assert.Equal(0, p.ExitCode)
+        Finally
+            If Not p.HasExited Then p.Kill()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' -x is behind the edition check (clsCommandLines asks for Enterprise Pro Plus), so it is run
+    ''' by a small program that sets the globals as MarsGlobal.Main and _GetEdition leave them and
+    ''' calls _CreateSingleSchedule, which reads this program's command line.
+    ''' </summary>
+    <Fact>
+    Public Sub CreateWritesASingleScheduleFromTheCommandLine()
+        MakeDatabase()
+        Dim cp As New CodeDom.Compiler.CompilerParameters({Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "crd5.Tests.dll")}) With {.GenerateExecutable = True, .OutputAssembly = sDir & "create.exe"}
+        Dim r = New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(cp, "class P { static void Main() { crd5.Tests.StartTests.CreateSingleSchedule(); } }")
+        Assert.False(r.Errors.HasErrors)
+        Run("-x ""schedulename=Weekly;reportpath=" & sDir & "sales.rpt;frequency=Weekly;runat=07:30;startdate=2030-01-01;enddate=2031-01-01;destination=disk;destinationname=Out;outputpath=" & sDir & "single/;format=Acrobat Format (*.pdf)""", "create.exe")
+        Dim nID = CInt(Query("SELECT ReportID FROM ReportAttr WHERE ReportTitle = 'Weekly'"))
+        Assert.Equal("{Orders.Region} = ""North""", Query("SELECT SelectionFormula FROM ReportAttr WHERE ReportID = " & nID))
+        Assert.Equal("2030-01-01 07:30:00", CDate(Query("SELECT NextRun FROM ScheduleAttr WHERE ReportID = " & nID)).ToString("yyyy-MM-dd HH:mm:ss"))
+        Assert.Equal(sDir & "single/", Query("SELECT OutputPath FROM DestinationAttr WHERE ReportID = " & nID))
+    End Sub
+
+    Public Shared Sub CreateSingleSchedule()
+        Dim sHere = AppDomain.CurrentDomain.BaseDirectory
+        TestDatabase.SetGlobal("sAppPath", sHere)
+        TestDatabase.SetGlobal("sCon", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sHere & "crdlive.dat;Persist Security Info=False")
+        TestDatabase.SetGlobal("RunEditor", False)
+        TestDatabase.SetGlobal("gUser", "admin")
+        TestDatabase.SetGlobal("gnEdition", [Enum].Parse(GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsGlobal+gEdition"), "ENTERPRISEPROPLUS"))
+        TestDatabase.SetGlobal("oApp", New CRAXDRT.Application)
+        Call New crd5.clsMarsData()._OpenMainDataConnection()
+        Call New crd5.clsCommandLines()._CreateSingleSchedule()
+    End Sub
+End Class
