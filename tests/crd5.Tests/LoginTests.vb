@@ -1,0 +1,121 @@
+Imports System.IO
+Imports Microsoft.Win32
+Imports crd5
+
+''' <summary>
+''' What MarsGlobal.Main does behind the edition check, on a database made as the editor makes it:
+''' the first administrator, the login and the main window.
+''' </summary>
+Public Class LoginTests
+    Implements IDisposable
+    Private ReadOnly sKey As String = "Software\SelreTor\CRD"
+    Private ReadOnly oSaved As New Dictionary(Of String, Object)
+
+    Public Sub New()
+        Using k = Registry.LocalMachine.CreateSubKey(sKey)
+            For Each n In {"FirstRun", "WindowViewStyle", "LastUserID"}
+                oSaved(n) = k.GetValue(n)
+            Next
+            ' Not the first run: the options dialog of a first run is not wanted here.
+            k.SetValue("FirstRun", 0)
+        End Using
+        ' The edition _GetEdition leaves after a passed check.
+        Dim f = GetType(clsMarsData).Assembly.GetType("crd5.MarsGlobal").GetField("gnEdition")
+        f.SetValue(Nothing, [Enum].Parse(f.FieldType, "GOLD"))
+        TestDatabase.SetGlobal("gsEdition", "Gold")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Using k = Registry.LocalMachine.CreateSubKey(sKey)
+            For Each n In oSaved.Keys
+                If oSaved(n) Is Nothing Then k.DeleteValue(n, False) Else k.SetValue(n, oSaved(n))
+            Next
+        End Using
+    End Sub
+
+    Private Shared Sub Type(ByVal f As Form, ByVal sName As String, ByVal sText As String)
+        DesktopWindowTests.Part(Of TextBox)(f, sName).Text = sText
+    End Sub
+
+    ''' <summary>
+    ''' With no administrator, _CheckAdminExists shows frmSetupAdmin, which creates one; the login
+    ''' then refuses a wrong password and accepts the right one.
+    ''' </summary>
+    <Fact>
+    Public Sub TheFirstAdministratorIsSetUpAndLogsIn()
+        Using db As New TestDatabase, answers As New Answerer
+            File.Copy(GetType(clsMarsData).Assembly.Location, Path.Combine(db.Folder, "crd5.exe"))
+            Dim oFill As New Timer With {.Interval = 200}
+            AddHandler oFill.Tick, Sub()
+                                       Dim f = Application.OpenForms.OfType(Of frmSetupAdmin).FirstOrDefault()
+                                       If f Is Nothing OrElse Not f.Visible Then Return
+                                       oFill.Stop()
+                                       Type(f, "txtUserID", "boss")
+                                       Type(f, "txtPassword", "secret")
+                                       Type(f, "txtConfirm", "secret")
+                                       DesktopWindowTests.Part(Of Button)(f, "cmdOK").PerformClick()
+                                   End Sub
+            oFill.Start()
+            GetType(clsMarsData).Assembly.GetType("crd5.MarsGlobal").GetMethod("_CheckAdminExists").Invoke(Nothing, Nothing)
+            Assert.Equal("Administrator", db.Value("SELECT UserRole FROM CRDUsers WHERE UserID = 'boss'"))
+
+            Dim s As New frmSplash
+            s.Show()
+            Type(s, "txtUserID", "boss")
+            Type(s, "txtPassword", "wrong")
+            DesktopWindowTests.Part(Of Button)(s, "cmdOK").PerformClick()
+            Assert.False(s.IsValidated)
+            Assert.Contains("Invalid password provided", answers.Shown)
+
+            Type(s, "txtPassword", "secret")
+            DesktopWindowTests.Part(Of Button)(s, "cmdOK").PerformClick()
+            Assert.True(s.IsValidated)
+            Assert.Equal("boss", TestDatabase.GetGlobal("gUser"))
+        End Using
+    End Sub
+
+    ''' <summary>The ToolStrip item of the form that shows the bar item (its Tag).</summary>
+    Private Shared Function Host(ByVal f As Control, ByVal oItem As Object) As ToolStripItem
+        For Each c In Answerer.Children(f).OfType(Of ToolStrip)()
+            Dim pending As New Stack(Of ToolStripItem)(c.Items.Cast(Of ToolStripItem))
+            Do While pending.Count > 0
+                Dim t = pending.Pop()
+                If t.Tag Is oItem Then Return t
+                If TypeOf t Is ToolStripDropDownItem Then
+                    For Each d As ToolStripItem In CType(t, ToolStripDropDownItem).DropDownItems
+                        pending.Push(d)
+                    Next
+                End If
+            Loop
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The main window loads its menus and toolbar from frmMain.DotNetBarManager1.xml beside
+    ''' crd5.exe and opens the desktop window; View > List reaches ItemClick's "list" case, which
+    ''' sets the desktop's list view.
+    ''' </summary>
+    <Fact>
+    Public Sub TheMainWindowOpensItsMenusAndDesktop()
+        Using db As New TestDatabase, answers As New Answerer
+            Dim m As New frmMain
+            TestDatabase.SetGlobal("oMain", m)
+            m.Show()
+            Try
+                Assert.Equal("CRD - Gold Edition", m.Text)
+                Dim w = CType(TestDatabase.GetGlobal("oWindow"), frmWindow())(0)
+                Assert.Same(m, w.MdiParent)
+                Assert.Equal("Desktop", w.Text)
+
+                Dim oBar = DesktopWindowTests.Part(Of DevComponents.DotNetBar.DotNetBarManager)(m, "DotNetBarManager1")
+                Dim oList = Host(m, oBar.GetItem("item_575"))
+                Assert.Equal("List", oList.Text)
+                oList.PerformClick()
+                Assert.Equal(View.List, DesktopWindowTests.Part(Of ListView)(w, "lsvWindow").View)
+            Finally
+                m.Close()
+            End Try
+        End Using
+    End Sub
+End Class
