@@ -137,4 +137,38 @@ Public Class WatchdogTests
         Assert.Equal(2, CInt(oCon.Execute("SELECT COUNT(*) FROM ReportAttr").Fields(0).Value))
         oCon.Close()
     End Sub
+
+    ''' <summary>
+    ''' The real crd5.exe of the install folder out/: each start with -hide makes one pass over the
+    ''' due schedules of crdlive.dat and ends, and the watchdog starts it again. The pass moves the
+    ''' due schedule's NextRun on; made due again, it is run by the next start.
+    ''' </summary>
+    <Fact>
+    Public Sub StartsTheRealEditorHiddenAndAgainWhenItHasEnded()
+        For Each f In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../out"))
+            File.Copy(f, Path.Combine(sDir, Path.GetFileName(f)), True)
+        Next
+        Dim sFile = Path.Combine(sDir, "crdlive.dat")
+        File.Copy(Path.Combine(sDir, "crd.dat"), sFile, True)
+        Dim oCon As New ADODB.Connection
+        oCon.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sFile)
+        For Each sSQL In File.ReadAllText(Path.Combine(sDir, "crdupgrade.dll")).Split(";"c)
+            If sSQL.Trim().Length > 0 Then oCon.Execute(sSQL)
+        Next
+        oCon.Execute("INSERT INTO ScheduleAttr (ScheduleID,ReportID,PackID,AutoID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status,CalendarName) VALUES (104,0,0,4,'Daily','2020-01-01 00:00:00','2099-01-01 00:00:00','2020-01-01 09:00:00','09:00',0,0,'2020-01-01 23:59:00',1,'')")
+        Dim fDone = Function() CDate(oCon.Execute("SELECT NextRun FROM ScheduleAttr").Fields(0).Value) > Date.Now
+        Dim k = Registry.LocalMachine.CreateSubKey(sKey)
+        k.SetValue("AutoCompact", 0)
+        k.Flush()
+
+        StartApp()
+
+        Try
+            Assert.True(WaitFor(fDone))
+            oCon.Execute("UPDATE ScheduleAttr SET NextRun = '2020-01-01 09:00:00'")
+            Assert.True(WaitFor(fDone))
+        Finally
+            oCon.Close()
+        End Try
+    End Sub
 End Class

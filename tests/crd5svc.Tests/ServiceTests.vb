@@ -231,4 +231,31 @@ Public Class ServiceTests
             File.Delete(sFile)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The real crd5.exe of the install folder out/: each start with -hide makes one pass over the
+    ''' due schedules of crdlive.dat and ends, and the service starts it again. The pass moves the
+    ''' due schedule's NextRun on; made due again, it is run by the next start.
+    ''' </summary>
+    <Fact>
+    Public Sub StartsTheRealEditorHiddenAndAgainWhenItHasEnded()
+        For Each f In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../out"))
+            If Not f.EndsWith("crdlive.dat") Then File.Copy(f, Path.Combine(sDir, Path.GetFileName(f)), True)
+        Next
+        Dim sFile = Path.Combine(sDir, "crdlive.dat")
+        Dim oCon As New ADODB.Connection
+        oCon.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sFile)
+        oCon.Execute("INSERT INTO ScheduleAttr (ScheduleID,ReportID,PackID,AutoID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status,CalendarName) VALUES (104,0,0,4,'Daily','2020-01-01 00:00:00','2099-01-01 00:00:00','2020-01-01 09:00:00','09:00',0,0,'2020-01-01 23:59:00',1,'')")
+        Dim fDone = Function() CDate(oCon.Execute("SELECT NextRun FROM ScheduleAttr").Fields(0).Value) > Date.Now
+
+        StartService()
+
+        Try
+            Assert.True(WaitFor(fDone))
+            oCon.Execute("UPDATE ScheduleAttr SET NextRun = '2020-01-01 09:00:00'")
+            Assert.True(WaitFor(fDone))
+        Finally
+            oCon.Close()
+        End Try
+    End Sub
 End Class
