@@ -1,0 +1,104 @@
+Imports System.IO
+Imports crd5
+
+''' <summary>
+''' The jobs of the editor's own classes that carry rules: the automation wizard's schedule found
+''' due by the scheduler, _WriteData's answer and retry, and the desktop window's column layout.
+''' </summary>
+Public Class ScheduleTests
+
+    <Fact>
+    Public Sub AutomationWizardSavesASchedulethatTheSchedulerRunsWhenDue()
+        Using db As New TestDatabase
+            db.Execute("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (10, 'Sales', 0)")
+            Dim made As String = Path.Combine(db.Folder, "made")
+
+            ' The wizard's task list adds its tasks under the placeholder schedule 99999.
+            Dim create As New frmTaskFolderCreate
+            TaskTests.Fill(create, "Create", Sub() TaskTests.Field(Of TextBox)(create, "Folder").Text = made)
+            create.AddTask(99999, False)
+
+            Dim wizard As New frmAutoScheduleWizard
+            AddHandler wizard.Shown, Sub()
+                                         TaskTests.Part(Of TextBox)(wizard, "txtName").Text = "Cleanup"
+                                         TaskTests.Part(Of TextBox)(wizard, "txtFolder").Text = "Sales"
+                                         TaskTests.Part(Of TextBox)(wizard, "txtFolder").Tag = 10
+                                         TaskTests.Part(Of Button)(wizard, "cmdNext").PerformClick()
+                                         Dim schedule As ucScheduleSet = TaskTests.Part(Of ucScheduleSet)(wizard, "UcSet")
+                                         TaskTests.Part(Of DateTimePicker)(schedule, "StartDate").Value = Date.Today
+                                         TaskTests.Part(Of DateTimePicker)(schedule, "RunAt").Value = Date.Now.AddMinutes(-2)
+                                         TaskTests.Part(Of Button)(wizard, "cmdNext").PerformClick()
+                                         TaskTests.Part(Of Button)(wizard, "cmdFinish").PerformClick()
+                                     End Sub
+            wizard.ShowDialog()
+
+            Dim autoID As Object = db.Value("SELECT AutoID FROM AutomationAttr WHERE AutoName = 'Cleanup' AND Parent = 10")
+            Dim scheduleID As Object = db.Value("SELECT ScheduleID FROM ScheduleAttr WHERE AutoID = " & autoID)
+            Assert.Equal(scheduleID, db.Value("SELECT ScheduleID FROM Tasks"))
+
+            Dim scheduler As New clsMarsScheduler
+            scheduler._Schedule()
+
+            Assert.True(Directory.Exists(made))
+            Assert.Equal(Date.Today.AddDays(1), CDate(db.Value("SELECT NextRun FROM ScheduleAttr WHERE AutoID = " & autoID)).Date)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WriteDataAnswersWhetherTheStatementRanAndRetriesWhenAsked()
+        Using db As New TestDatabase
+            Dim data As New clsMarsData
+
+            Assert.True(data._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (10, 'Sales', 0)", False))
+            Assert.False(data._WriteData("INSERT INTO Later (ID) VALUES (1)", False))
+
+            ' The table appears while the retries are still going.
+            Dim maker As New Threading.Thread(Sub()
+                                                  Threading.Thread.Sleep(1500)
+                                                  db.Execute("CREATE TABLE Later (ID INTEGER)")
+                                              End Sub)
+            maker.Start()
+            Assert.True(data._WriteData("INSERT INTO Later (ID) VALUES (1)", False, True))
+            maker.Join()
+
+            Assert.Equal(1L, CLng(db.Value("SELECT COUNT(*) FROM Later")))
+            Assert.Equal("Sales", db.Value("SELECT FolderName FROM Folders WHERE FolderID = 10"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ColumnLayoutOfTheDesktopWindowComesBackInTheNextWindow()
+        Using db As New TestDatabase
+            Dim key As String = CStr(TestDatabase.GetGlobal("sKey"))
+            Dim style As Object = Nothing
+            Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(key)
+                style = k.GetValue("WindowViewStyle")
+                k.SetValue("WindowViewStyle", "Details")
+            End Using
+            Try
+                Dim first As New frmWindow
+                TestDatabase.SetGlobal("oWindow", New frmWindow() {first})
+                TestDatabase.SetGlobal("nWindowCurrent", 0)
+                first.Show()
+                Dim columns As ListView.ColumnHeaderCollection = TaskTests.Part(Of ListView)(first, "lsvWindow").Columns
+                Assert.True(columns.Count > 1)
+                columns(0).Width = 211
+                columns(1).DisplayIndex = 0
+                first.Close()
+
+                Dim second As New frmWindow
+                TestDatabase.SetGlobal("oWindow", New frmWindow() {second})
+                second.Show()
+                columns = TaskTests.Part(Of ListView)(second, "lsvWindow").Columns
+                Assert.Equal(211, columns(0).Width)
+                Assert.Equal(0, columns(1).DisplayIndex)
+                second.Close()
+            Finally
+                Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(key)
+                    k.DeleteValue("frmWindowColumns", False)
+                    If style Is Nothing Then k.DeleteValue("WindowViewStyle", False) Else k.SetValue("WindowViewStyle", style)
+                End Using
+            End Try
+        End Using
+    End Sub
+End Class
