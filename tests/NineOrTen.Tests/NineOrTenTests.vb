@@ -11,7 +11,7 @@ Public Class NineOrTenTests
     Public Sub New()
         Directory.CreateDirectory(sDir)
         For Each f In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
-            If f.EndsWith(".dll") OrElse f.EndsWith("NineOrTen.exe") Then File.Copy(f, Path.Combine(sDir, Path.GetFileName(f)))
+            If f.EndsWith(".dll") OrElse f.EndsWith(".exe") Then File.Copy(f, Path.Combine(sDir, Path.GetFileName(f)))
         Next
     End Sub
 
