@@ -1,0 +1,158 @@
+Imports System.IO
+Imports System.IO.Compression
+Imports System.Net
+Imports System.Net.Sockets
+Imports PdfSharp.Pdf.IO
+
+''' <summary>
+''' The delivery jobs of the engine: a single schedule (ReportAttr, DestinationAttr, ScheduleAttr
+''' rows on a database made as the editor makes it) run by clsMarsReport, exported through the
+''' report engine's stand-in and delivered to a folder, by SMTP and by FTP to servers on 127.0.0.1
+''' that the test starts; and the custom tasks that zip and merge files, run by clsMarsTask.
+''' </summary>
+Public Class DeliveryTests
+    Implements IDisposable
+
+    Private ReadOnly db As New TestDatabase
+    Private ReadOnly sDir As String = db.Folder & "/"
+
+    Sub New()
+        TestDatabase.SetGlobal("oApp", New CRAXDRT.Application)
+        File.WriteAllLines(sDir & "sales.rpt", {"title: Sales", "record selection: {Orders.Region} = ""North""", "row: 1 | South | 10.5"})
+        db.Execute("INSERT INTO ReportAttr (ReportID,ReportName,ReportTitle,SelectionFormula,DatabasePath,CachePath,PackID,Parent,Dynamic,Bursting,UseLogin,UseSavedData,Owner) VALUES (1,'sales.rpt','Sales','{Orders.Region} = ""South""','" & sDir & "sales.rpt','" & sDir & "sales.rpt',0,0,0,0,0,0,'admin');" &
+                   "INSERT INTO ScheduleAttr (ScheduleID,ReportID,PackID,AutoID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status,CalendarName) VALUES (101,1,0,0,'Daily','2020-01-01 00:00:00','2099-01-01 00:00:00','2099-01-01 09:00:00','09:00',0,0,'2020-01-01 23:59:00',1,'')")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        db.Dispose()
+    End Sub
+
+    ''' <summary>A destination row of report 1 with the columns given (names, then SQL values).</summary>
+    Private Sub Destination(ByVal sType As String, ByVal sFormat As String, ByVal sColumns As String, ByVal sValues As String)
+        db.Execute("INSERT INTO DestinationAttr (DestinationID,ReportID,PackID,DestinationType,DestinationName,OutputFormat,AppendDateTime,HTMLSplit,IncludeAttach,Compress,Embed," & sColumns & ") VALUES (10,1,0,'" & sType & "','Out','" & sFormat & "',0,0,1,0,0," & sValues & ")")
+    End Sub
+
+    Private Function Run() As Boolean
+        Run = New crd5.clsMarsReport()._RunSingleSchedule(1)
+        Assert.True(Run, CStr(TestDatabase.GetGlobal("gErrorDesc")))
+    End Function
+
+    <Fact>
+    Public Sub SingleScheduleExportsAPdfIntoTheFolder()
+        Destination("Disk", "Acrobat Format (*.pdf)", "OutputPath", "'" & sDir & "single/'")
+        Run()
+        Using pdf = PdfReader.Open(sDir & "single/Sales.pdf", PdfDocumentOpenMode.Import)
+            Assert.Equal("Sales", pdf.Info.Title)
+            Assert.Equal(1, pdf.PageCount)
+        End Using
+    End Sub
+    ''' <summary>
+    ''' A one-message SMTP server on 127.0.0.1:25 (the port the mail component uses): it answers
+    ''' every command with 250 and keeps the text sent after DATA.
+    ''' </summary>
+    Private Shared Function SmtpServer() As Threading.Tasks.Task(Of String)
+        Dim listener As New TcpListener(IPAddress.Loopback, 25)
+        listener.Start()
+        Return Threading.Tasks.Task.Run(Function()
+                                            Using client = listener.AcceptTcpClient(), s = client.GetStream(), r As New StreamReader(s), w As New StreamWriter(s) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                                listener.Stop()
+                                                Dim data As New Text.StringBuilder
+                                                w.WriteLine("220 localhost")
+                                                Do
+                                                    Dim line = r.ReadLine()
+                                                    If line Is Nothing OrElse line.StartsWith("QUIT") Then w.WriteLine("221 bye") : Return data.ToString()
+                                                    If line.StartsWith("DATA") Then
+                                                        w.WriteLine("354 go on")
+                                                        line = r.ReadLine()
+                                                        Do Until line = "."
+                                                            data.AppendLine(line)
+                                                            line = r.ReadLine()
+                                                        Loop
+                                                    End If
+                                                    w.WriteLine("250 ok")
+                                                Loop
+                                            End Using
+                                        End Function)
+    End Function
+
+    ''' <summary>An email destination sends the report, exported as text, through a named SMTP server.</summary>
+    <Fact>
+    Public Sub SingleScheduleEmailsTheReportBySmtp()
+        TestDatabase.SetGlobal("MailType", [Enum].Parse(GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsGlobal+gMailType"), "SMTP"))
+        db.Execute("INSERT INTO SMTPServers (SMTPID,SMTPName,SMTPServer,SMTPSenderName,SMTPSenderAddress,SMTPUser,SMTPPassword,SMTPTimeout,IsBackup) VALUES (1,'Local','127.0.0.1','CRD','crd@example.com','','',30,0)")
+        Destination("Email", "Text (*.txt)", "SendTo,Cc,Bcc,Subject,Message,MailFormat,SMTPServer", "'sales@example.com','','','Sales report','Attached.','TEXT','Local'")
+        Dim received = SmtpServer()
+        Run()
+        Assert.True(received.Wait(30000))
+        Dim mail = MimeKit.MimeMessage.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes(received.Result)))
+        Assert.Equal("Sales report", mail.Subject)
+        Assert.Equal("sales@example.com", mail.To.Mailboxes.Single.Address)
+        Assert.Equal("crd@example.com", mail.From.Mailboxes.Single.Address)
+        Dim part = mail.Attachments.OfType(Of MimeKit.MimePart).Single
+        Assert.Equal("Sales.txt", part.FileName)
+        Dim body As New MemoryStream
+        part.Content.DecodeTo(body)
+        Assert.Contains("Record selection: {Orders.Region} = ""South""", Text.Encoding.UTF8.GetString(body.ToArray))
+    End Sub
+
+    ''' <summary>An FTP destination uploads the export to the server's folder (the engine always uses port 21).</summary>
+    <Fact>
+    Public Sub SingleScheduleUploadsTheReportByFtp()
+        Directory.CreateDirectory(sDir & "ftp/reports")
+        Dim server = Process.Start(New ProcessStartInfo(If(File.Exists("/usr/bin/python3"), "/usr/bin/python3", "python3"), "-m pyftpdlib -i 127.0.0.1 -p 21 -w -u crd -P secret -d """ & sDir & "ftp""") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Try
+            For n = 1 To 50
+                Try
+                    Using New TcpClient("127.0.0.1", 21)
+                    End Using
+                    Exit For
+                Catch
+                    Threading.Thread.Sleep(200)
+                End Try
+            Next
+            Destination("FTP", "Text (*.txt)", "FTPServer,FTPUserName,FTPPassword,FTPPath", "'127.0.0.1','crd','secret','/reports'")
+            Run()
+            Assert.Contains("Record selection: {Orders.Region} = ""South""", File.ReadAllText(sDir & "ftp/reports/Sales.txt"))
+        Finally
+            server.Kill()
+        End Try
+    End Sub
+
+    ''' <summary>A schedule's zip task packs the listed files (without folders) into the zip file named.</summary>
+    <Fact>
+    Public Sub ZipTaskPacksTheListedFiles()
+        File.WriteAllText(sDir & "b.txt", "second")
+        db.Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,FileList,ReplaceFiles,OrderID) VALUES (40,101,'ZipFiles','Zip','" & sDir & "out.zip','" & sDir & "sales.rpt|" & sDir & "b.txt|',1,1)")
+        Assert.True(New crd5.clsMarsTask().ProcessTasks(101, "NONE"), CStr(TestDatabase.GetGlobal("gErrorDesc")))
+        Using zip = ZipFile.OpenRead(sDir & "out.zip")
+            Assert.Equal({"sales.rpt", "b.txt"}, zip.Entries.Select(Function(e) e.FullName).ToArray)
+            Assert.Equal("second", New StreamReader(zip.GetEntry("b.txt").Open).ReadToEnd)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A merge task joins the PDFs of a folder into one file, sets its title from the task's options
+    ''' and encrypts it with the passwords given there.
+    ''' </summary>
+    <Fact>
+    Public Sub MergeTaskJoinsAndEncryptsThePdfs()
+        Directory.CreateDirectory(sDir & "pdf")
+        Directory.CreateDirectory(sDir & "Output")
+        Dim encrypt = GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsCommon").GetMethod("_EncryptDBValue")
+        For Each name In {"a", "b"}
+            Using doc As New PdfSharp.Pdf.PdfDocument
+                doc.AddPage()
+                doc.Save(sDir & "pdf/" & name & ".pdf")
+            End Using
+        Next
+        db.Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,FileList,ReplaceFiles,OrderID) VALUES (41,101,'MergePDF','Merge','" & sDir & "merged.pdf','" & sDir & "pdf/*.pdf|',1,1)")
+        db.Execute("INSERT INTO TaskOptions (OptionID,TaskID,InfoTitle,InfoAuthor,InfoSubject,InfoKeyWords,InfoProducer,InfoCreated,PDFSecurity,PDFPassword,UserPassword,CanPrint,CanCopy,CanEdit,CanNotes,CanFill,CanAccess,CanAssemble,CanPrintFull) VALUES (1,41,'Both','CRD','Merged','','CRD','2020-01-01 00:00:00',1,'" &
+                   encrypt.Invoke(Nothing, {"owner"}) & "','" & encrypt.Invoke(Nothing, {"guest"}) & "',1,0,0,0,0,0,0,0)")
+        Assert.True(New crd5.clsMarsTask().ProcessTasks(101, "NONE"), CStr(TestDatabase.GetGlobal("gErrorDesc")))
+        Assert.ThrowsAny(Of Exception)(Sub() PdfReader.Open(sDir & "merged.pdf", PdfDocumentOpenMode.Import).Dispose())
+        Using pdf = PdfReader.Open(sDir & "merged.pdf", "guest", PdfDocumentOpenMode.Import)
+            Assert.Equal(2, pdf.PageCount)
+            Assert.Equal("Both", pdf.Info.Title)
+        End Using
+    End Sub
+End Class
