@@ -101,4 +101,42 @@ Public Class ScheduleTests
             End Try
         End Using
     End Sub
+    <Fact>
+    Public Sub SmartFolderListsTheSchedulesItsCriteriaMatch()
+        Using db As New TestDatabase
+            db.Execute(
+                "INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, Dynamic, Bursting, Owner) VALUES (20, 'Invoices', 0, 0, 0, 0, 'admin');" &
+                "INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Status, Frequency) VALUES (30, 20, 0, 0, 1, 'Daily');" &
+                "INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, Dynamic, Bursting, Owner) VALUES (21, 'Invoices by week', 0, 0, 0, 0, 'admin');" &
+                "INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Status, Frequency) VALUES (31, 21, 0, 0, 1, 'Weekly');" &
+                "INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, Dynamic, Bursting, Owner) VALUES (22, 'Sales', 0, 0, 0, 0, 'admin');" &
+                "INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Status, Frequency) VALUES (32, 22, 0, 0, 1, 'Daily');" &
+                "INSERT INTO PackageAttr (PackID, PackageName, Parent, Owner) VALUES (40, 'Invoice Pack', 0, 'admin');" &
+                "INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Status, Frequency) VALUES (33, 0, 40, 0, 1, 'Daily')")
+
+            Dim smart As New frmSmartFolders
+            AddHandler smart.Shown, Sub()
+                                        TaskTests.Part(Of TextBox)(smart, "txtName").Text = "Daily invoices"
+                                        For Each criterion As String() In {New String() {"ScheduleName", "LIKE", "%Invoice%"}, New String() {"Frequency", "=", "Daily"}}
+                                            TaskTests.Part(Of ComboBox)(smart, "cmbColumn").Text = criterion(0)
+                                            TaskTests.Part(Of ComboBox)(smart, "cmbOperator").Text = criterion(1)
+                                            TaskTests.Part(Of TextBox)(smart, "txtValue").Text = criterion(2)
+                                            TaskTests.Part(Of Button)(smart, "cmdAdd").PerformClick()
+                                        Next
+                                        TaskTests.Part(Of Button)(smart, "cmdOK").PerformClick()
+                                    End Sub
+            smart.ShowDialog()
+
+            Dim w As New frmWindow
+            TestDatabase.SetGlobal("oWindow", New frmWindow() {w})
+            TestDatabase.SetGlobal("nWindowCurrent", 0)
+            w.Show()
+            Dim list As ListView = TaskTests.Part(Of ListView)(w, "lsvWindow")
+            Dim oUI As New clsMarsUI
+            oUI._OpenSmartFolder(CInt(db.Value("SELECT SmartID FROM SmartFolders WHERE SmartName = 'Daily invoices'")), list)
+
+            Assert.Equal({"Invoice Pack", "Invoices"}, list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t).ToArray)
+            w.Close()
+        End Using
+    End Sub
 End Class
