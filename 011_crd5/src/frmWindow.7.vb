@@ -216,7 +216,7 @@ Partial Public Class frmWindow
             lsvWindow.Items.Add(oItem)
         Next
 
-        For Each oItem2 In Me.lsvWindow.Items
+        For Each oItem2 In gItemList
             If oItem2.Text.ToLower.IndexOf(Me.oTextBoxItem.ControlText.ToLower) = -1 Then
                 oItem2.Remove()
             End If

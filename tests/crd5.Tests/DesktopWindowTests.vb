@@ -69,6 +69,19 @@ Public Class DesktopWindowTests
     End Sub
 
     <Fact>
+    Public Sub SearchBoxKeepsTheItemsWhoseNameHoldsTheText()
+        Using db As New TestDatabase
+            db.Execute(Contents)
+            Dim w As frmWindow = OpenWindow("Folder:10")
+
+            Part(Of DevComponents.DotNetBar.TextBoxItem)(w, "oTextBoxItem").ControlText = "ILY"
+
+            Assert.Equal({"Package:40"}, Listed(w))
+            w.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RenameSavesTheNameTypedOverTheItem()
         Using db As New TestDatabase
             db.Execute(Contents)
