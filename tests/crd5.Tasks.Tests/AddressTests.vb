@@ -1,0 +1,57 @@
+Imports crd5
+
+''' <summary>
+''' The address book picker's markers as the mail code resolves them, and a custom calendar made
+''' with its form as the scheduler reads it.
+''' </summary>
+Public Class AddressTests
+
+    <Fact>
+    Public Sub PickedContactsResolveToTheirAddresses()
+        Using db As New TestDatabase
+            db.Execute(
+                "INSERT INTO ContactAttr (ContactID, ContactName, ContactType) VALUES (1, 'Ann', 'contact');" &
+                "INSERT INTO ContactDetail (DetailID, ContactID, EmailAddress) VALUES (11, 1, 'ann@example.com');" &
+                "INSERT INTO ContactAttr (ContactID, ContactName, ContactType) VALUES (2, 'Sales', 'group');" &
+                "INSERT INTO ContactDetail (DetailID, ContactID, EmailAddress) VALUES (12, 2, 'Ann');" &
+                "INSERT INTO ContactDetail (DetailID, ContactID, EmailAddress) VALUES (13, 2, 'bob@example.com')")
+
+            Dim picker As New frmPickContact
+            AddHandler picker.Shown, Sub()
+                                         Dim list As ListView = TaskTests.Part(Of ListView)(picker, "lsvContacts")
+                                         For Each pick As String() In {New String() {"Sales", "cmdTo"}, New String() {"Ann", "cmdCc"}}
+                                             list.SelectedItems.Clear()
+                                             list.Items.Cast(Of ListViewItem).First(Function(i) i.Text = pick(0)).Selected = True
+                                             TaskTests.Part(Of Button)(picker, pick(1)).PerformClick()
+                                         Next
+                                         TaskTests.Part(Of Button)(picker, "cmdOK").PerformClick()
+                                     End Sub
+            Dim picked As String() = picker.PickContact("to")
+
+            Assert.Equal({"<[a]Sales>", "<[a]Ann>", ""}, picked)
+            Dim mail As New clsMarsMessaging
+            Assert.Equal("ann@example.com;bob@example.com;", mail.ResolveEmailAddress(picked(0)))
+            Assert.Equal("ann@example.com;", mail.ResolveEmailAddress(picked(1)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CalendarDatesGiveTheCustomScheduleItsNextRun()
+        Using db As New TestDatabase
+            Dim calendar As New frmAddCalendar
+            AddHandler calendar.Shown, Sub()
+                                           TaskTests.Part(Of ComboBox)(calendar, "cmbName").Text = "Month ends"
+                                           For Each day As Date In {Date.Today.AddDays(-3), Date.Today.AddDays(9), Date.Today.AddDays(2)}
+                                               TaskTests.Part(Of MonthCalendar)(calendar, "MonthCalendar1").SetDate(day)
+                                               TaskTests.Part(Of Button)(calendar, "cmdAdd").PerformClick()
+                                           Next
+                                           TaskTests.Part(Of Button)(calendar, "cmdOK").PerformClick()
+                                       End Sub
+            calendar.ShowDialog()
+
+            Dim scheduler As New clsMarsScheduler
+            Assert.Equal(Date.Today.AddDays(2), CDate(scheduler._GetCustomNextRunDate("Month ends")))
+            Assert.Equal(Date.Today.AddDays(10), CDate(scheduler._GetCustomEndDate("Month ends")))
+        End Using
+    End Sub
+End Class
