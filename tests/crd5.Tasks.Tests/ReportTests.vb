@@ -1,0 +1,45 @@
+Imports System.IO
+Imports crd5
+
+''' <summary>
+''' clsMarsReport._ProcessReport: the export of an open report to a destination's format, skipped
+''' for a blank report the blank-report alert holds back, and "{error}" when the export fails.
+''' </summary>
+Public Class ReportTests
+
+    Shared Function Open(ByVal db As TestDatabase, ByVal name As String, ByVal lines As String) As CRAXDRT.Report
+        Dim file As String = Path.Combine(db.Folder, name & ".rpt")
+        IO.File.WriteAllText(file, lines)
+        Return New CRAXDRT.Application().OpenReport(file)
+    End Function
+
+    <Fact>
+    Public Sub ABlankReportIsSkippedUnlessItsAlertSendsTheReportToo()
+        Using db As New TestDatabase
+            db.Execute("INSERT INTO BlankReportAlert (BlankID, ReportID, PackID, Type, [To], Subject, Msg) VALUES (1, 20, 0, 'Ignore', '', '', '')")
+            Dim report As New clsMarsReport
+            Dim target As String = Path.Combine(db.Folder, "Sales")
+
+            Assert.Equal("{skip}", report._ProcessReport("Acrobat Format (*.pdf)", Open(db, "empty", "title: Sales"), "_1", 20, target, nDestinationID:=5))
+
+            Dim made As String = report._ProcessReport("Acrobat Format (*.pdf)", Open(db, "full", "title: Sales" & vbLf & "row: 1 | North | 10.5"), "_2", 20, target, nDestinationID:=5)
+            Assert.Equal(target & "_2.pdf", made)
+            Assert.True(File.Exists(made))
+
+            db.Execute("UPDATE BlankReportAlert SET Type = 'AlertandReport'")
+            Assert.Equal(target & "_3.csv", report._ProcessReport("CSV (*.csv)", Open(db, "empty", "title: Sales"), "_3", 20, target, nDestinationID:=5))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFailedExportGivesErrorWithTheReason()
+        Using db As New TestDatabase
+            Dim report As New clsMarsReport
+
+            Dim made As String = report._ProcessReport("Acrobat Format (*.pdf)", Open(db, "full", "title: Sales" & vbLf & "row: 1 | North | 10.5"), "", 20, Path.Combine(db.Folder, "missing", "Sales"), sPackageName:="Daily")
+
+            Assert.Equal("{error}", made)
+            Assert.StartsWith("Daily: ", CStr(TestDatabase.GetGlobal("gErrorDesc")))
+        End Using
+    End Sub
+End Class
