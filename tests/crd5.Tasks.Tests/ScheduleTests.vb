@@ -139,4 +139,27 @@ Public Class ScheduleTests
             w.Close()
         End Using
     End Sub
+    <Fact>
+    Public Sub ClusterMasterQueuesDueSchedulesForItsLiveSlavesInTurn()
+        Using db As New TestDatabase
+            Dim due As String = Date.Now.AddMinutes(-5).ToString("yyyy-MM-dd HH:mm:ss"), ends As String = Date.Now.AddYears(1).ToString("yyyy-MM-dd HH:mm:ss")
+            For Each id As Integer In {20, 21, 22, 23}
+                db.Execute("INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, Dynamic, Bursting) VALUES (" & id & ", 'R" & id & "', 0, 0, 0, 0);" &
+                    "INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Status, Frequency, NextRun, EndDate) VALUES (" & id + 10 & ", " & id & ", 0, 0, 1, 'Daily', '" & due & "', '" & ends & "')")
+            Next
+            db.Execute("INSERT INTO TaskManager (MonitorID, ReportID, PackID, EntryDate, PCName, Status) VALUES (1, 23, 0, '" & Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & "', 'OLD', 'Locked')")
+            For Each slave As String In {"alpha", "beta"}
+                Dim folder As String = Path.Combine(db.Folder, slave)
+                Directory.CreateDirectory(folder)
+                File.Copy(db.DbPath, Path.Combine(folder, "crdlive.dat"))
+                db.Execute("INSERT INTO Slaves (SlaveID, SlaveName, SlavePath) VALUES (" & slave.Length & ", '" & slave & "', '" & folder & "')")
+            Next
+            db.Execute("INSERT INTO Slaves (SlaveID, SlaveName, SlavePath) VALUES (9, 'gone', '" & Path.Combine(db.Folder, "gone") & "')")
+
+            Dim cluster As New clsClustering
+            cluster._RunCluster()
+
+            Assert.Equal({"20 alpha", "21 beta", "22 alpha", "23 OLD"}, db.Values("SELECT ReportID || ' ' || PCName FROM TaskManager ORDER BY ReportID").Select(Function(v) CStr(v)).ToArray)
+        End Using
+    End Sub
 End Class
