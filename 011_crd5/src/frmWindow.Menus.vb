@@ -28,7 +28,7 @@ Partial Public Class frmWindow
         oUI._AddSmartFolders(tvSmartFolders, True)
         oUI._AddSystemFolders(tvSystemFolders)
 
-        tvFolders.SelectedNode = tvFolders.Nodes(0)
+        oUI._FindNode("Desktop:0", tvFolders)
     End Sub
 
     Private Sub frmWindow_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
