@@ -162,4 +162,22 @@ Public Class ScheduleTests
             Assert.Equal({"20 alpha", "21 beta", "22 alpha", "23 OLD"}, db.Values("SELECT ReportID || ' ' || PCName FROM TaskManager ORDER BY ReportID").Select(Function(v) CStr(v)).ToArray)
         End Using
     End Sub
+    <Fact>
+    Public Sub ChoosingAnotherFrequencyWorksTheNextRunOutAgain()
+        Using db As New TestDatabase
+            db.Execute("INSERT INTO ScheduleOptions (OptionID, ScheduleID, ScheduleType, nCount) VALUES (1, 30, 'Daily', 3)")
+            Dim host As New Form
+            Dim schedule As New ucScheduleUpdate With {.ScheduleID = 30}
+            host.Controls.Add(schedule)
+            host.Show()
+            TaskTests.Part(Of DateTimePicker)(schedule, "StartDate").Value = Date.Today.AddDays(-16)
+
+            TaskTests.Part(Of RadioButton)(schedule, "optDaily").PerformClick()
+            Assert.Equal(Date.Today.AddDays(3), TaskTests.Part(Of DateTimePicker)(schedule, "NextRun").Value.Date)
+
+            TaskTests.Part(Of RadioButton)(schedule, "optWeekly").PerformClick()
+            Assert.Equal(Date.Today.AddDays(5), TaskTests.Part(Of DateTimePicker)(schedule, "NextRun").Value.Date)
+            host.Close()
+        End Using
+    End Sub
 End Class
