@@ -155,4 +155,37 @@ Public Class DeliveryTests
             Assert.Equal("Both", pdf.Info.Title)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A fax destination sends the export through the fax device named (class 1 on port 3); with no
+    ''' modem here the fax component writes the call to a .fax file in the output folder.
+    ''' </summary>
+    <Fact>
+    Public Sub SingleScheduleFaxesTheReport()
+        Destination("Fax", "Text (*.txt)", "SendTo,Subject,Cc,Bcc,Message", "'555 0101','Class1 COM:3','Sales office','CRD','Monthly figures'")
+        Run()
+        Dim fax = File.ReadAllText(Directory.GetFiles(sDir & "Output", "*.fax").Single)
+        Assert.StartsWith("To: Sales office <5550101>" & vbCrLf & "From: CRD" & vbCrLf & "Comments: Monthly figures" & vbCrLf & "Port: 3, Class: CD_1", fax)
+        Assert.Contains("Record selection: {Orders.Region} = ""South""", fax)
+    End Sub
+
+    ''' <summary>
+    ''' An SMS destination sends the message with the start of the text export through the provider
+    ''' (the SMS settings hold the provider's password as the options dialog saves it); the SMS
+    ''' device logs it to sms.log.
+    ''' </summary>
+    <Fact>
+    Public Sub SingleScheduleTextsTheReport()
+        Destination("SMS", "Text (*.txt)", "SendTo,Message", "'07700900123','Sales:'")
+        Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(CStr(TestDatabase.GetGlobal("sKey")))
+            Dim saved = k.GetValue("SMSCPassword")
+            k.SetValue("SMSCPassword", New crd5.clsMarsSecurity()._Encrypt(""))
+            Try
+                Run()
+            Finally
+                If saved Is Nothing Then k.DeleteValue("SMSCPassword") Else k.SetValue("SMSCPassword", saved)
+            End Try
+        End Using
+        Assert.Contains(" to 07700900123: Sales: Sales" & vbLf & "Record selection:", File.ReadAllText(sDir & "sms.log").Replace(vbCr, ""))
+    End Sub
 End Class
