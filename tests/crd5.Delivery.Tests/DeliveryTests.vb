@@ -177,15 +177,16 @@ Public Class DeliveryTests
     <Fact>
     Public Sub SingleScheduleTextsTheReport()
         Destination("SMS", "Text (*.txt)", "SendTo,Message", "'07700900123','Sales:'")
-        Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(CStr(TestDatabase.GetGlobal("sKey")))
-            Dim saved = k.GetValue("SMSCPassword")
-            k.SetValue("SMSCPassword", New crd5.clsMarsSecurity()._Encrypt(""))
-            Try
-                Run()
-            Finally
-                If saved Is Nothing Then k.DeleteValue("SMSCPassword") Else k.SetValue("SMSCPassword", saved)
-            End Try
-        End Using
+        Dim sKey = CStr(TestDatabase.GetGlobal("sKey"))
+        Dim saved = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).GetValue("SMSCPassword")
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).SetValue("SMSCPassword", New crd5.clsMarsSecurity()._Encrypt(""))
+        Try
+            Run()
+        Finally
+            Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey)
+                If saved Is Nothing Then k.DeleteValue("SMSCPassword", False) Else k.SetValue("SMSCPassword", saved)
+            End Using
+        End Try
         Assert.Contains(" to 07700900123: Sales: Sales" & vbLf & "Record selection:", File.ReadAllText(sDir & "sms.log").Replace(vbCr, ""))
     End Sub
 End Class
