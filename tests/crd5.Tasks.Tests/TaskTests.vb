@@ -225,4 +225,55 @@ Public Class TaskTests
             Assert.Equal(1, db.Values("SELECT TaskID FROM Tasks").Count)
         End Using
     End Sub
+    <Fact>
+    Public Sub FtpTasksUploadMakeAFolderAndDownload()
+        Using db As New TestDatabase
+            Dim root As String = Folder(db, "ftp"), local As String = Folder(db, "in"), fetched As String = Folder(db, "fetched")
+            Directory.CreateDirectory(Path.Combine(root, "reports"))
+            File.WriteAllText(Path.Combine(local, "r.txt"), "report")
+            Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            listener.Start()
+            Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+            listener.Stop()
+            Dim server As Process = Process.Start(New ProcessStartInfo(If(File.Exists("/usr/bin/python3"), "/usr/bin/python3", "python3"), "-m pyftpdlib -i 127.0.0.1 -p " & port & " -w -u crd -P secret -d """ & root & """") With {.UseShellExecute = False, .RedirectStandardError = True})
+            Try
+                For n As Integer = 1 To 50
+                    Try
+                        Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                        End Using
+                        Exit For
+                    Catch
+                        Threading.Thread.Sleep(200)
+                    End Try
+                Next
+
+                Dim editors As frmTaskFTP() = {New frmTaskFTPUpload, New frmTaskFTPCreateDirectory, New frmTaskFTPDownload}
+                For Each editor As frmTaskFTP In editors
+                    Dim task As frmTaskFTP = editor
+                    Fill(task, task.Text, Sub()
+                                              Field(Of TextBox)(task, "FTP server").Text = "127.0.0.1"
+                                              Field(Of NumericUpDown)(task, "Port").Value = port
+                                              Field(Of TextBox)(task, "User name").Text = "crd"
+                                              Field(Of TextBox)(task, "Password").Text = "secret"
+                                              Field(Of TextBox)(task, "Folder on the server").Text = "/reports"
+                                              If TypeOf task Is frmTaskFTPUpload Then Field(Of ListView)(task, "Files to upload").Items.Add(Path.Combine(local, "r.txt"))
+                                              If TypeOf task Is frmTaskFTPCreateDirectory Then Field(Of TextBox)(task, "New directory").Text = "archive"
+                                              If TypeOf task Is frmTaskFTPDownload Then
+                                                  Field(Of TextBox)(task, "File to download").Text = "r.txt"
+                                                  Field(Of TextBox)(task, "Save into folder").Text = fetched
+                                              End If
+                                          End Sub)
+                    task.AddTask(Schedule, False)
+                Next
+
+                Assert.True(New clsMarsTask().ProcessTasks(Schedule))
+
+                Assert.Equal("report", File.ReadAllText(Path.Combine(root, "reports", "r.txt")))
+                Assert.True(Directory.Exists(Path.Combine(root, "reports", "archive")))
+                Assert.Equal("report", File.ReadAllText(Path.Combine(fetched, "r.txt")))
+            Finally
+                server.Kill()
+            End Try
+        End Using
+    End Sub
 End Class
