@@ -276,4 +276,29 @@ Public Class TaskTests
             End Try
         End Using
     End Sub
+    <Fact>
+    Public Sub RunScheduleTaskRunsTheAutomationScheduleItNames()
+        Using db As New TestDatabase
+            Dim made As String = Path.Combine(db.Folder, "made")
+            db.Execute("INSERT INTO AutomationAttr (AutoID, AutoName, Parent, Owner) VALUES (50, 'Cleanup', 0, 'admin');" &
+                "INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Status, Frequency) VALUES (32, 0, 0, 50, 1, 'Daily')")
+            Dim create As New frmTaskFolderCreate
+            Fill(create, "Create", Sub() Field(Of TextBox)(create, "Folder").Text = made)
+            create.AddTask(32, False)
+
+            Dim run As New frmTaskRunSchedule
+            Fill(run, "Run cleanup", Sub()
+                                         Field(Of ComboBox)(run, "Schedule type").Text = "Automation"
+                                         Dim schedules As ComboBox = Field(Of ComboBox)(run, "Schedule")
+                                         schedules.SelectedIndex = schedules.Items.IndexOf("Cleanup")
+                                     End Sub)
+            run.AddTask(Schedule, False)
+
+            Assert.Equal(50, CInt(db.Value("SELECT PauseInt FROM Tasks WHERE ScheduleID = 30")))
+            Assert.True(New clsMarsTask().ProcessTasks(Schedule))
+
+            Assert.True(Directory.Exists(made))
+            Assert.Equal(1, CInt(db.Value("SELECT Success FROM ScheduleHistory WHERE AutoID = 50")))
+        End Using
+    End Sub
 End Class
