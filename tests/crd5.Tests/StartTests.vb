@@ -27,6 +27,7 @@ Public Class StartTests
                 oSaved(n) = k.GetValue(n)
                 k.DeleteValue(n, False)
             Next
+            k.Flush()
         End Using
     End Sub
 
@@ -35,6 +36,8 @@ Public Class StartTests
             For Each n In oSaved.Keys
                 If oSaved(n) Is Nothing Then k.DeleteValue(n, False) Else k.SetValue(n, oSaved(n))
             Next
+            ' Written out now, for the crd5.exe the next test starts.
+            k.Flush()
         End Using
         Directory.Delete(sDir, True)
     End Sub
@@ -134,6 +137,7 @@ Public Class StartTests
         Using k = Registry.LocalMachine.CreateSubKey(sKey)
             k.SetValue("HyperProc", "1")
             k.SetValue("HyperCheck", Date.Now.AddDays(-1).ToString("yyyy-MM-dd"))
+            k.Flush()
         End Using
         Run("-hide")
         Assert.False(File.Exists(sDir & "single/Sales.pdf"))
