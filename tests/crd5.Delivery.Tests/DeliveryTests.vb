@@ -189,4 +189,50 @@ Public Class DeliveryTests
         End Try
         Assert.Contains(" to 07700900123: Sales: Sales" & vbLf & "Record selection:", File.ReadAllText(sDir & "sms.log").Replace(vbCr, ""))
     End Sub
+
+    ''' <summary>
+    ''' A POP3 server on 127.0.0.1:110 (the port the mail component uses) holding one message: it
+    ''' takes any login (USER/PASS) and gives back the commands it was sent.
+    ''' </summary>
+    Private Shared Function Pop3Server(ByVal message As String) As Threading.Tasks.Task(Of List(Of String))
+        Dim listener As New TcpListener(IPAddress.Loopback, 110)
+        listener.Start()
+        Return Threading.Tasks.Task.Run(Function()
+                                            Dim commands As New List(Of String)
+                                            Using client = listener.AcceptTcpClient(), s = client.GetStream(), r As New StreamReader(s), w As New StreamWriter(s) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                                listener.Stop()
+                                                w.WriteLine("+OK ready")
+                                                Do
+                                                    Dim line = r.ReadLine()
+                                                    If line Is Nothing Then Return commands
+                                                    commands.Add(line)
+                                                    Select Case line.Split(" "c)(0).ToUpper
+                                                        Case "USER", "PASS", "DELE", "NOOP" : w.WriteLine("+OK")
+                                                        Case "STAT" : w.WriteLine("+OK 1 " & message.Length)
+                                                        Case "RETR" : w.WriteLine("+OK") : w.WriteLine(message) : w.WriteLine(".")
+                                                        Case "QUIT" : w.WriteLine("+OK bye") : Return commands
+                                                        Case Else : w.WriteLine("-ERR")
+                                                    End Select
+                                                Loop
+                                            End Using
+                                        End Function)
+    End Function
+
+    ''' <summary>
+    ''' An "unread email is present" event finds a message whose subject holds its text, runs its
+    ''' linked single schedule and, as it is set to, removes the message from the mailbox.
+    ''' </summary>
+    <Fact>
+    Public Sub UnreadEmailEventRunsItsScheduleAndRemovesTheMail()
+        Destination("Disk", "Acrobat Format (*.pdf)", "OutputPath", "'" & sDir & "single/'")
+        db.Execute("INSERT INTO EventAttr (EventID,EventName,EventType,FireWhen,PopServer,PopUserID,PopPassword,PopRemove,Search1,Search2,Status,Owner,Parent) VALUES (5,'Mail','Unread email is present',1,'127.0.0.1','crd','secret',1,'monthly figures','',1,'admin',0);" &
+                   "INSERT INTO EventSchedule (ID,EventID,ScheduleID,ScheduleType) VALUES (1,5,1,'Report')")
+        Dim commands = Pop3Server("From: boss@example.com" & vbCrLf & "Subject: Monthly figures please" & vbCrLf & vbCrLf & "Thanks")
+        Call New crd5.clsMarsEvent().RunEvents(5)
+        Assert.True(commands.Wait(30000))
+        Assert.Contains("PASS secret", commands.Result)
+        Assert.Contains("DELE 1", commands.Result)
+        Assert.True(File.Exists(sDir & "single/Sales.pdf"))
+        Assert.Equal(1, CInt(db.Value("SELECT Status FROM EventHistory WHERE EventID = 5")))
+    End Sub
 End Class
