@@ -54,4 +54,28 @@ Public Class AddressTests
             Assert.Equal(Date.Today.AddDays(10), CDate(scheduler._GetCustomEndDate("Month ends")))
         End Using
     End Sub
+    <Fact>
+    Public Sub DataItemMarkerResolvesToTheValuesItsQueryGives()
+        Using db As New TestDatabase
+            Dim staff As String = IO.Path.Combine(db.Folder, "staff.dat")
+            IO.File.WriteAllText(IO.Path.Combine(db.Folder, "odbc.ini"), "[Staff]" & vbLf & "Database=" & staff & vbLf)
+            IO.File.WriteAllBytes(staff, New Byte() {})
+            Dim con As New ADODB.Connection
+            con.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & staff)
+            con.Execute("CREATE TABLE People (Email VARCHAR(50), Role VARCHAR(20))")
+            con.Execute("INSERT INTO People VALUES ('ann@example.com', 'manager')")
+            con.Execute("INSERT INTO People VALUES ('bob@example.com', 'clerk')")
+            con.Execute("INSERT INTO People VALUES ('cy@example.com', 'manager')")
+            con.Close()
+            con.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db.DbPath)
+            con.Execute("INSERT INTO DataItems (ItemID, ItemName, ConString, SQLQuery, AllowMultiple, MultipleSep) VALUES (1, 'Managers', 'Staff||', 'SELECT Email FROM People WHERE Role = ''manager'' ORDER BY Email', 1, ';')")
+            con.Close()
+            Environment.SetEnvironmentVariable("ODBCINI", IO.Path.Combine(db.Folder, "odbc.ini"))
+            Try
+                Assert.Equal("ann@example.com;cy@example.com;", New clsMarsMessaging().ResolveEmailAddress("<[d]Managers>"))
+            Finally
+                Environment.SetEnvironmentVariable("ODBCINI", Nothing)
+            End Try
+        End Using
+    End Sub
 End Class
