@@ -180,4 +180,30 @@ Public Class ScheduleTests
             host.Close()
         End Using
     End Sub
+    <Fact>
+    Public Sub AutomationPropertiesShowTheScheduleAndKeepWhatIsNotChanged()
+        Using db As New TestDatabase
+            Dim nextRun As String = Date.Today.AddDays(1).ToString("yyyy-MM-dd") & " 09:30:00"
+            db.Execute("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (10, 'Sales', 0);" &
+                "INSERT INTO AutomationAttr (AutoID, AutoName, Parent, Owner) VALUES (50, 'Cleanup', 10, 'admin');" &
+                "INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Status, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Description, KeyWord, CalendarName) " &
+                "VALUES (32, 0, 0, 50, 1, 'Weekly', '2026-12-01 00:00:00', '2030-12-01 00:00:00', '" & nextRun & "', '09:30:00', 0, 0, '17:00:00', 'nightly', 'files', '')")
+
+            Dim prop As New frmAutoProp
+            Dim seen As String = ""
+            AddHandler prop.Shown, Sub()
+                                       Dim schedule As ucScheduleUpdate = TaskTests.Part(Of ucScheduleUpdate)(prop, "ucUpdate")
+                                       seen = TaskTests.Part(Of TextBox)(prop, "txtName").Text & "|" & TaskTests.Part(Of TextBox)(prop, "txtFolder").Text & "|" &
+                                           TaskTests.Part(Of RadioButton)(schedule, "optWeekly").Checked & "|" & TaskTests.Part(Of TextBox)(prop, "txtDesc").Text
+                                       TaskTests.Part(Of TextBox)(prop, "txtName").Text = "Cleanup 2"
+                                       TaskTests.Part(Of Button)(prop, "cmdOK").PerformClick()
+                                   End Sub
+            prop.EditSchedule(50)
+
+            Assert.Equal("Cleanup|Sales|True|nightly", seen)
+            Assert.Equal("Cleanup 2", db.Value("SELECT AutoName FROM AutomationAttr WHERE AutoID = 50"))
+            Assert.Equal("Weekly|" & nextRun & "|09:30:00|2026-12-01|2030-12-01|nightly|files|1",
+                db.Value("SELECT Frequency || '|' || NextRun || '|' || StartTime || '|' || substr(StartDate, 1, 10) || '|' || substr(EndDate, 1, 10) || '|' || Description || '|' || KeyWord || '|' || Status FROM ScheduleAttr WHERE ScheduleID = 32"))
+        End Using
+    End Sub
 End Class
