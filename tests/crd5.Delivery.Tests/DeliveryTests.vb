@@ -46,6 +46,19 @@ Public Class DeliveryTests
             Assert.Equal(1, pdf.PageCount)
         End Using
     End Sub
+    ''' <summary>A compressed destination delivers the export zipped, under the export's name.</summary>
+    <Fact>
+    Public Sub SingleScheduleZipsTheExportWhenCompressed()
+        Destination("Disk", "Acrobat Format (*.pdf)", "OutputPath", "'" & sDir & "single/'")
+        db.Execute("UPDATE DestinationAttr SET Compress = 1")
+        Run()
+        Dim data As New MemoryStream
+        Using zip = ZipFile.OpenRead(sDir & "single/Sales.zip")
+            zip.GetEntry("Sales.pdf").Open.CopyTo(data)
+        End Using
+        Assert.Equal("Sales", PdfReader.Open(data, PdfDocumentOpenMode.Import).Info.Title)
+    End Sub
+
     ''' <summary>
     ''' A one-message SMTP server on 127.0.0.1:25 (the port the mail component uses): it answers
     ''' every command with 250 and keeps the text sent after DATA.
