@@ -42,4 +42,23 @@ Public Class ReportTests
             Assert.StartsWith("Daily: ", CStr(TestDatabase.GetGlobal("gErrorDesc")))
         End Using
     End Sub
+    <Fact>
+    Public Sub KeyParameterOffersTheReportsDefaultValues()
+        Using db As New TestDatabase
+            Dim rpt As CRAXDRT.Report = Open(db, "sales", "title: Sales" & vbLf & "parameter: Region | string | discrete | single | North; South" & vbLf & "parameter: Year | number | discrete | single | 2025")
+            Dim offered As String() = Nothing
+            Dim ask As New frmKeyParameter
+            AddHandler ask.Shown, Sub()
+                                      Dim values As ComboBox = TaskTests.Part(Of ComboBox)(ask, "cmbValue")
+                                      offered = values.Items.Cast(Of Object).Select(Function(v) CStr(v)).ToArray
+                                      values.Text = ""
+                                      TaskTests.Part(Of Button)(ask, "cmdOK").PerformClick()
+                                      values.SelectedIndex = 1
+                                      TaskTests.Part(Of Button)(ask, "cmdOK").PerformClick()
+                                  End Sub
+
+            Assert.Equal("South", ask._GetParameterValue(rpt, "Region", "North"))
+            Assert.Equal({"North", "South"}, offered)
+        End Using
+    End Sub
 End Class
