@@ -2,6 +2,9 @@ Imports System.IO
 Imports System.IO.Compression
 Imports System.Net
 Imports System.Net.Sockets
+Imports Org.BouncyCastle.Bcpg
+Imports Org.BouncyCastle.Bcpg.OpenPgp
+Imports Org.BouncyCastle.Security
 Imports PdfSharp.Pdf.IO
 
 ''' <summary>
@@ -57,6 +60,32 @@ Public Class DeliveryTests
             zip.GetEntry("Sales.pdf").Open.CopyTo(data)
         End Using
         Assert.Equal("Sales", PdfReader.Open(data, PdfDocumentOpenMode.Import).Info.Title)
+    End Sub
+
+    ''' <summary>
+    ''' A destination with PGP settings delivers the export encrypted for the key of the user named,
+    ''' found in the key folder's pubring.pkr; the key's owner decrypts it.
+    ''' </summary>
+    <Fact>
+    Public Sub SingleScheduleEncryptsTheExportWithPgp()
+        Dim rsa As New Org.BouncyCastle.Crypto.Generators.RsaKeyPairGenerator
+        rsa.Init(New Org.BouncyCastle.Crypto.Parameters.RsaKeyGenerationParameters(Org.BouncyCastle.Math.BigInteger.ValueOf(65537), New SecureRandom, 2048, 12))
+        Dim pair As New PgpKeyPair(PublicKeyAlgorithmTag.RsaGeneral, rsa.GenerateKeyPair, Date.UtcNow)
+        Dim rings As New PgpKeyRingGenerator(PgpSignature.PositiveCertification, pair, "Sales <sales@example.com>", SymmetricKeyAlgorithmTag.Aes256, "pass".ToCharArray, True, Nothing, Nothing, New SecureRandom)
+        Directory.CreateDirectory(sDir & "keys")
+        File.WriteAllBytes(sDir & "keys/pubring.pkr", rings.GeneratePublicKeyRing.GetEncoded)
+        Destination("Disk", "Text (*.txt)", "OutputPath", "'" & sDir & "single/'")
+        db.Execute("INSERT INTO PGPAttr (DestinationID,PGPID,KeyLocation) VALUES (10,'sales@example.com','" & sDir & "keys')")
+        Run()
+        Using input = PgpUtilities.GetDecoderStream(File.OpenRead(sDir & "single/Sales.txt"))
+            Dim factory As New PgpObjectFactory(input)
+            Dim found = factory.NextPgpObject
+            If TypeOf found Is PgpMarker Then found = factory.NextPgpObject
+            Dim clear = CType(CType(found, PgpEncryptedDataList)(0), PgpPublicKeyEncryptedData).GetDataStream(pair.PrivateKey)
+            Dim compressed = CType(New PgpObjectFactory(clear).NextPgpObject, PgpCompressedData)
+            Dim literal = CType(New PgpObjectFactory(compressed.GetDataStream).NextPgpObject, PgpLiteralData)
+            Assert.Contains("Record selection: {Orders.Region} = ""South""", New StreamReader(literal.GetInputStream).ReadToEnd)
+        End Using
     End Sub
 
     ''' <summary>
