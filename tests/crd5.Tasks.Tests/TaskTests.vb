@@ -301,4 +301,26 @@ Public Class TaskTests
             Assert.Equal(1, CInt(db.Value("SELECT Success FROM ScheduleHistory WHERE AutoID = 50")))
         End Using
     End Sub
+    <Fact>
+    Public Sub ProgramTaskStartsTheProgramWithItsParameters()
+        Using db As New TestDatabase
+            Dim said As String = Path.Combine(db.Folder, "said.txt")
+            Dim program As New frmTaskProgram
+            Fill(program, "Say", Sub()
+                                     Field(Of TextBox)(program, "Program or document").Text = "/bin/sh"
+                                     Field(Of TextBox)(program, "Parameters").Text = "-c ""echo started > '" & said & "'"""
+                                     Field(Of ComboBox)(program, "Window style").Text = "Hidden"
+                                 End Sub)
+            program.AddTask(Schedule, False)
+
+            Assert.Equal("Hidden", db.Value("SELECT WindowStyle FROM Tasks"))
+            Assert.True(New clsMarsTask().ProcessTasks(Schedule))
+
+            For n As Integer = 1 To 50
+                If File.Exists(said) AndAlso File.ReadAllText(said).Length > 0 Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Equal("started", File.ReadAllText(said).Trim)
+        End Using
+    End Sub
 End Class
