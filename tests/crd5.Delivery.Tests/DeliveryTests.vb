@@ -160,16 +160,21 @@ Public Class DeliveryTests
         End Try
     End Sub
 
-    ''' <summary>A schedule's zip task packs the listed files (without folders) into the zip file named.</summary>
+    ''' <summary>
+    ''' A schedule's zip task packs the listed files (without folders) into the zip file named; the
+    ''' unzip task after it extracts that zip into a folder.
+    ''' </summary>
     <Fact>
-    Public Sub ZipTaskPacksTheListedFiles()
+    Public Sub ZipAndUnzipTasksPackAndExtractTheFiles()
         File.WriteAllText(sDir & "b.txt", "second")
-        db.Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,FileList,ReplaceFiles,OrderID) VALUES (40,101,'ZipFiles','Zip','" & sDir & "out.zip','" & sDir & "sales.rpt|" & sDir & "b.txt|',1,1)")
+        db.Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,FileList,ReplaceFiles,OrderID) VALUES (40,101,'ZipFiles','Zip','" & sDir & "out.zip','" & sDir & "sales.rpt|" & sDir & "b.txt|',1,1);" &
+                   "INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,FileList,ReplaceFiles,OrderID) VALUES (41,101,'UnzipFile','Unzip','" & sDir & "out.zip','" & sDir & "unzipped',1,2)")
         Assert.True(New crd5.clsMarsTask().ProcessTasks(101, "NONE"), CStr(TestDatabase.GetGlobal("gErrorDesc")))
         Using zip = ZipFile.OpenRead(sDir & "out.zip")
             Assert.Equal({"sales.rpt", "b.txt"}, zip.Entries.Select(Function(e) e.FullName).ToArray)
-            Assert.Equal("second", New StreamReader(zip.GetEntry("b.txt").Open).ReadToEnd)
         End Using
+        Assert.Equal("second", File.ReadAllText(sDir & "unzipped/b.txt"))
+        Assert.Equal(File.ReadAllText(sDir & "sales.rpt"), File.ReadAllText(sDir & "unzipped/sales.rpt"))
     End Sub
 
     ''' <summary>
