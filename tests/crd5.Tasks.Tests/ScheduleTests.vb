@@ -206,4 +206,33 @@ Public Class ScheduleTests
                 db.Value("SELECT Frequency || '|' || NextRun || '|' || StartTime || '|' || substr(StartDate, 1, 10) || '|' || substr(EndDate, 1, 10) || '|' || Description || '|' || KeyWord || '|' || Status FROM ScheduleAttr WHERE ScheduleID = 32"))
         End Using
     End Sub
+    <Fact>
+    Public Sub EventWizardSavesANewlyNamedEventAndRefusesATakenName()
+        Using db As New TestDatabase
+            db.Execute("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (10, 'Sales', 0);" &
+                "INSERT INTO EventAttr (EventID, EventName, Parent, Status, Owner) VALUES (60, 'On File', 10, 1, 'admin')")
+            Dim opened As New List(Of String)
+            Using answers As New Answerer
+                answers.Closes.Add("frmEventProp")
+                For Each name As String In {"On File", "On Mail"}
+                    Dim wizard As New frmEventWizard
+                    AddHandler wizard.Shown, Sub()
+                                                 TaskTests.Part(Of TextBox)(wizard, "txtName").Text = name
+                                                 TaskTests.Part(Of TextBox)(wizard, "txtFolder").Text = "Sales"
+                                                 TaskTests.Part(Of TextBox)(wizard, "txtFolder").Tag = 10
+                                                 TaskTests.Part(Of Button)(wizard, "cmdNext").PerformClick()
+                                                 If wizard.Visible Then
+                                                     opened.Add(name & " refused")
+                                                     wizard.Close()
+                                                 End If
+                                             End Sub
+                    wizard.ShowDialog()
+                Next
+            End Using
+
+            Assert.Equal({"On File refused"}, opened.ToArray)
+            Assert.Equal("10|1|admin", db.Value("SELECT Parent || '|' || Status || '|' || Owner FROM EventAttr WHERE EventName = 'On Mail'"))
+            Assert.Equal(2, db.Values("SELECT EventID FROM EventAttr").Count)
+        End Using
+    End Sub
 End Class
