@@ -64,9 +64,10 @@ Public Class clsMain
         If result = DialogResult.Yes Then
             'User do not need to choose his version.
             Try
-                ' The delete is wrapped so that a missing or locked file does not stop setup; the
+                ' The deletes are wrapped so that a missing or locked file does not stop setup; the
                 ' copies below overwrite the target anyway.
                 File.Delete(sAppPath & "Interop.CRAXDRT.dll")
+                File.Delete(sAppPath & "crd5.exe")
             Catch
             End Try
             ' The cases are exactly the four strings _GetCRVersion can return, so one of them

@@ -1718,7 +1718,7 @@ L0:
 
         sVals = objFolders._GetFolder("Please select the folder")
 
-        If sVals Is Nothing Then
+        If sVals(0) = "" Then
             Return Nothing
         Else
             nParent = CInt(sVals(1))

@@ -830,7 +830,7 @@ Partial Public Class frmMain
                     ' Nothing or an empty path cancels.
                     oStr = oFolder._GetFolder("Please select the parent folder")
 
-                    If oStr Is Nothing Then Exit Sub
+                    If oStr(0) = "" Then Exit Sub
 
                     nParent = oStr(1)
 

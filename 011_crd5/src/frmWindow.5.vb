@@ -91,7 +91,7 @@ Partial Public Class frmWindow
                         ' folder id in element 1.
                         sValue = oChooser._GetFolder("Please select the parent folder")
 
-                        Select Case sValue Is Nothing
+                        Select Case sValue(0) = ""
                             Case True
                                 Exit Sub
                             Case False
