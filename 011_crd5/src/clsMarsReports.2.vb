@@ -210,6 +210,12 @@ Partial Public Class clsMarsReport
 510:                bSavedData = False
                 End Try
 
+                ' The stored parameter values are set on the report that every destination exports.
+520:            If bSavedData = False Then
+                    ClearPar(oRpt)
+530:                If _SetReportParameters(oRpt, nReportID) = False Then Return False
+                End If
+
             End If
 
 540:        While oRs.EOF = False

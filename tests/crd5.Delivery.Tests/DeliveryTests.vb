@@ -21,8 +21,9 @@ Public Class DeliveryTests
 
     Sub New()
         TestDatabase.SetGlobal("oApp", New CRAXDRT.Application)
-        File.WriteAllLines(sDir & "sales.rpt", {"title: Sales", "record selection: {Orders.Region} = ""North""", "row: 1 | South | 10.5"})
+        File.WriteAllLines(sDir & "sales.rpt", {"title: Sales", "parameter: Region | string | discrete | single | North", "record selection: {Orders.Region} = ""North""", "row: 1 | South | 10.5"})
         db.Execute("INSERT INTO ReportAttr (ReportID,ReportName,ReportTitle,SelectionFormula,DatabasePath,CachePath,PackID,Parent,Dynamic,Bursting,UseLogin,UseSavedData,Owner) VALUES (1,'sales.rpt','Sales','{Orders.Region} = ""South""','" & sDir & "sales.rpt','" & sDir & "sales.rpt',0,0,0,0,0,0,'admin');" &
+                   "INSERT INTO ReportParameter (ParID,ReportID,ParName,ParValue,ParType) VALUES (1,1,'Region','South',0);" &
                    "INSERT INTO ScheduleAttr (ScheduleID,ReportID,PackID,AutoID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status,CalendarName) VALUES (101,1,0,0,'Daily','2020-01-01 00:00:00','2099-01-01 00:00:00','2099-01-01 09:00:00','09:00',0,0,'2020-01-01 23:59:00',1,'')")
     End Sub
 
@@ -117,7 +118,10 @@ Public Class DeliveryTests
                                         End Function)
     End Function
 
-    ''' <summary>An email destination sends the report, exported as text, through a named SMTP server.</summary>
+    ''' <summary>
+    ''' An email destination sends the report, exported as text with the stored parameter value and
+    ''' selection formula, through a named SMTP server.
+    ''' </summary>
     <Fact>
     Public Sub SingleScheduleEmailsTheReportBySmtp()
         TestDatabase.SetGlobal("MailType", [Enum].Parse(GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsGlobal+gMailType"), "SMTP"))
@@ -134,7 +138,7 @@ Public Class DeliveryTests
         Assert.Equal("Sales.txt", part.FileName)
         Dim body As New MemoryStream
         part.Content.DecodeTo(body)
-        Assert.Contains("Record selection: {Orders.Region} = ""South""", Text.Encoding.UTF8.GetString(body.ToArray))
+        Assert.Contains("Parameter Region = South" & vbLf & "Record selection: {Orders.Region} = ""South""", Text.Encoding.UTF8.GetString(body.ToArray).Replace(vbCr, ""))
     End Sub
 
     ''' <summary>An FTP destination uploads the export to the server's folder (the engine always uses port 21).</summary>
@@ -234,7 +238,7 @@ Public Class DeliveryTests
                 If saved Is Nothing Then k.DeleteValue("SMSCPassword", False) Else k.SetValue("SMSCPassword", saved)
             End Using
         End Try
-        Assert.Contains(" to 07700900123: Sales: Sales" & vbLf & "Record selection:", File.ReadAllText(sDir & "sms.log").Replace(vbCr, ""))
+        Assert.Contains(" to 07700900123: Sales: Sales" & vbLf & "Parameter Region = South", File.ReadAllText(sDir & "sms.log").Replace(vbCr, ""))
     End Sub
 
     ''' <summary>
