@@ -99,6 +99,12 @@ Partial Public Class clsMarsReport
 440:                data = False
                 End Try
 
+                ' The stored parameter values are set on the report before it is exported.
+450:            If data = False Then
+                    ClearPar(oRpt)
+460:                If _SetReportParameters(oRpt, nReportID) = False Then Return "{error}"
+                End If
+
 470:            If sPackageDateStamp.Length = 0 Then
 
 480:                Try

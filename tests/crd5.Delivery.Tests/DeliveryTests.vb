@@ -50,6 +50,18 @@ Public Class DeliveryTests
             Assert.Equal(1, pdf.PageCount)
         End Using
     End Sub
+    ''' <summary>A package's reports are exported with their own stored parameter values and delivered to its folder.</summary>
+    <Fact>
+    Public Sub PackageExportsItsReportsIntoTheFolder()
+        db.Execute("INSERT INTO PackageAttr (PackID,PackageName,Retry,CheckBlank,FailOnOne,DateTimeStamp,MergePDF,MergeXL,Parent,Owner) VALUES (2,'Monthly',0,0,1,0,0,0,0,'admin');" &
+                   "INSERT INTO ReportAttr (ReportID,ReportName,ReportTitle,DatabasePath,CachePath,PackID,PackOrderID,Parent,Dynamic,Bursting,UseLogin,UseSavedData,Owner) VALUES (3,'sales.rpt','1:Sales','" & sDir & "sales.rpt','" & sDir & "sales.rpt',2,1,0,0,0,0,0,'admin');" &
+                   "INSERT INTO ReportParameter (ParID,ReportID,ParName,ParValue,ParType) VALUES (2,3,'Region','East',0);" &
+                   "INSERT INTO PackagedReportAttr (AttrID,PackID,ReportID,OutputFormat,CustomName,AppendDateTime,Status) VALUES (30,2,3,'Text (*.txt)','Packed',0,1);" &
+                   "INSERT INTO DestinationAttr (DestinationID,ReportID,PackID,DestinationType,DestinationName,OutputFormat,OutputPath,AppendDateTime,HTMLSplit,IncludeAttach,Compress,Embed) VALUES (20,0,2,'Disk','Package','Text (*.txt)','" & sDir & "package/',0,0,1,0,0)")
+        Assert.True(New crd5.clsMarsReport()._RunPackageSchedule(2), CStr(TestDatabase.GetGlobal("gErrorDesc")))
+        Assert.Contains("Parameter Region = East", File.ReadAllText(sDir & "package/Packed.txt"))
+    End Sub
+
     ''' <summary>A compressed destination delivers the export zipped, under the export's name.</summary>
     <Fact>
     Public Sub SingleScheduleZipsTheExportWhenCompressed()
