@@ -8,10 +8,12 @@ Imports Org.BouncyCastle.Security
 Imports PdfSharp.Pdf.IO
 
 ''' <summary>
-''' The delivery jobs of the engine: a single schedule (ReportAttr, DestinationAttr, ScheduleAttr
-''' rows on a database made as the editor makes it) run by clsMarsReport, exported through the
-''' report engine's stand-in and delivered to a folder, by SMTP and by FTP to servers on 127.0.0.1
-''' that the test starts; and the custom tasks that zip and merge files, run by clsMarsTask.
+''' The delivery jobs of the engine: a single schedule (ReportAttr, ReportParameter, DestinationAttr,
+''' ScheduleAttr rows on a database made as the editor makes it) and a package run by clsMarsReport,
+''' exported through the report engine's stand-in and delivered to a folder (zipped, PGP-encrypted),
+''' by SMTP and FTP to servers on 127.0.0.1 that the test starts, by fax and SMS; an unread-email
+''' event read over POP3 (clsMarsEvent); and the custom tasks that zip, unzip and merge files, run by
+''' clsMarsTask.
 ''' </summary>
 Public Class DeliveryTests
     Implements IDisposable
@@ -50,6 +52,7 @@ Public Class DeliveryTests
             Assert.Equal(1, pdf.PageCount)
         End Using
     End Sub
+
     ''' <summary>A package's reports are exported with their own stored parameter values and delivered to its folder.</summary>
     <Fact>
     Public Sub PackageExportsItsReportsIntoTheFolder()
