@@ -192,16 +192,10 @@ Label1:
                         nTime = CDate(ConDate(nTime) & " " & ConTime(nTime))
 
                         ' With FireWhen True, a match is a differing time; with False, it is
-                        ' an unchanged one. On a match the schedules run here with errors
-                        ' ignored, and the new time is saved so the next pass compares against
-                        ' it.
+                        ' an unchanged one. On a match the new time is saved so the next pass
+                        ' compares against it; the schedules run once, below.
                         If ((nTime <> oFileDate) = bFireWhen) = True Then
                             bContinue = True
-
-                            Try
-
-                                ExecuteSchedule(gScheduleName, EventID)
-                            Catch : End Try
 
                             oData._WriteData("UPDATE EventAttr SET ModDateTime = '" & nTime & _
                             "' WHERE EventID =" & EventID)

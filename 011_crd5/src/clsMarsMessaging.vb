@@ -176,6 +176,8 @@ Public Class clsMarsMessaging
             Dim pNo() As String = sCellNumber.Split(";")
             Dim ph As String
 
+            SendSMS = True
+
             For Each ph In pNo
                 ' set the recipient
                 Me.oSMSC.Recipient = ResolveEmailAddress(ph).Replace(";", "")
@@ -190,11 +192,9 @@ Public Class clsMarsMessaging
                         Me.oSMSC.SendMessage(oSMSCon.asMESSAGE_GSM)
                     End If
 
-                    ' LastError is compared with the control's success constant to decide the
-                    ' result.
-                    If Me.oSMSC.LastError = oSMSCon.asERR_SUCCESS Then
-                        Return True
-                    Else
+                    ' LastError is compared with the control's success constant after each
+                    ' number; every number is sent to, and one failure makes the result False.
+                    If Me.oSMSC.LastError <> oSMSCon.asERR_SUCCESS Then
                         Dim errNumber As Integer = Me.oSMSC.LastError
 
                         ' The description has the form "number (library description)", using the
@@ -205,7 +205,7 @@ Public Class clsMarsMessaging
                         gErrorLine = 111
                         gErrorSource = "SendSMS"
 
-                        Return False
+                        SendSMS = False
                     End If
                 End If
             Next

@@ -210,10 +210,14 @@ Partial Public Class clsMarsReport
 510:                bSavedData = False
                 End Try
 
-                ' The stored parameter values are set on the report that every destination exports.
+                ' The stored parameter values, subreport parameters and subreport logins are set on
+                ' the report that every destination exports, as the bursting path does.
 520:            If bSavedData = False Then
                     ClearPar(oRpt)
 530:                If _SetReportParameters(oRpt, nReportID) = False Then Return False
+                    Dim oSub As New clsSubReports
+                    If oSub._SetSubParameters(oRpt, nReportID) = False Then Return False
+                    If oSub._SetSubReportLogin(oRpt, nReportID) = False Then Return False
                 End If
 
             End If

@@ -93,6 +93,7 @@ namespace CRAXDRT
 
     public class ParameterFieldDefinition
     {
+        readonly string kind;
         readonly List<object> defaults;
         readonly List<object> values = new List<object>();
         readonly List<Tuple<object, object, CRRangeInfo>> ranges = new List<Tuple<object, object, CRRangeInfo>>();
@@ -100,6 +101,7 @@ namespace CRAXDRT
         internal ParameterFieldDefinition(string name, string kind, bool range, bool multiple, IEnumerable<string> defaultValues)
         {
             ParameterFieldName = name;
+            this.kind = kind;
             switch (kind.ToLowerInvariant())
             {
                 case "number": ValueType = CRFieldValueType.crNumberField; break;
@@ -147,6 +149,15 @@ namespace CRAXDRT
         {
             values.Clear();
             ranges.Clear();
+        }
+
+        // The parameter's line in the report file, then a line for each current value and range.
+        internal IEnumerable<string> Save()
+        {
+            yield return "parameter: " + ParameterFieldName + " | " + kind + " | " + (DiscreteOrRangeKind == CRDiscreteOrRangeKind.crDiscreteValue ? "discrete" : "range") +
+                " | " + (EnableMultipleValues ? "multiple" : "single") + " | " + string.Join("; ", defaults.Select(Text.Format));
+            foreach (var v in values) yield return "value: " + ParameterFieldName + " | " + Text.Format(v);
+            foreach (var r in ranges) yield return "range: " + ParameterFieldName + " | " + Text.Format(r.Item1) + " | " + Text.Format(r.Item2) + " | " + (int)r.Item3;
         }
 
         // Values as "a; b" and ranges as "[a .. b)": a square bracket includes the bound, a round

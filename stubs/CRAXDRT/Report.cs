@@ -19,6 +19,9 @@
 //   row: 1 | North | 10.5           (a data row; a report with no row is blank)
 //   [subreport Details]             (the lines after it, up to the next [subreport ...], make the
 //                                     subreport, placed in the last section named before it)
+//   value: Region | South           (a current value of a parameter, and a current range with its
+//   range: Amount | 5 | 20 | 3       CRRangeInfo flags; a login property of a table: an export
+//   login: Orders | User ID | sa     in the engine's own format saves the report with them)
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -101,6 +104,13 @@ namespace CRAXDRT
                         if (f.Length > 1) section.ReportObjects.Add(new FieldObject(f[1]));
                         current.Sections.Add(section);
                         break;
+                    case "value": current.ParameterFields.First(p => p.ParameterFieldName == f[0]).AddCurrentValue(f[1]); break;
+                    case "range": current.ParameterFields.First(p => p.ParameterFieldName == f[0]).AddCurrentRange(f[1], f[2], (CRRangeInfo)int.Parse(f[3])); break;
+                    case "login":
+                        var login = current.Database.Tables.First(t => t.Name == f[0]).ConnectionProperties;
+                        if (login.Any(c => string.Equals(c.Name, f[1], StringComparison.OrdinalIgnoreCase))) login[f[1]].Value = f[2];
+                        else login.Add(f[1], f[2]);
+                        break;
                     case "parameter":
                         current.ParameterFields.Add(new ParameterFieldDefinition(f[0], f.Length > 1 ? f[1] : "string",
                             f.Length > 2 && f[2].Equals("range", StringComparison.OrdinalIgnoreCase),
@@ -165,7 +175,7 @@ namespace CRAXDRT
                     PdfWriter.Write(file, ReportTitle, lines, PaperSize, PaperOrientation);
                     break;
                 case CRExportFormatType.crEFTCrystalReport:
-                    File.Copy(FilePath, file, true);
+                    File.WriteAllLines(file, Save());
                     break;
                 case CRExportFormatType.crEFTRichText:
                 case CRExportFormatType.crEFTExactRichText:
@@ -209,6 +219,31 @@ namespace CRAXDRT
             foreach (var sub in subreports)
                 if (Sections.All(s => !s.Suppress || !s.ReportObjects.OfType<SubreportObject>().Any(o => o.SubReportName == sub.Key)))
                     lines.AddRange(sub.Value.Render().Select(l => "  " + l));
+            return lines;
+        }
+
+        // The report in its own file format as it stands, with the parameter values, selection
+        // formulas and logins set on it; its subreports follow its last section.
+        internal List<string> Save()
+        {
+            var lines = new List<string> { "title: " + ReportTitle };
+            if (ReportComments.Length > 0) lines.Add("comments: " + ReportComments);
+            foreach (var t in Database.Tables)
+                lines.Add("table: " + t.Name + " | " + t.Location + " | " + string.Join(", ", t.Fields.Select(d => d.DatabaseFieldName)));
+            foreach (var p in ParameterFields) lines.AddRange(p.Save());
+            foreach (var f in FormulaFields) lines.Add("formula: " + f.FormulaFieldName + " | " + f.Text);
+            if (RecordSelectionFormula.Length > 0) lines.Add("record selection: " + RecordSelectionFormula);
+            if (GroupSelectionFormula.Length > 0) lines.Add("group selection: " + GroupSelectionFormula);
+            foreach (var s in Sections)
+                lines.Add("section: " + s.Name + string.Concat(s.ReportObjects.OfType<FieldObject>().Take(1).Select(o => " | " + Text.Format(o.Value))));
+            foreach (var row in Rows) lines.Add("row: " + string.Join(" | ", row));
+            foreach (var t in Database.Tables)
+                lines.AddRange(t.ConnectionProperties.Select(c => "login: " + t.Name + " | " + c.Name + " | " + Text.Format(c.Value)));
+            foreach (var sub in subreports)
+            {
+                lines.Add("[subreport " + sub.Key + "]");
+                lines.AddRange(sub.Value.Save());
+            }
             return lines;
         }
 

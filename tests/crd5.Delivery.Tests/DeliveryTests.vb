@@ -53,6 +53,33 @@ Public Class DeliveryTests
         End Using
     End Sub
 
+    ''' <summary>The subreport parameter values stored for the report reach its export.</summary>
+    <Fact>
+    Public Sub SingleScheduleSetsTheSubreportParameters()
+        File.AppendAllLines(sDir & "sales.rpt", {"[subreport Returns]", "title: Returns", "parameter: Reason | string | discrete | single | Damaged"})
+        db.Execute("INSERT INTO SubReportParameters (SubParID,ReportID,SubName,ParName,ParValue,ParType) VALUES (1,1,'Returns','Reason','Late',0)")
+        Destination("Disk", "Text (*.txt)", "OutputPath", "'" & sDir & "single/'")
+        Run()
+        Assert.Contains("  Parameter Reason = Late", File.ReadAllText(sDir & "single/Sales.txt"))
+    End Sub
+
+    ''' <summary>
+    ''' A printer destination prints, through the report engine, the report exported in the engine's
+    ''' own format, with its stored parameter value and selection formula (the engine's printer
+    ''' spools to the temporary folder).
+    ''' </summary>
+    <Fact>
+    Public Sub SingleSchedulePrintsTheReportWithItsValues()
+        Dim sPrinter As String = Path.GetFileName(db.Folder)
+        Destination("Printer", "Acrobat Format (*.pdf)", "Copies", "1")
+        db.Execute("INSERT INTO PrinterAttr (PrinterID,DestinationID,PrinterName,PrinterDriver,PrinterPort,Orientation,PaperSize,Copies,[Collate],PageFrom,PageTo,PrintMethod,PagesPerReport) VALUES (1,10,'" & sPrinter & "','winspool','LPT1:','Potrait','A4',1,0,0,0,'Crystal Engine',1)")
+        Run()
+        Dim sSpool As String = Path.Combine(Path.GetTempPath(), sPrinter & ".prn")
+        Dim sPrinted As String = File.ReadAllText(sSpool)
+        File.Delete(sSpool)
+        Assert.Contains("Parameter Region = South" & vbLf & "Record selection: {Orders.Region} = ""South""", sPrinted.Replace(vbCr, ""))
+    End Sub
+
     ''' <summary>A package's reports are exported with their own stored parameter values and delivered to its folder.</summary>
     <Fact>
     Public Sub PackageExportsItsReportsIntoTheFolder()
@@ -237,12 +264,13 @@ Public Class DeliveryTests
 
     ''' <summary>
     ''' An SMS destination sends the message with the start of the text export through the provider
-    ''' (the SMS settings hold the provider's password as the options dialog saves it); the SMS
-    ''' device logs it to sms.log.
+    ''' to each of its numbers (the SMS settings hold the provider's password as the options dialog
+    ''' saves it); the SMS device logs them to sms.log.
     ''' </summary>
     <Fact>
     Public Sub SingleScheduleTextsTheReport()
         Destination("SMS", "Text (*.txt)", "SendTo,Message", "'07700900123','Sales:'")
+        db.Execute("UPDATE DestinationAttr SET SendTo = SendTo || char(59) || '07700900456'")
         Dim sKey = CStr(TestDatabase.GetGlobal("sKey"))
         Dim saved = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).GetValue("SMSCPassword")
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).SetValue("SMSCPassword", New crd5.clsMarsSecurity()._Encrypt(""))
@@ -253,7 +281,9 @@ Public Class DeliveryTests
                 If saved Is Nothing Then k.DeleteValue("SMSCPassword", False) Else k.SetValue("SMSCPassword", saved)
             End Using
         End Try
-        Assert.Contains(" to 07700900123: Sales: Sales" & vbLf & "Parameter Region = South", File.ReadAllText(sDir & "sms.log").Replace(vbCr, ""))
+        For Each sNumber In {"07700900123", "07700900456"}
+            Assert.Contains(" to " & sNumber & ": Sales: Sales" & vbLf & "Parameter Region = South", File.ReadAllText(sDir & "sms.log").Replace(vbCr, ""))
+        Next
     End Sub
 
     ''' <summary>
@@ -300,5 +330,19 @@ Public Class DeliveryTests
         Assert.Contains("DELE 1", commands.Result)
         Assert.True(File.Exists(sDir & "single/Sales.pdf"))
         Assert.Equal(1, CInt(db.Value("SELECT Status FROM EventHistory WHERE EventID = 5")))
+    End Sub
+
+    ''' <summary>
+    ''' A "file has been modified" event whose file's time differs from the one stored runs its
+    ''' linked schedule once in the pass (one history row) and keeps the file's new time.
+    ''' </summary>
+    <Fact>
+    Public Sub ModifiedFileEventRunsItsScheduleOnce()
+        Destination("Disk", "Acrobat Format (*.pdf)", "OutputPath", "'" & sDir & "single/'")
+        db.Execute("INSERT INTO EventAttr (EventID,EventName,EventType,FireWhen,FilePath,ModDateTime,Status,Owner,Parent) VALUES (6,'Changed','File has been modified',1,'" & sDir & "sales.rpt','2020-01-01 00:00:00',1,'admin',0);" &
+                   "INSERT INTO EventSchedule (ID,EventID,ScheduleID,ScheduleType) VALUES (2,6,1,'Report')")
+        Call New crd5.clsMarsEvent().RunEvents(6)
+        Assert.Equal(1, CInt(db.Value("SELECT COUNT(*) FROM ScheduleHistory WHERE ReportID = 1")))
+        Assert.Equal(File.GetLastWriteTime(sDir & "sales.rpt").ToString("yyyy-MM-dd HH:mm"), CDate(db.Value("SELECT ModDateTime FROM EventAttr WHERE EventID = 6")).ToString("yyyy-MM-dd HH:mm"))
     End Sub
 End Class
