@@ -36,7 +36,7 @@ Public Class frmUserManager
             txtFirstName.Text = IsNull(oRs("firstname").Value, "")
             txtLastName.Text = IsNull(oRs("lastname").Value, "")
             cmbRole.Text = IsNull(oRs("userrole").Value, "")
-            chkAutoLogin.Checked = Convert.ToBoolean(IsNull(oRs("autologin").Value, 0))
+            chkAutoLogin.Checked = CBool(IsNull(oRs("autologin").Value, 0))
             txtUserID.ReadOnly = True
         End If
 

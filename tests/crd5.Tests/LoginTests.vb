@@ -74,6 +74,38 @@ Public Class LoginTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The user manager shows the user picked in its tree; a changed role and password are saved and
+    ''' shown when the user is picked again, and the user is deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub TheUserManagerChangesAndDeletesAUser()
+        Using db As New TestDatabase, answers As New Answerer
+            Assert.True(New clsMarsUsers()._AddUser("ann", "first", "Ann", "Lee", "User", True))
+            Dim f As New frmUserManager
+            f.Show()
+            Try
+                Dim oTree = DesktopWindowTests.Part(Of TreeView)(f, "tvUsers")
+                Dim Pick = Sub() oTree.SelectedNode = Answerer.Nodes(oTree.Nodes).First(Function(n) n.Text = "ann")
+                Pick()
+                Assert.Equal("first", DesktopWindowTests.Part(Of TextBox)(f, "txtPassword").Text)
+                Assert.True(DesktopWindowTests.Part(Of CheckBox)(f, "chkAutoLogin").Checked)
+                DesktopWindowTests.Part(Of ComboBox)(f, "cmbRole").Text = "Administrator"
+                Type(f, "txtPassword", "second")
+                Type(f, "txtConfirm", "second")
+                DesktopWindowTests.Part(Of Button)(f, "cmdSave").PerformClick()
+                Pick()
+                Assert.Equal("second", DesktopWindowTests.Part(Of TextBox)(f, "txtPassword").Text)
+                Assert.Equal("Administrator", DesktopWindowTests.Part(Of ComboBox)(f, "cmbRole").Text)
+
+                DesktopWindowTests.Part(Of Button)(f, "cmdDelete").PerformClick()
+                Assert.Empty(db.Values("SELECT UserID FROM CRDUsers WHERE UserID = 'ann'"))
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>The ToolStrip item of the form that shows the bar item (its Tag).</summary>
     Private Shared Function Host(ByVal f As Control, ByVal oItem As Object) As ToolStripItem
         For Each c In Answerer.Children(f).OfType(Of ToolStrip)()

@@ -17,7 +17,10 @@ Public Class StartTests
     Public Sub New()
         Dim sHere = AppDomain.CurrentDomain.BaseDirectory
         Directory.CreateDirectory(sDir & "auto")
-        Directory.CreateDirectory(sDir & "Cache")
+        ' The folders the build makes in the install folder out/, as an install makes them.
+        For Each d In Directory.GetDirectories(Path.Combine(sHere, "../../../../out"))
+            Directory.CreateDirectory(sDir & Path.GetFileName(d))
+        Next
         For Each f In Directory.GetFiles(sHere)
             File.Copy(f, sDir & Path.GetFileName(f))
         Next
