@@ -87,7 +87,7 @@ Public Class crd5svc
 
         sPath = sPath.Replace(IO.Path.DirectorySeparatorChar & "crd5svc.exe", String.Empty)
 
-        nPoll = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "Poll", 30)
+        nPoll = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "Poll", "30")
 
         If nPoll = "" Or nPoll Is Nothing Then nPoll = 60
 
