@@ -268,7 +268,8 @@ Partial Public Class clsMain
         sValue = sValue & ""
 
 
-        Dim sReturn As String = Encrypt(sValue, "preovitriolic")
+        ' The word crd5's _DecryptDBValue reads the report passwords with.
+        Dim sReturn As String = Encrypt(sValue, "ENCRYPTION_KEY_PLACEHOLDER")
 
         If sReturn Is Nothing = True Then
             Return String.Empty

@@ -9,8 +9,9 @@ Imports System.Data.OleDb
 Imports System.Drawing.Printing
 
 Public Class clsMarsSecurity
-    Dim key() As Byte = New Byte() {1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12, 13, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24}
-    Dim iv() As Byte = New Byte() {65, 110, 68, 26, 69, 178, 200, 219}
+    ' The key and IV crd5 reads the mail passwords with
+    Dim key() As Byte = System.Text.Encoding.ASCII.GetBytes("REPLACE_WITH_24_BYTE_KEY")
+    Dim iv() As Byte = System.Text.Encoding.ASCII.GetBytes("IV_8BYTE")
 
     Public Declare Function LogonUserA Lib "advapi32.dll" (ByVal lpszUsername _
   As String, ByVal lpszDomain As String, ByVal lpszPassword As String, _

@@ -82,7 +82,8 @@ Public Class MigrationTests
         Dim report As Integer = Db.Value("SELECT ReportID FROM ReportAttr WHERE ReportTitle = 'Monthly sales' AND Parent = 11 AND PackID = 0")
         Assert.NotEqual(1, report)
         Assert.Equal("sales.rpt", Db.Value("SELECT DatabasePath FROM ReportAttr WHERE ReportID = " & report))
-        Assert.Equal("secret", New Migrator.clsMain().Decrypt(Db.Value("SELECT RptPassword FROM ReportAttr WHERE ReportID = " & report), "preovitriolic"))
+        ' The report password reads back through crd5's own decoder.
+        Assert.Equal("secret", GetType(crd5.clsMarsSecurity).Assembly.GetType("crd5.MarsCommon").GetMethod("_DecryptDBValue").Invoke(Nothing, {Db.Value("SELECT RptPassword FROM ReportAttr WHERE ReportID = " & report)}))
         Assert.Equal("North", Db.Value("SELECT ParValue FROM ReportParameter WHERE ParName = 'Region' AND ReportID = " & report))
         Assert.Equal("boss@example.com", Db.Value("SELECT SendTo FROM DestinationAttr WHERE DestinationType = 'Email' AND PackID = 0 AND ReportID = " & report))
 
@@ -97,6 +98,12 @@ Public Class MigrationTests
         Assert.Equal(Db.Value("SELECT FolderID FROM Folders WHERE FolderName = 'Imported From CRD4'"),
             Db.Value("SELECT Parent FROM ReportAttr WHERE ReportTitle = 'Desk report'"))
         Assert.Equal("Weekly", Db.Value("SELECT Frequency FROM ScheduleAttr WHERE ReportID = (SELECT ReportID FROM ReportAttr WHERE ReportTitle = 'Desk report')"))
+    End Sub
+
+    ''' <summary>The mail passwords the settings move encrypts are read by crd5's own decryption.</summary>
+    <Fact>
+    Public Sub MailPasswordsAreEncryptedForCrd5()
+        Assert.Equal("mail pw", New crd5.clsMarsSecurity()._Decrypt(New Migrator.clsMarsSecurity()._Encrypt("mail pw")))
     End Sub
 
     <Fact>
