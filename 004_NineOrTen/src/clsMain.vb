@@ -220,7 +220,7 @@ Public Class clsMain
 
         Select Case sOS.ToLower
             Case "windowsapp"
-                Process.Start(Application.StartupPath & "\crd5app.exe")
+                Process.Start(Application.StartupPath & IO.Path.DirectorySeparatorChar & "crd5app.exe")
             Case "windowsnt"
                 oServices = New ServiceProcess.ServiceController("CRD5")
                 If oServices.Status <> ServiceProcess.ServiceControllerStatus.Running Then

@@ -526,7 +526,7 @@ Module MarsGlobal
                     MessageBox.Show(sMsg, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                     If i = True Then
-                        Process.Start(Application.StartupPath & "\crfr.exe")
+                        Process.Start(Application.StartupPath & IO.Path.DirectorySeparatorChar & "crfr.exe")
                     End If
                 Else
                     Dim oAu As New frmAutoClose
@@ -534,7 +534,7 @@ Module MarsGlobal
                     oAu._ShowMsg(sMsg, 45)
 
                     If i = True Then
-                        Process.Start(Application.StartupPath & "\crfr.exe")
+                        Process.Start(Application.StartupPath & IO.Path.DirectorySeparatorChar & "crfr.exe")
                     End If
 
                     End

@@ -122,7 +122,7 @@ Partial Public Class clsMarsData
 
                 Dim oProcess As New Process
 
-                oProcess.StartInfo.FileName = Application.StartupPath & "\nineorten.exe"
+                oProcess.StartInfo.FileName = Application.StartupPath & IO.Path.DirectorySeparatorChar & "nineorten.exe"
                 oProcess.StartInfo.Arguments = "cdb"
                 oProcess.Start()
                 ' WaitForExit blocks this thread until the helper ends, so the caller continues

@@ -10,10 +10,10 @@ Public Class CrystalRefreshTests
     Private ReadOnly sHome As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
     Private ReadOnly oService As Object
 
-    ''' <summary>An install folder holding CrystalRefresh.exe and the Crystal 9 files, with no CRDService setting.</summary>
+    ''' <summary>An install folder holding crfr.exe and the Crystal 9 files, with no CRDService setting.</summary>
     Public Sub New()
         Directory.CreateDirectory(sHome)
-        File.Copy(GetType(CrystalRefresh.clsMain).Assembly.Location, Path.Combine(sHome, "CrystalRefresh.exe"))
+        File.Copy(GetType(CrystalRefresh.clsMain).Assembly.Location, Path.Combine(sHome, "crfr.exe"))
         File.WriteAllText(Path.Combine(sHome, "interop.CRAXDRT90.dll"), "interop 9")
         File.WriteAllText(Path.Combine(sHome, "interop90.dll"), "crd5 for 9")
         Using oKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\SelreTor\CRD", True)
@@ -30,7 +30,7 @@ Public Class CrystalRefreshTests
     End Sub
 
     Private Function Run() As Process
-        Dim oInfo As New ProcessStartInfo("mono", """" & Path.Combine(sHome, "CrystalRefresh.exe") & """ -silent") With {.UseShellExecute = False}
+        Dim oInfo As New ProcessStartInfo("mono", """" & Path.Combine(sHome, "crfr.exe") & """ -silent") With {.UseShellExecute = False}
         oInfo.EnvironmentVariables("MONO_IOMAP") = "all"
         Return Process.Start(oInfo)
     End Function

@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Runs the built NineOrTen.exe from a temporary install folder (it works on the files beside
+''' Runs the built nineorten.exe from a temporary install folder (it works on the files beside
 ''' itself) and answers its message boxes with Enter through xdotool.
 ''' </summary>
 Public Class NineOrTenTests
@@ -46,12 +46,12 @@ Public Class NineOrTenTests
         oCon.Close()
         Dim nSize = New FileInfo(sFile).Length
 
-        Dim si As New ProcessStartInfo("mono", "NineOrTen.exe") With {.WorkingDirectory = sDir, .UseShellExecute = False}
+        Dim si As New ProcessStartInfo("mono", "nineorten.exe") With {.WorkingDirectory = sDir, .UseShellExecute = False}
         si.EnvironmentVariables("MONO_IOMAP") = "all"
         Dim oApp = Process.Start(si)
         ' No Crystal key in the registry: version 8.5, accepted with Yes.
         Answer(oApp, "Crystal Versions")
-        Answer(oApp, "NineOrTen")
+        Answer(oApp, "nineorten")
         Assert.True(oApp.WaitForExit(30000))
 
         Assert.Equal("crd5 for 8.5", File.ReadAllText(Path.Combine(sDir, "crd5.exe")))
