@@ -1,7 +1,10 @@
 // Stands in for Microsoft ActiveX Data Objects (ADODB): the Connection and Command the program
 // opens on its database, here a SQLite file reached through Mono.Data.Sqlite. A Jet connection
 // string (Provider=Microsoft.Jet.OLEDB.4.0;Data Source=F) opens F; an ODBC DSN opens the file its
-// odbc.ini entry names under Database; a SQL Server provider fails as with no server to reach.
+// odbc.ini entry names under Database. This machine's SQL Server (SQLOLEDB with a Data Source of
+// its name, (local), . or localhost) keeps each database as a SQLite file in sqlserver/ beside the
+// programs: Initial Catalog opens one, CREATE DATABASE and DROP DATABASE make and remove one, and
+// no catalogue (or master) serves those two alone. Any other server fails as one out of reach.
 // The Access and SQL Server forms the program's SQL holds (TOP n, Now(), GetDate(), DATEDIFF,
 // Year/Month/Day, & joining text, SELECT * INTO) are turned into SQLite's own.
 using System;
@@ -33,6 +36,7 @@ namespace ADODB
     public class Connection
     {
         internal SqliteConnection Db;
+        bool server;
 
         static Connection()
         {
@@ -61,18 +65,39 @@ namespace ADODB
             }
             keys.TryGetValue("Provider", out var provider);
             keys.TryGetValue("Data Source", out var file);
+            server = provider != null && provider.StartsWith("SQLOLEDB", StringComparison.OrdinalIgnoreCase);
             if (provider == null || provider.StartsWith("MSDASQL", StringComparison.OrdinalIgnoreCase))
                 file = DsnFile(keys.TryGetValue("DSN", out var dsn) ? dsn : keys.Count == 0 ? this.ConnectionString.Trim() : file);
+            else if (server && new[] { Environment.MachineName, "(local)", ".", "localhost" }.Contains(file ?? "", StringComparer.OrdinalIgnoreCase))
+            {
+                keys.TryGetValue("Initial Catalog", out var catalog);
+                file = string.IsNullOrEmpty(catalog) || catalog.Equals("master", StringComparison.OrdinalIgnoreCase) ? ":memory:" : ServerFile(catalog);
+                if (file != ":memory:" && !File.Exists(file))
+                    throw new InvalidOperationException("Cannot open database \"" + catalog + "\" requested by the login. The login failed.");
+            }
             else if (provider.IndexOf("Jet.OLEDB", StringComparison.OrdinalIgnoreCase) < 0)
                 throw new InvalidOperationException("[DBNETLIB][ConnectionOpen (Connect()).]SQL Server does not exist or access denied.");
             file = Native(file ?? "");
-            if (!File.Exists(file)) throw new FileNotFoundException("Could not find file '" + file + "'.", file);
+            if (file != ":memory:" && !File.Exists(file)) throw new FileNotFoundException("Could not find file '" + file + "'.", file);
             Db = new SqliteConnection("Data Source=" + file + ";Version=3");
             Db.Open();
         }
 
         public Recordset Execute(string CommandText)
         {
+            var database = Regex.Match(CommandText, @"^\s*(CREATE|DROP)\s+DATABASE\s+\[?(\w+)", RegexOptions.IgnoreCase);
+            if (server && database.Success)
+            {
+                var file = ServerFile(database.Groups[2].Value);
+                bool create = database.Groups[1].Value.Equals("CREATE", StringComparison.OrdinalIgnoreCase);
+                if (create && File.Exists(file))
+                    throw new InvalidOperationException("Database '" + database.Groups[2].Value + "' already exists. Choose a different database name.");
+                if (!create && !File.Exists(file))
+                    throw new InvalidOperationException("Cannot drop the database '" + database.Groups[2].Value + "', because it does not exist or you do not have permission.");
+                Directory.CreateDirectory(Path.GetDirectoryName(file));
+                if (create) File.WriteAllBytes(file, new byte[0]); else File.Delete(file);
+                return new Recordset();
+            }
             var rs = new Recordset();
             rs.Load(this, CommandText, null);
             return rs;
@@ -100,6 +125,10 @@ namespace ADODB
         // Paths written the Windows way are read here with '/'.
         internal static string Native(string path) =>
             Path.DirectorySeparatorChar == '/' ? path.Trim().Replace('\\', '/') : path.Trim();
+
+        // The file of one of this machine's SQL Server databases, whose names ignore case.
+        static string ServerFile(string name) =>
+            Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sqlserver", name.ToLowerInvariant() + ".db");
 
         // An ODBC data source name is looked up in odbc.ini, as the driver manager does.
         static string DsnFile(string dsn)
