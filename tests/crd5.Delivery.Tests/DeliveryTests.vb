@@ -12,8 +12,8 @@ Imports PdfSharp.Pdf.IO
 ''' ScheduleAttr rows on a database made as the editor makes it) and a package run by clsMarsReport,
 ''' exported through the report engine's stand-in and delivered to a folder (zipped, PGP-encrypted),
 ''' by SMTP and FTP to servers on 127.0.0.1 that the test starts, by fax and SMS; an unread-email
-''' event read over POP3 (clsMarsEvent); and the custom tasks that zip, unzip and merge files, run by
-''' clsMarsTask.
+''' event read over POP3 (clsMarsEvent); and the custom tasks that zip and unzip files, and the merge
+''' that ends at the PDF library's licence, run by clsMarsTask.
 ''' </summary>
 Public Class DeliveryTests
     Implements IDisposable
@@ -197,29 +197,28 @@ Public Class DeliveryTests
     End Sub
 
     ''' <summary>
-    ''' A merge task joins the PDFs of a folder into one file, sets its title from the task's options
-    ''' and encrypts it with the passwords given there.
+    ''' A merge task ends at the PDF library's licence check: the library is not unlocked here, so
+    ''' the task fails with the program's own licence message (logged to crderror.log by the
+    ''' ErrorHandle setting "log") and writes no merged file.
     ''' </summary>
     <Fact>
-    Public Sub MergeTaskJoinsAndEncryptsThePdfs()
+    Public Sub MergeTaskEndsAtThePdfLibraryLicence()
         Directory.CreateDirectory(sDir & "pdf")
-        Directory.CreateDirectory(sDir & "Output")
-        Dim encrypt = GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsCommon").GetMethod("_EncryptDBValue")
-        For Each name In {"a", "b"}
-            Using doc As New PdfSharp.Pdf.PdfDocument
-                doc.AddPage()
-                doc.Save(sDir & "pdf/" & name & ".pdf")
-            End Using
-        Next
+        File.WriteAllText(sDir & "pdf/a.pdf", "%PDF")
+        File.WriteAllText(sDir & "pdf/b.pdf", "%PDF")
         db.Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,FileList,ReplaceFiles,OrderID) VALUES (41,101,'MergePDF','Merge','" & sDir & "merged.pdf','" & sDir & "pdf/*.pdf|',1,1)")
-        db.Execute("INSERT INTO TaskOptions (OptionID,TaskID,InfoTitle,InfoAuthor,InfoSubject,InfoKeyWords,InfoProducer,InfoCreated,PDFSecurity,PDFPassword,UserPassword,CanPrint,CanCopy,CanEdit,CanNotes,CanFill,CanAccess,CanAssemble,CanPrintFull) VALUES (1,41,'Both','CRD','Merged','','CRD','2020-01-01 00:00:00',1,'" &
-                   encrypt.Invoke(Nothing, {"owner"}) & "','" & encrypt.Invoke(Nothing, {"guest"}) & "',1,0,0,0,0,0,0,0)")
-        Assert.True(New crd5.clsMarsTask().ProcessTasks(101, "NONE"), CStr(TestDatabase.GetGlobal("gErrorDesc")))
-        Assert.ThrowsAny(Of Exception)(Sub() PdfReader.Open(sDir & "merged.pdf", PdfDocumentOpenMode.Import).Dispose())
-        Using pdf = PdfReader.Open(sDir & "merged.pdf", "guest", PdfDocumentOpenMode.Import)
-            Assert.Equal(2, pdf.PageCount)
-            Assert.Equal("Both", pdf.Info.Title)
-        End Using
+        Dim sKey = CStr(TestDatabase.GetGlobal("sKey"))
+        Dim saved = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).GetValue("ErrorHandle")
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).SetValue("ErrorHandle", "log")
+        Try
+            Assert.False(New crd5.clsMarsTask().ProcessTasks(101, "NONE"))
+        Finally
+            Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey)
+                If saved Is Nothing Then k.DeleteValue("ErrorHandle", False) Else k.SetValue("ErrorHandle", saved)
+            End Using
+        End Try
+        Assert.Contains("Error Description: Task Execution: Merge PDF[Merge] - Could not obtain a license for the PDF Libary", File.ReadAllText(sDir & "crderror.log"))
+        Assert.False(File.Exists(sDir & "merged.pdf"))
     End Sub
 
     ''' <summary>
