@@ -95,9 +95,8 @@ Public Class clsClustering
                 If nReportID = 0 And nPackID = 0 Then
                     If nAutoID > 0 Then oSch._ScheduleThread(nAutoID, clsMarsScheduler.enScheduleType.AUTOMATION)
                 ElseIf oData._IsDuplicate("TaskManager", IIf(nPackID > 0, "PackID", "ReportID"), IIf(nPackID > 0, nPackID, nReportID)) = False Then
-                    oData._WriteData("INSERT INTO TaskManager (MonitorID,ReportID,PackID,EntryDate,PCName,Status) VALUES (" & _
-                    oData._CreateDataID & "," & nReportID & "," & nPackID & ",'" & ConDateTime(Date.Now) & "','" & _
-                    SQLPrepare(slave(nNext)) & "','Pending')", True, False)
+                    _WriteParams("INSERT INTO TaskManager (MonitorID,ReportID,PackID,EntryDate,PCName,Status) VALUES (?,?,?,?,?,'Pending')", _
+                    oData._CreateDataID, nReportID, nPackID, ConDateTime(Date.Now), slave(nNext))
 
                     nNext = (nNext + 1) Mod counter
                 End If

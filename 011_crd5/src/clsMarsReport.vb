@@ -303,9 +303,9 @@ Partial Public Class clsMarsReport
 
             If nDestinationID > 0 Or nPackID > 0 Then
                 If nPackID > 0 Then
-                    oRs = oData._GetData("SELECT * FROM BlankReportAlert WHERE PackID =" & nPackID)
+                    oRs = _RunParams(Nothing, "SELECT * FROM BlankReportAlert WHERE PackID = ?", nPackID)
                 Else
-                    oRs = oData._GetData("SELECT * FROM BlankReportAlert WHERE ReportID =" & nReportID)
+                    oRs = _RunParams(Nothing, "SELECT * FROM BlankReportAlert WHERE ReportID = ?", nReportID)
                 End If
 
                 If oRs.EOF = False Then
@@ -393,9 +393,9 @@ Partial Public Class clsMarsReport
 
             If oType = CRAXDRT.CRExportFormatType.crEFTPortableDocFormat And MergePDF = False Then
                 If nDestinationID > 0 Then
-                    oRs = oData._GetData("SELECT * FROM ReportOptions WHERE DestinationID =" & nDestinationID)
+                    oRs = _RunParams(Nothing, "SELECT * FROM ReportOptions WHERE DestinationID = ?", nDestinationID)
                 Else
-                    oRs = oData._GetData("SELECT * FROM ReportOptions WHERE ReportID =" & nReportID)
+                    oRs = _RunParams(Nothing, "SELECT * FROM ReportOptions WHERE ReportID = ?", nReportID)
                 End If
 
                 If oRs.EOF = False Then

@@ -183,12 +183,11 @@ Public Class clsPrinters
     ''' _PrintServer does for report files. A failure fills the global error fields and gives False.
     ''' </summary>
     Public Function _CrystalPrinter(ByVal nPrinterID As Integer, ByVal oReport As CRAXDRT.Report) As Boolean
-        Dim oData As New clsMarsData
         Dim oRs As ADODB.Recordset
         Dim sPaper As String
 
         Try
-            oRs = oData._GetData("SELECT * FROM PrinterAttr WHERE PrinterID = " & nPrinterID)
+            oRs = _RunParams(Nothing, "SELECT * FROM PrinterAttr WHERE PrinterID = ?", nPrinterID)
 
             If oRs.EOF = True Then
                 oRs.Close()

@@ -151,9 +151,9 @@ Public Class frmAutoScheduleWizard
 
         oUI._BusyProgress(70, "Saving custom tasks...", False)
 
-        oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & nScheduleID & " WHERE ScheduleID = 99999", True, False)
+        _WriteParams("UPDATE ScheduleOptions SET ScheduleID = ? WHERE ScheduleID = 99999", nScheduleID)
 
-        oData._WriteData("UPDATE Tasks SET ScheduleID = " & nScheduleID & " WHERE ScheduleID = 99999", True, False)
+        _WriteParams("UPDATE Tasks SET ScheduleID = ? WHERE ScheduleID = 99999", nScheduleID)
 
         ' Users who are not administrators get a view of the new schedule assigned to them.
         If gRole.ToLower <> "administrator" Then
