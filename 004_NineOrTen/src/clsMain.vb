@@ -64,8 +64,11 @@ Public Class clsMain
         If result = DialogResult.Yes Then
             'User do not need to choose his version.
             Try
-                ' The deletes are wrapped so that a missing or locked file does not stop setup; the
-                ' copies below overwrite the target anyway.
+                ' The deletes are wrapped so that a missing or locked file does not stop setup.
+                ' crd5.exe is removed rather than copied over: this program runs on it
+                ' (frmDataStorage is crd5's frmSQLAdmin), and a copy over the loaded file rewrites
+                ' it under the running program, which then crashes. Removed, the loaded file stays
+                ' with this process and the copy below writes a new one.
                 File.Delete(sAppPath & "Interop.CRAXDRT.dll")
                 File.Delete(sAppPath & "crd5.exe")
             Catch

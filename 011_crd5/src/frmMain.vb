@@ -827,7 +827,7 @@ Partial Public Class frmMain
                     oFolder.SelectDeskTop = True
 
                     ' The picker returns the folder path at index 0 and its id at index 1.
-                    ' Nothing or an empty path cancels.
+                    ' An empty path cancels.
                     oStr = oFolder._GetFolder("Please select the parent folder")
 
                     If oStr(0) = "" Then Exit Sub

@@ -87,8 +87,8 @@ Partial Public Class frmWindow
                         Dim sValue() As String
 
                         oChooser.SelectDeskTop = True
-                        ' Returns Nothing on cancel, otherwise the path in element 0 and the
-                        ' folder id in element 1.
+                        ' Gives the path in element 0 and the folder id in element 1; on cancel
+                        ' the path is empty.
                         sValue = oChooser._GetFolder("Please select the parent folder")
 
                         Select Case sValue(0) = ""
