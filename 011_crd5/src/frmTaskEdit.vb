@@ -77,7 +77,7 @@ Public Class frmTaskEdit
         oText.Multiline = nLines > 1
         oText.AcceptsReturn = oText.Multiline
         If oText.Multiline Then oText.ScrollBars = ScrollBars.Vertical
-        oText.Size = New Size(456, If(nLines > 1, nLines * 16, 21))
+        oText.Size = New Size(456, IIf(nLines > 1, nLines * 16, 21))
 
         Return _AddField(sLabel, sCol, oText, bNeeded)
     End Function
@@ -150,7 +150,7 @@ Public Class frmTaskEdit
     Protected Function _AddCombo(ByVal sLabel As String, ByVal sCol As String, ByVal sItems() As String, Optional ByVal bList As Boolean = True) As ComboBox
         Dim oCombo As New ComboBox
 
-        oCombo.DropDownStyle = If(bList, ComboBoxStyle.DropDownList, ComboBoxStyle.DropDown)
+        oCombo.DropDownStyle = IIf(bList, ComboBoxStyle.DropDownList, ComboBoxStyle.DropDown)
         oCombo.ForeColor = Color.Blue
         oCombo.Width = 456
         If sItems Is Nothing = False Then oCombo.Items.AddRange(sItems)

@@ -47,7 +47,7 @@ Public Class frmTaskRunWhen
         End If
 
         _WriteParams("UPDATE Tasks SET RunWhen = ?, AfterType = ? WHERE TaskID = ?", _
-        sRunWhen, If(optProduction.Checked, "Production", "Delivery"), nTaskID)
+        sRunWhen, IIf(optProduction.Checked, "Production", "Delivery"), nTaskID)
     End Sub
 
     Private Sub optBefore_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optBefore.CheckedChanged

@@ -18,15 +18,15 @@ Public Class frmTaskTableModify
     End Sub
 
     Protected Overrides Function _SQL(ByVal sTable As String, ByVal sColumn As String) As String
-        Return "ALTER TABLE " & sTable & " " & cmbModifyType.Text & " " & sColumn & If(cmbModifyType.Text = "ADD COLUMN", " VARCHAR(255)", "")
+        Return "ALTER TABLE " & sTable & " " & cmbModifyType.Text & " " & sColumn & IIf(cmbModifyType.Text = "ADD COLUMN", " VARCHAR(255)", "")
     End Function
 
     Protected Overrides Function _TaskType() As String
-        Return If(cmbModifyType.Text = "DROP COLUMN", "DBModifyTable_Drop", "DBModifyTable_Add")
+        Return IIf(cmbModifyType.Text = "DROP COLUMN", "DBModifyTable_Drop", "DBModifyTable_Add")
     End Function
 
     Protected Overrides Sub _LoadTask(ByVal oRs As ADODB.Recordset)
-        cmbModifyType.Text = If(CStr(oRs("tasktype").Value).ToLower = "dbmodifytable_drop", "DROP COLUMN", "ADD COLUMN")
+        cmbModifyType.Text = IIf(CStr(oRs("tasktype").Value).ToLower = "dbmodifytable_drop", "DROP COLUMN", "ADD COLUMN")
     End Sub
 
     Private Sub cmbModifyType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbModifyType.SelectedIndexChanged
