@@ -3,8 +3,8 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' Runs the built crd5app.exe from a temporary install folder (it finds crd5.exe and crdlive.dat
-''' beside itself) with Poll set to one second. crd5.exe there is a stand-in that writes its process
-''' id and arguments to starts.txt and waits.
+''' beside itself) with Poll set to one second. Except in the test of the real editor, crd5.exe there
+''' is a stand-in that writes its process id and arguments to starts.txt and waits.
 ''' </summary>
 Public Class WatchdogTests
     Implements IDisposable
@@ -62,18 +62,6 @@ Public Class WatchdogTests
         Dim f = Path.Combine(sDir, "starts.txt")
         Return If(File.Exists(f), File.ReadAllLines(f), {})
     End Function
-
-    <Fact>
-    Public Sub StartsTheEditorHiddenAndRestartsItWhenItExits()
-        Dim k = Registry.LocalMachine.CreateSubKey(sKey)
-        k.SetValue("AutoCompact", 0)
-        k.Flush()
-        StartApp()
-        Assert.True(WaitFor(Function() Starts().Length = 1))
-        Assert.EndsWith(" -hide", Starts()(0))
-        Process.GetProcessById(CInt(Starts()(0).Split(" "c)(0))).Kill()
-        Assert.True(WaitFor(Function() Starts().Length = 2))
-    End Sub
 
     Private Sub Click(ByVal nButton As Integer, ByVal x As Integer, ByVal y As Integer)
         Process.Start(New ProcessStartInfo("xdotool", "mousemove " & x & " " & y & " click " & nButton) With {.UseShellExecute = False}).WaitForExit()

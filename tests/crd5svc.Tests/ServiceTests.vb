@@ -3,9 +3,9 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' Runs the built crd5svc.exe under mono-service from a temporary install folder (it finds crd5.exe
-''' and crdlive.dat beside itself), with Poll set to one second. crd5.exe there is a stand-in that
-''' writes its process id and arguments to starts.txt and waits. crdlive.dat is made from the
-''' editor's crd.dat and crdupgrade.dll.
+''' and crdlive.dat beside itself), with Poll set to one second. Except in the test of the real
+''' editor, crd5.exe there is a stand-in that writes its process id and arguments to starts.txt and
+''' waits. crdlive.dat is made from the editor's crd.dat and crdupgrade.dll.
 ''' </summary>
 Public Class ServiceTests
     Implements IDisposable
@@ -145,17 +145,6 @@ Public Class ServiceTests
     End Function
 
     <Fact>
-    Public Sub StartsTheEditorHiddenRestartsItWhenItExitsAndEndsItOnStop()
-        StartService()
-        Assert.True(WaitFor(Function() Starts().Length = 1))
-        Assert.EndsWith(" -hide", Starts()(0))
-        Process.GetProcessById(CInt(Starts()(0).Split(" "c)(0))).Kill()
-        Assert.True(WaitFor(Function() Starts().Length = 2))
-        StopService()
-        Assert.True(WaitFor(Function() Not Running(CInt(Starts()(1).Split(" "c)(0)))))
-    End Sub
-
-    <Fact>
     Public Sub CompactsTheLiveDatabaseWhenDueAndMovesTheDueTimeOnADay()
         Dim sFile = Path.Combine(sDir, "crdlive.dat")
         Dim oCon As New ADODB.Connection
@@ -235,10 +224,11 @@ Public Class ServiceTests
     ''' <summary>
     ''' The real crd5.exe of the install folder out/: each start with -hide makes one pass over the
     ''' due schedules of crdlive.dat and ends, and the service starts it again. The pass moves the
-    ''' due schedule's NextRun on; made due again, it is run by the next start.
+    ''' due schedule's NextRun on; made due again with tasks that write a file and then pause, it is
+    ''' run by the next start, which the service's stop ends in its pause.
     ''' </summary>
     <Fact>
-    Public Sub StartsTheRealEditorHiddenAndAgainWhenItHasEnded()
+    Public Sub StartsTheRealEditorHiddenAgainWhenItHasEndedAndEndsItOnStop()
         For Each f In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../out"))
             If Not f.EndsWith("crdlive.dat") Then File.Copy(f, Path.Combine(sDir, Path.GetFileName(f)), True)
         Next
@@ -248,12 +238,20 @@ Public Class ServiceTests
         oCon.Execute("INSERT INTO ScheduleAttr (ScheduleID,ReportID,PackID,AutoID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status,CalendarName) VALUES (104,0,0,4,'Daily','2020-01-01 00:00:00','2099-01-01 00:00:00','2020-01-01 09:00:00','09:00',0,0,'2020-01-01 23:59:00',1,'')")
         Dim fDone = Function() CDate(oCon.Execute("SELECT NextRun FROM ScheduleAttr").Fields(0).Value) > Date.Now
 
+        Dim sMark = Path.Combine(sDir, "running.txt")
+
         StartService()
 
         Try
             Assert.True(WaitFor(fDone))
+            oCon.Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,Msg,ReplaceFiles,OrderID) VALUES (1,104,'WriteFile','Mark','" & sMark & "','running',1,1)")
+            oCon.Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,PauseInt,OrderID) VALUES (2,104,'Pause','Wait',120,2)")
             oCon.Execute("UPDATE ScheduleAttr SET NextRun = '2020-01-01 09:00:00'")
-            Assert.True(WaitFor(fDone))
+            Assert.True(WaitFor(Function() File.Exists(sMark)))
+            Dim ps = Process.Start(New ProcessStartInfo("ps", "-o pid= --ppid " & nService) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim nChild = CInt(ps.StandardOutput.ReadToEnd().Trim())
+            StopService()
+            Assert.True(WaitFor(Function() Not Running(nChild)))
         Finally
             oCon.Close()
         End Try
