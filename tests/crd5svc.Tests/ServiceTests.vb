@@ -144,6 +144,18 @@ Public Class ServiceTests
         Return If(File.Exists(f), File.ReadAllLines(f), {})
     End Function
 
+    ''' <summary>Where no Poll interval is set, as on a fresh install, the service starts and starts the editor hidden.</summary>
+    <Fact>
+    Public Sub StartsWhereNoPollIsSet()
+        Using k = Registry.LocalMachine.CreateSubKey(sKey)
+            k.DeleteValue("Poll", False)
+            k.Flush()
+        End Using
+        StartService()
+        Assert.True(WaitFor(Function() Starts().Length = 1))
+        Assert.EndsWith(" -hide", Starts()(0))
+    End Sub
+
     <Fact>
     Public Sub CompactsTheLiveDatabaseWhenDueAndMovesTheDueTimeOnADay()
         Dim sFile = Path.Combine(sDir, "crdlive.dat")
