@@ -3,7 +3,8 @@ Imports crd5
 
 ''' <summary>
 ''' The jobs of the editor's own classes that carry rules: the automation wizard's schedule found
-''' due by the scheduler, _WriteData's answer and retry, and the desktop window's column layout.
+''' due by the scheduler, a single schedule's frequency changed in its properties, _WriteData's
+''' answer and retry, and the desktop window's column layout.
 ''' </summary>
 Public Class ScheduleTests
 
@@ -178,6 +179,49 @@ Public Class ScheduleTests
             TaskTests.Part(Of RadioButton)(schedule, "optWeekly").PerformClick()
             Assert.Equal(Date.Today.AddDays(5), TaskTests.Part(Of DateTimePicker)(schedule, "NextRun").Value.Date)
             host.Close()
+        End Using
+    End Sub
+    <Fact>
+    Public Sub SingleScheduleFromTheWizardTakesTheFrequencyChangedInItsProperties()
+        Using db As New TestDatabase, answers As New Answerer
+            db.Execute("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (10, 'Sales', 0)")
+            File.WriteAllText(Path.Combine(db.Folder, "sales.rpt"), "title: Sales")
+            Dim w As New frmWindow
+            TestDatabase.SetGlobal("oWindow", New frmWindow() {w})
+            TestDatabase.SetGlobal("nWindowCurrent", 0)
+            w.Show()
+
+            Dim wizard As New frmSingleScheduleWizard
+            AddHandler wizard.Shown, Sub()
+                                         TaskTests.Part(Of TextBox)(wizard, "txtName").Text = "Sales"
+                                         TaskTests.Part(Of TextBox)(wizard, "txtFolder").Text = "Sales"
+                                         TaskTests.Part(Of TextBox)(wizard, "txtFolder").Tag = 10
+                                         ' The report as the report pick leaves it.
+                                         TaskTests.Part(Of TextBox)(wizard, "txtDBLoc").Text = Path.Combine(db.Folder, "sales.rpt")
+                                         TaskTests.Part(Of Button)(wizard, "cmdNext").Enabled = True
+                                         ' A destination as the destination dialog leaves it for the wizard's list.
+                                         db.Execute("INSERT INTO DestinationAttr (DestinationID, ReportID, PackID, DestinationType, DestinationName, OutputFormat) VALUES (5, 99999, 99999, 'Disk', 'Out', 'Text (*.txt)')")
+                                         TaskTests.Part(Of ucDestination)(wizard, "UcDest").LoadAll()
+                                         For n As Integer = 1 To 6
+                                             TaskTests.Part(Of Button)(wizard, "cmdNext").PerformClick()
+                                         Next
+                                         TaskTests.Part(Of Button)(wizard, "cmdFinish").PerformClick()
+                                         If wizard.Visible Then wizard.Close()
+                                     End Sub
+            wizard.ShowDialog()
+
+            Dim nID As Integer = CInt(db.Value("SELECT ReportID FROM ReportAttr WHERE ReportTitle = 'Sales'"))
+            Assert.Equal("Daily", db.Value("SELECT Frequency FROM ScheduleAttr WHERE ReportID = " & nID))
+            Dim prop As New frmSingleProp
+            AddHandler prop.Shown, Sub()
+                                       TaskTests.Part(Of RadioButton)(TaskTests.Part(Of ucScheduleUpdate)(prop, "ucUpdate"), "optWeekly").PerformClick()
+                                       TaskTests.Part(Of Button)(prop, "cmdOK").PerformClick()
+                                       If prop.Visible Then prop.Close()
+                                   End Sub
+            prop.EditSchedule(nID)
+
+            Assert.Equal("Weekly", db.Value("SELECT Frequency FROM ScheduleAttr WHERE ReportID = " & nID))
+            w.Close()
         End Using
     End Sub
     <Fact>
