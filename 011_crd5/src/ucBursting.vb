@@ -44,7 +44,7 @@ Public Class ucBursting
     ''' Takes the first report object's value in the section and adds it to oCombo unless an equal
     ''' item is already there. The values "East", "West", "East" therefore give two items.
     ''' </summary>
-    Private Sub oSection_format(ByVal pFormattingInfo As Object)
+    Private Sub oSection_format(ByVal pFormattingInfo As Object) Handles oSection.Format
         Dim value As String
         Dim nControls As Integer
         Dim x As Integer = 0

@@ -176,12 +176,18 @@ namespace CRAXDRT
         }
     }
 
+    // A group header's Format is raised once a group as the report is formatted, with its field
+    // object holding that group's value.
+    public delegate void FormatEventHandler(object pFormattingInfo);
+
     public class Section
     {
         internal Section(string name) { Name = name; }
         public string Name { get; }
         public bool Suppress { get; set; }
         public ReportObjects ReportObjects { get; } = new ReportObjects();
+        public event FormatEventHandler Format;
+        internal void OnFormat() { Format?.Invoke(null); }
     }
 
     public class ReportObjects : IEnumerable
@@ -205,9 +211,10 @@ namespace CRAXDRT
 
     public class FieldObject
     {
-        internal FieldObject(object value) { Value = value; }
+        internal FieldObject(object value) { Field = Convert.ToString(value); Value = value; }
+        internal readonly string Field;
         public CRObjectKind Kind { get { return CRObjectKind.crFieldObject; } }
-        public object Value { get; }
+        public object Value { get; internal set; }
     }
 
     public class SubreportObject

@@ -14,17 +14,22 @@
 //   formula: Total | Sum({Orders.Amount})
 //   record selection: {Orders.Region} = "North"
 //   group selection: Sum({Orders.Amount}) > 0
-//   section: GH1 | North            (sections named GH... are group headers; the value is the
-//                                     group field the header shows)
-//   row: 1 | North | 10.5           (a data row; a report with no row is blank)
+//   section: GH1 | {Orders.Region}  (sections named GH... are group headers of the field named;
+//                                     as the report is formatted, a header's Format is raised once
+//                                     a group, its field object holding that group's value)
+//   row: 1 | North | 10.5           (a data row, its fields in the order of the tables' fields; a
+//                                     report with no row is blank)
 //   [subreport Details]             (the lines after it, up to the next [subreport ...], make the
 //                                     subreport, placed in the last section named before it)
+// Only the rows that each "{Table.Field} = value" of the record and group selection formulas keeps
+// are rendered (a term naming no field of the tables is left out).
 using System;
 using System.Collections.Generic;
 using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Text;
+using System.Text.RegularExpressions;
 
 namespace CRAXDRT
 {
@@ -205,11 +210,40 @@ namespace CRAXDRT
             foreach (var p in ParameterFields) lines.Add("Parameter " + p.ParameterFieldName + " = " + p.DescribeValues());
             if (RecordSelectionFormula.Length > 0) lines.Add("Record selection: " + RecordSelectionFormula);
             if (GroupSelectionFormula.Length > 0) lines.Add("Group selection: " + GroupSelectionFormula);
-            foreach (var row in Rows) lines.Add(string.Join("\t", row));
+            var rows = Selected();
+            foreach (var section in Sections)
+            {
+                var field = section.Name.StartsWith("GH", StringComparison.OrdinalIgnoreCase) ? section.ReportObjects.OfType<FieldObject>().FirstOrDefault() : null;
+                int at = field == null ? -1 : FieldIndex(field.Field);
+                if (at < 0) continue;
+                foreach (var value in rows.Where(r => at < r.Length).Select(r => r[at]).Distinct())
+                {
+                    field.Value = value;
+                    section.OnFormat();
+                }
+            }
+            foreach (var row in rows) lines.Add(string.Join("\t", row));
             foreach (var sub in subreports)
                 if (Sections.All(s => !s.Suppress || !s.ReportObjects.OfType<SubreportObject>().Any(o => o.SubReportName == sub.Key)))
                     lines.AddRange(sub.Value.Render().Select(l => "  " + l));
             return lines;
+        }
+
+        List<string[]> Selected()
+        {
+            var terms = Regex.Matches(RecordSelectionFormula + " " + GroupSelectionFormula,
+                @"\{([^}]+)\}\s*=\s*(?:'((?:[^']|'')*)'|""([^""]*)""|([^\s)]+))").Cast<Match>()
+                .Select(m => Tuple.Create(FieldIndex(m.Groups[1].Value), m.Groups[2].Success ? m.Groups[2].Value.Replace("''", "'") :
+                    m.Groups[3].Success ? m.Groups[3].Value : m.Groups[4].Value))
+                .Where(t => t.Item1 >= 0).ToList();
+            return Rows.Where(r => terms.All(t => t.Item1 < r.Length && r[t.Item1] == t.Item2)).ToList();
+        }
+
+        // A field's place in a row, by "Table.Field" (braces allowed); -1 for no field of the tables.
+        int FieldIndex(string name)
+        {
+            var fields = Database.Tables.SelectMany(t => t.Fields.Select(f => t.Name + "." + f.DatabaseFieldName)).ToList();
+            return fields.FindIndex(f => string.Equals(f, name.Trim('{', '}', ' '), StringComparison.OrdinalIgnoreCase));
         }
 
         public override string ToString() { return string.Join(Environment.NewLine, Render()); }

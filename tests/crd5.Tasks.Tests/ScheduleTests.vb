@@ -3,8 +3,9 @@ Imports crd5
 
 ''' <summary>
 ''' The jobs of the editor's own classes that carry rules: the automation wizard's schedule found
-''' due by the scheduler, a single schedule's frequency changed in its properties, _WriteData's
-''' answer and retry, and the desktop window's column layout.
+''' due by the scheduler, a single schedule's frequency changed in its properties, a bursting
+''' schedule's group values and its run, _WriteData's answer and retry, and the desktop window's
+''' column layout.
 ''' </summary>
 Public Class ScheduleTests
 
@@ -221,6 +222,65 @@ Public Class ScheduleTests
             prop.EditSchedule(nID)
 
             Assert.Equal("Weekly", db.Value("SELECT Frequency FROM ScheduleAttr WHERE ReportID = " & nID))
+            w.Close()
+        End Using
+    End Sub
+    <Fact>
+    Public Sub BurstingWizardListsTheGroupsAndItsRunExportsEachGroupToItsDestination()
+        Using db As New TestDatabase, answers As New Answerer
+            db.Execute("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (10, 'Sales', 0)")
+            Dim report As String = Path.Combine(db.Folder, "regions.rpt")
+            File.WriteAllLines(report, {"title: Regions", "table: Orders | sales.mdb | OrderID, Region, Amount", "section: GH1 | {Orders.Region}",
+                                        "row: 1 | North | 10.5", "row: 2 | South | 20", "row: 3 | North | 7"})
+            TestDatabase.SetGlobal("gnEdition", [Enum].Parse(GetType(clsMarsData).Assembly.GetType("crd5.MarsGlobal+gEdition"), "ENTERPRISEPROPLUS"))
+            TestDatabase.SetGlobal("oApp", New CRAXDRT.Application)
+            Dim w As New frmWindow
+            TestDatabase.SetGlobal("oWindow", New frmWindow() {w})
+            TestDatabase.SetGlobal("nWindowCurrent", 0)
+            w.Show()
+
+            Dim groups As String() = {}
+            Dim group As String = ""
+            answers.Fills("frmDestinationSelect") = Sub(dest)
+                                                         TaskTests.Part(Of ComboBox)(dest, "cmbDestination").Text = "Disk"
+                                                         TaskTests.Part(Of TextBox)(dest, "txtName").Text = group
+                                                         TaskTests.Part(Of TextBox)(dest, "txtDirectory").Text = Path.Combine(db.Folder, group) & "/"
+                                                         TaskTests.Part(Of ComboBox)(dest, "cmbFormat").Text = "Tab Seperated (*.txt)"
+                                                         TaskTests.Part(Of Button)(dest, "cmdOK").PerformClick()
+                                                     End Sub
+            Dim wizard As New frmBurstSchedule
+            AddHandler wizard.Shown, Sub()
+                                         TaskTests.Part(Of TextBox)(wizard, "txtName").Text = "Regions"
+                                         TaskTests.Part(Of TextBox)(wizard, "txtFolder").Text = "Sales"
+                                         TaskTests.Part(Of TextBox)(wizard, "txtFolder").Tag = 10
+                                         ' The report as the report pick leaves it.
+                                         TaskTests.Part(Of TextBox)(wizard, "txtDBLoc").Text = report
+                                         Dim burst As ucBursting = TaskTests.Part(Of ucBursting)(wizard, "UcDest")
+                                         burst.oRpt = New CRAXDRT.Application().OpenReport(report)
+                                         GetType(frmBurstSchedule).GetField("oRpt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(wizard, burst.oRpt)
+                                         TaskTests.Part(Of Button)(wizard, "cmdNext").Enabled = True
+                                         For n As Integer = 1 To 3
+                                             TaskTests.Part(Of Button)(wizard, "cmdNext").PerformClick()
+                                         Next
+                                         groups = TaskTests.Part(Of ComboBox)(burst, "cmbGroups").Items.Cast(Of Object).Select(Function(g) CStr(g)).ToArray
+                                         For Each group In groups
+                                             TaskTests.Part(Of ComboBox)(burst, "cmbGroups").Text = group
+                                             TaskTests.Part(Of ComboBox)(burst, "txtColumn").Text = "Orders.Region"
+                                             TaskTests.Part(Of Button)(burst, "cmdAdd").PerformClick()
+                                         Next
+                                         For n As Integer = 1 To 3
+                                             TaskTests.Part(Of Button)(wizard, "cmdNext").PerformClick()
+                                         Next
+                                         TaskTests.Part(Of Button)(wizard, "cmdFinish").PerformClick()
+                                         If wizard.Visible Then wizard.Close()
+                                     End Sub
+            wizard.ShowDialog()
+
+            Assert.Equal({"North", "South"}, groups)
+            Dim nID As Integer = CInt(db.Value("SELECT ReportID FROM ReportAttr WHERE ReportTitle = 'Regions'"))
+            Assert.True(New clsMarsReport()._RunBurstingSchedule(nID), CStr(TestDatabase.GetGlobal("gErrorDesc")))
+            Assert.Equal({"1", "3"}, File.ReadAllLines(Path.Combine(db.Folder, "North", "Regions.txt")).Where(Function(l) l.Contains(vbTab)).Select(Function(l) l.Split(vbTab)(0)).ToArray)
+            Assert.Equal({"2"}, File.ReadAllLines(Path.Combine(db.Folder, "South", "Regions.txt")).Where(Function(l) l.Contains(vbTab)).Select(Function(l) l.Split(vbTab)(0)).ToArray)
             w.Close()
         End Using
     End Sub

@@ -89,8 +89,9 @@ End Class
 
 ''' <summary>
 ''' Answers the dialogs the editor shows while a test drives it: Yes (else OK) to message boxes,
-''' the queued texts to input boxes, the folder with the Tag FolderTag to the folder picker, and
-''' closes the forms named in Closes; keeps the text of each message shown.
+''' the queued texts to input boxes, the folder with the Tag FolderTag to the folder picker, closes
+''' the forms named in Closes and fills those named in Fills (the fill presses OK); keeps the text
+''' of each message shown.
 ''' </summary>
 Public Class Answerer
     Implements IDisposable
@@ -98,6 +99,7 @@ Public Class Answerer
     Public ReadOnly Shown As New List(Of String)
     Public ReadOnly Inputs As New Queue(Of String)
     Public ReadOnly Closes As New List(Of String)
+    Public ReadOnly Fills As New Dictionary(Of String, Action(Of Form))
     Public FolderTag As String = ""
     Private WithEvents Clock As New Timer With {.Interval = 100}
 
@@ -131,6 +133,7 @@ Public Class Answerer
                     parts.OfType(Of Button).First(Function(b) b.Name = "cmdOK").PerformClick()
                 Case Else
                     If Closes.Contains(box.GetType.Name) Then box.Close()
+                    If Fills.ContainsKey(box.GetType.Name) Then Fills(box.GetType.Name)(box)
             End Select
         Next
         Clock.Start()
