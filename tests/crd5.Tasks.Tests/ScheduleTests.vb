@@ -4,8 +4,8 @@ Imports crd5
 ''' <summary>
 ''' The jobs of the editor's own classes that carry rules: the automation wizard's schedule found
 ''' due by the scheduler, a single schedule's frequency changed in its properties, a bursting
-''' schedule's group values and its run, _WriteData's answer and retry, and the desktop window's
-''' column layout.
+''' schedule's group values and its run, the system monitor's list of the schedules being processed,
+''' _WriteData's answer and retry, and the desktop window's column layout.
 ''' </summary>
 Public Class ScheduleTests
 
@@ -162,6 +162,21 @@ Public Class ScheduleTests
             cluster._RunCluster()
 
             Assert.Equal({"20 alpha", "21 beta", "22 alpha", "23 OLD"}, db.Values("SELECT ReportID || ' ' || PCName FROM TaskManager ORDER BY ReportID").Select(Function(v) CStr(v)).ToArray)
+        End Using
+    End Sub
+    <Fact>
+    Public Sub SystemMonitorListsTheSchedulesBeingProcessed()
+        Using db As New TestDatabase
+            db.Execute("INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, Dynamic, Bursting) VALUES (20, 'Invoices', 0, 0, 0, 0);" &
+                "INSERT INTO PackageAttr (PackID, PackageName, Parent) VALUES (40, 'Daily Pack', 0);" &
+                "INSERT INTO TaskManager (MonitorID, ReportID, PackID, EntryDate, PCName, Status) VALUES (1, 20, 0, '2020-01-01 09:00:00', 'alpha', 'Processing...');" &
+                "INSERT INTO TaskManager (MonitorID, ReportID, PackID, EntryDate, PCName, Status) VALUES (2, 0, 40, '2020-01-01 09:00:00', 'beta', 'Pending')")
+            Dim monitor As New frmSystemMonitor
+            monitor.Show()
+            monitor.ScheduleMonitor("Being Processed")
+
+            Assert.Equal({"Invoices Report:20 alpha", "Daily Pack Package:40 beta"}, TaskTests.Part(Of ListView)(monitor, "lsvTaskManager").Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & CStr(i.Tag) & " " & i.SubItems(2).Text).ToArray)
+            monitor.Close()
         End Using
     End Sub
     <Fact>
