@@ -7,7 +7,8 @@ Imports crd5
 ''' <summary>
 ''' The desktop window (frmWindow) on a database holding a folder "Sales" (10) with a sub folder
 ''' (11), a single schedule (20), a package (40), an automation schedule (50) and an event-based
-''' schedule (60), and a folder "Archive" (12) on the desktop; and the FTP destination's Test button.
+''' schedule (60), and a folder "Archive" (12) on the desktop, in its icon and details views; and the
+''' FTP destination's Test button.
 ''' </summary>
 Public Class DesktopWindowTests
     Const Contents As String =
@@ -158,6 +159,32 @@ Public Class DesktopWindowTests
 
             Assert.Equal(12L, CLng(db.Value("SELECT Parent FROM Folders WHERE FolderID = 11")))
             w.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DetailsViewListsThePackagesAndThePackedReportsOwners()
+        Using db As New TestDatabase
+            db.Execute(Contents & ";INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, PackOrderID, Dynamic, Bursting, Owner) VALUES (41, '1:Orders', 0, 40, 1, 0, 0, 'clerk');" &
+                "INSERT INTO PackagedReportAttr (AttrID, PackID, ReportID, Status) VALUES (42, 40, 41, 1)")
+            Dim key As String = CStr(TestDatabase.GetGlobal("sKey"))
+            Dim style As Object = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(key).GetValue("WindowViewStyle")
+            Microsoft.Win32.Registry.LocalMachine.CreateSubKey(key).SetValue("WindowViewStyle", "Details")
+            Try
+                Dim w As frmWindow = OpenWindow("Folder:10")
+                Assert.Contains("Package:40", Listed(w))
+
+                Dim tree As TreeView = Part(Of TreeView)(w, "tvFolders")
+                tree.SelectedNode = Answerer.Nodes(tree.Nodes).First(Function(n) CStr(n.Tag) = "Package:40")
+                Dim packed As ListViewItem = Part(Of ListView)(w, "lsvWindow").Items(0)
+                Assert.Equal("Packed Report:41|clerk", packed.Tag & "|" & packed.SubItems(1).Text)
+                w.Close()
+            Finally
+                Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(key)
+                    k.DeleteValue("frmWindowColumns", False)
+                    If style Is Nothing Then k.DeleteValue("WindowViewStyle", False) Else k.SetValue("WindowViewStyle", style)
+                End Using
+            End Try
         End Using
     End Sub
 
