@@ -163,6 +163,26 @@ Public Class DesktopWindowTests
     End Sub
 
     <Fact>
+    Public Sub CopyAndPasteAReportCopiesItsSubreportSettings()
+        Using db As New TestDatabase, answers As New Answerer
+            db.Execute(Contents)
+            File.WriteAllText(Path.Combine(db.Folder, "sales.rpt"), "title: Sales")
+            db.Execute("UPDATE ReportAttr SET DatabasePath = '" & Path.Combine(db.Folder, "sales.rpt") & "' WHERE ReportID = 20;" &
+                "INSERT INTO SubReportParameters (SubParID, ReportID, SubName, ParName, ParValue, ParType) VALUES (70, 20, 'Details', 'Region', 'North', 0);" &
+                "INSERT INTO SubReportLogin (SubLoginID, ReportID, SubName, RptServer, RptDatabase, RptUserID, RptPassword) VALUES (71, 20, 'Details', 'db1', 'sales', 'crd', '')")
+            answers.Inputs.Enqueue("Invoices 2")
+            Dim w As frmWindow = OpenWindow("Folder:10")
+
+            Choose(w, "Report:20", "mnuReportCopy")
+            Part(Of MenuItem)(w, "mnuReportPaste").PerformClick()
+
+            Dim copy As Object = db.Value("SELECT ReportID FROM ReportAttr WHERE ReportTitle = 'Invoices 2'")
+            Assert.Equal("Region=North|crd", db.Value("SELECT p.ParName || '=' || p.ParValue || '|' || l.RptUserID FROM SubReportParameters p INNER JOIN SubReportLogin l ON p.ReportID = l.ReportID WHERE p.ReportID = " & copy))
+            w.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DetailsViewListsThePackagesAndThePackedReportsOwners()
         Using db As New TestDatabase
             db.Execute(Contents & ";INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, PackOrderID, Dynamic, Bursting, Owner) VALUES (41, '1:Orders', 0, 40, 1, 0, 0, 'clerk');" &
