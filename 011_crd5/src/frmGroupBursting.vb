@@ -154,7 +154,7 @@ Public Class frmGroupBursting
     ''' Adds the section's first report object value to the combo only when no existing item equals
     ''' it, so East, West, East yields East and West.
     ''' </summary>
-    Private Sub oSection_format(ByVal pFormattingInfo As Object)
+    Private Sub oSection_format(ByVal pFormattingInfo As Object) Handles oSection.Format
         Dim lstGroups As ComboBox.ObjectCollection
 
         Dim sGrpName As String

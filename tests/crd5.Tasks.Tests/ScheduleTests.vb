@@ -299,6 +299,19 @@ Public Class ScheduleTests
             w.Close()
         End Using
     End Sub
+    ''' <summary>An email destination's group bursting dialog lists the report's group values.</summary>
+    <Fact>
+    Public Sub GroupBurstingDialogListsTheReportsGroups()
+        Using db As New TestDatabase
+            Dim report As String = Path.Combine(db.Folder, "regions.rpt")
+            File.WriteAllLines(report, {"title: Regions", "table: Orders | sales.mdb | OrderID, Region", "section: GH1 | {Orders.Region}", "row: 1 | North", "row: 2 | South", "row: 3 | North"})
+            Dim f As New frmGroupBursting With {.oRpt = New CRAXDRT.Application().OpenReport(report)}
+            f.Show()
+            TaskTests.Part(Of Button)(f, "cmdGet").PerformClick()
+            Assert.Equal({"North", "South"}, TaskTests.Part(Of ComboBox)(f, "cmbGroups").Items.Cast(Of Object).Select(Function(g) CStr(g)).ToArray)
+            f.Close()
+        End Using
+    End Sub
     <Fact>
     Public Sub AutomationPropertiesShowTheScheduleAndKeepWhatIsNotChanged()
         Using db As New TestDatabase
