@@ -70,7 +70,7 @@ Public Class NineOrTenTests
         Dim oApp = Start("")
         ' No Crystal key in the registry: version 8.5, accepted with Yes.
         Answer(oApp, "Crystal Versions")
-        Answer(oApp, "nineorten")
+        Answer(oApp, "NineOrTen")
         Assert.True(oApp.WaitForExit(30000))
 
         Assert.Equal("crd5 for 8.5", File.ReadAllText(Path.Combine(sDir, "crd5.exe")))
