@@ -354,9 +354,10 @@ ExitNow:
             File.Copy(sPath, sFolder)
 
             sCols = "DeferID,DestinationID,DueDate,FilePath,FileName"
-            ' DueDate is the current time plus nDefer hours, written as date text. A second
-            ' _CreateDataID call supplies DeferID, apart from the ID used in the file name.
-            sVals = oData._CreateDataID & "," & DestinationID & ",'" & Now.AddHours(nDefer) & "','" & SQLPrepare(sFolder) & "','" & SQLPrepare(sFileTitle) & "'"
+            ' DueDate is the current time plus nDefer hours, in the ConDateTime form that
+            ' _ScheduleDeferred compares it in. A second _CreateDataID call supplies DeferID, apart
+            ' from the ID used in the file name.
+            sVals = oData._CreateDataID & "," & DestinationID & ",'" & ConDateTime(Now.AddHours(nDefer)) & "','" & SQLPrepare(sFolder) & "','" & SQLPrepare(sFileTitle) & "'"
 
             Dim sSQL As String = "INSERT INTO DeferDeliveryAttr (" & sCols & ") VALUES (" & sVals & ")"
 

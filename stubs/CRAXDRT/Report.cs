@@ -23,9 +23,11 @@
 //                                     subreport, placed in the last section named before it)
 //   value: Region | South           (a current value of a parameter, and a current range with its
 //   range: Amount | 5 | 20 | 3       CRRangeInfo flags; a login property of a table: an export
-//   login: Orders | User ID | sa     in the engine's own format saves the report with them)
+//   login: Orders | User ID | sa     in the engine's own format saves the report with them, the
+//                                     password left out)
 // Only the rows that each "{Table.Field} = value" of the record and group selection formulas keeps
-// are rendered (a term naming no field of the tables is left out).
+// are rendered (a term naming no field of the tables is left out; a value may stand in ToNumber(...)
+// or cdate('...')). The Excel formats are written as a workbook.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -137,10 +139,11 @@ namespace CRAXDRT
 
         public void DiscardSavedData() { }
 
-        // A two-dimensional array [field, row]; a report with no rows gives one empty cell.
+        // A two-dimensional array [field, row] of the rows the report selects; a report with no
+        // such rows gives one empty cell.
         public object GetNextRows(int StartRowN, int NRows)
         {
-            var rows = Rows.Skip(Math.Max(StartRowN, 0)).Take(NRows).ToList();
+            var rows = Selected().Skip(Math.Max(StartRowN, 0)).Take(NRows).ToList();
             if (rows.Count == 0) return new object[1, 1];
             var result = new object[rows.Max(r => r.Length), rows.Count];
             for (int r = 0; r < rows.Count; r++)
@@ -178,6 +181,15 @@ namespace CRAXDRT
             {
                 case CRExportFormatType.crEFTPortableDocFormat:
                     PdfWriter.Write(file, ReportTitle, lines, PaperSize, PaperOrientation);
+                    break;
+                case CRExportFormatType.crEFTExcel50:
+                case CRExportFormatType.crEFTExcel50Tabular:
+                case CRExportFormatType.crEFTExcel70:
+                case CRExportFormatType.crEFTExcel70Tabular:
+                case CRExportFormatType.crEFTExcel80:
+                case CRExportFormatType.crEFTExcel80Tabular:
+                case CRExportFormatType.crEFTExcel97:
+                    WorkbookWriter.Write(file, lines);
                     break;
                 case CRExportFormatType.crEFTCrystalReport:
                     File.WriteAllLines(file, Save());
@@ -240,7 +252,7 @@ namespace CRAXDRT
         }
 
         // The report in its own file format as it stands, with the parameter values, selection
-        // formulas and logins set on it; its subreports follow its last section.
+        // formulas and logins (but no password) set on it; its subreports follow its last section.
         internal List<string> Save()
         {
             var lines = new List<string> { "title: " + ReportTitle };
@@ -255,7 +267,7 @@ namespace CRAXDRT
                 lines.Add("section: " + s.Name + string.Concat(s.ReportObjects.OfType<FieldObject>().Take(1).Select(o => " | " + o.Field)));
             foreach (var row in Rows) lines.Add("row: " + string.Join(" | ", row));
             foreach (var t in Database.Tables)
-                lines.AddRange(t.ConnectionProperties.Select(c => "login: " + t.Name + " | " + c.Name + " | " + Text.Format(c.Value)));
+                lines.AddRange(t.ConnectionProperties.Where(c => !string.Equals(c.Name, "password", StringComparison.OrdinalIgnoreCase)).Select(c => "login: " + t.Name + " | " + c.Name + " | " + Text.Format(c.Value)));
             foreach (var sub in subreports)
             {
                 lines.Add("[subreport " + sub.Key + "]");
@@ -267,9 +279,10 @@ namespace CRAXDRT
         List<string[]> Selected()
         {
             var terms = Regex.Matches(RecordSelectionFormula + " " + GroupSelectionFormula,
-                @"\{([^}]+)\}\s*=\s*(?:'((?:[^']|'')*)'|""([^""]*)""|([^\s)]+))").Cast<Match>()
+                @"\{([^}]+)\}\s*=\s*(?:'((?:[^']|'')*)'|(?i:cdate)\('((?:[^']|'')*)'\)|""([^""]*)""|(?i:tonumber)\(([^)]*)\)|([^\s)]+))").Cast<Match>()
                 .Select(m => Tuple.Create(FieldIndex(m.Groups[1].Value), m.Groups[2].Success ? m.Groups[2].Value.Replace("''", "'") :
-                    m.Groups[3].Success ? m.Groups[3].Value : m.Groups[4].Value))
+                    m.Groups[3].Success ? m.Groups[3].Value.Replace("''", "'") : m.Groups[4].Success ? m.Groups[4].Value :
+                    m.Groups[5].Success ? m.Groups[5].Value.Trim() : m.Groups[6].Value))
                 .Where(t => t.Item1 >= 0).ToList();
             return Rows.Where(r => terms.All(t => t.Item1 < r.Length && r[t.Item1] == t.Item2)).ToList();
         }

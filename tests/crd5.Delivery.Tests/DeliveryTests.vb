@@ -2,6 +2,8 @@ Imports System.IO
 Imports System.IO.Compression
 Imports System.Net
 Imports System.Net.Sockets
+Imports DocumentFormat.OpenXml.Packaging
+Imports Xlsx = DocumentFormat.OpenXml.Spreadsheet
 Imports Org.BouncyCastle.Bcpg
 Imports Org.BouncyCastle.Bcpg.OpenPgp
 Imports Org.BouncyCastle.Security
@@ -42,6 +44,32 @@ Public Class DeliveryTests
         Run = New crd5.clsMarsReport()._RunSingleSchedule(1)
         Assert.True(Run, CStr(TestDatabase.GetGlobal("gErrorDesc")))
     End Function
+
+    ''' <summary>A password as the editor stores it (MarsCommon._EncryptDBValue).</summary>
+    Private Shared Function Encrypted(ByVal sValue As String) As String
+        Return CStr(GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsCommon").GetMethod("_EncryptDBValue").Invoke(Nothing, {sValue}))
+    End Function
+
+    ''' <summary>Runs work with settings under the program's registry key (names and values in turn), then puts them back.</summary>
+    Private Shared Sub WithSettings(ByVal work As Action, ByVal ParamArray oSettings() As Object)
+        Dim sKey = CStr(TestDatabase.GetGlobal("sKey"))
+        Dim saved As New List(Of Object)
+        Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey)
+            For n = 0 To oSettings.Length - 1 Step 2
+                saved.Add(k.GetValue(CStr(oSettings(n))))
+                k.SetValue(CStr(oSettings(n)), oSettings(n + 1))
+            Next
+        End Using
+        Try
+            work()
+        Finally
+            Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey)
+                For n = 0 To oSettings.Length - 1 Step 2
+                    If saved(n \ 2) Is Nothing Then k.DeleteValue(CStr(oSettings(n)), False) Else k.SetValue(CStr(oSettings(n)), saved(n \ 2))
+                Next
+            End Using
+        End Try
+    End Sub
 
     <Fact>
     Public Sub SingleScheduleExportsAPdfIntoTheFolder()
@@ -133,9 +161,12 @@ Public Class DeliveryTests
 
     ''' <summary>
     ''' A one-message SMTP server on 127.0.0.1:25 (the port the mail component uses): it answers
-    ''' every command with 250 and keeps the text sent after DATA.
+    ''' every command with 250 and keeps the text sent after DATA. The program sends by SMTP, and
+    ''' the server is named Local in its SMTP servers.
     ''' </summary>
-    Private Shared Function SmtpServer() As Threading.Tasks.Task(Of String)
+    Private Function SmtpServer() As Threading.Tasks.Task(Of String)
+        TestDatabase.SetGlobal("MailType", [Enum].Parse(GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsGlobal+gMailType"), "SMTP"))
+        db.Execute("INSERT INTO SMTPServers (SMTPID,SMTPName,SMTPServer,SMTPSenderName,SMTPSenderAddress,SMTPUser,SMTPPassword,SMTPTimeout,IsBackup) VALUES (1,'Local','127.0.0.1','CRD','crd@example.com','','',30,0)")
         Dim listener As New TcpListener(IPAddress.Loopback, 25)
         listener.Start()
         Return Threading.Tasks.Task.Run(Function()
@@ -160,19 +191,22 @@ Public Class DeliveryTests
                                         End Function)
     End Function
 
+    ''' <summary>The message the SMTP server received, once it has.</summary>
+    Private Shared Function MailReceived(ByVal received As Threading.Tasks.Task(Of String)) As MimeKit.MimeMessage
+        Assert.True(received.Wait(30000))
+        Return MimeKit.MimeMessage.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes(received.Result)))
+    End Function
+
     ''' <summary>
     ''' An email destination sends the report, exported as text with the stored parameter value and
     ''' selection formula, through a named SMTP server.
     ''' </summary>
     <Fact>
     Public Sub SingleScheduleEmailsTheReportBySmtp()
-        TestDatabase.SetGlobal("MailType", [Enum].Parse(GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsGlobal+gMailType"), "SMTP"))
-        db.Execute("INSERT INTO SMTPServers (SMTPID,SMTPName,SMTPServer,SMTPSenderName,SMTPSenderAddress,SMTPUser,SMTPPassword,SMTPTimeout,IsBackup) VALUES (1,'Local','127.0.0.1','CRD','crd@example.com','','',30,0)")
         Destination("Email", "Text (*.txt)", "SendTo,Cc,Bcc,Subject,Message,MailFormat,SMTPServer", "'sales@example.com','','','Sales report','Attached.','TEXT','Local'")
         Dim received = SmtpServer()
         Run()
-        Assert.True(received.Wait(30000))
-        Dim mail = MimeKit.MimeMessage.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes(received.Result)))
+        Dim mail = MailReceived(received)
         Assert.Equal("Sales report", mail.Subject)
         Assert.Equal("sales@example.com", mail.To.Mailboxes.Single.Address)
         Assert.Equal("crd@example.com", mail.From.Mailboxes.Single.Address)
@@ -181,6 +215,83 @@ Public Class DeliveryTests
         Dim body As New MemoryStream
         part.Content.DecodeTo(body)
         Assert.Contains("Parameter Region = South" & vbLf & "Record selection: {Orders.Region} = ""South""", Text.Encoding.UTF8.GetString(body.ToArray).Replace(vbCr, ""))
+    End Sub
+
+    ''' <summary>An embedded email without its attachment holds the report in its body and attaches nothing.</summary>
+    <Fact>
+    Public Sub EmbeddedEmailWithoutAttachmentAttachesNothing()
+        Destination("Email", "Text (*.txt)", "SendTo,Cc,Bcc,Subject,Message,MailFormat,SMTPServer", "'sales@example.com','','','Sales report','','TEXT','Local'")
+        db.Execute("UPDATE DestinationAttr SET Embed = 1, IncludeAttach = 0")
+        Dim received = SmtpServer()
+        Run()
+        Dim mail = MailReceived(received)
+        Assert.Empty(mail.Attachments)
+        Assert.Contains("Record selection: {Orders.Region} = ""South""", mail.TextBody)
+    End Sub
+
+    ''' <summary>
+    ''' A report that its selection formula leaves without rows is blank: with a blank-report alert
+    ''' it is not delivered, and the alert is mailed through the SMTP server of the settings.
+    ''' </summary>
+    <Fact>
+    Public Sub BlankReportIsNotDeliveredAndMailsItsAlert()
+        File.WriteAllLines(sDir & "sales.rpt", {"title: Sales", "table: Orders | sales.mdb | OrderID, Region, Amount", "parameter: Region | string | discrete | single | North", "row: 1 | South | 10.5"})
+        db.Execute("UPDATE ReportAttr SET CheckBlank = 1, SelectionFormula = '{Orders.Region} = ''Nowhere''';" &
+                   "INSERT INTO BlankReportAlert (BlankID,ReportID,PackID,[Type],[To],Subject,Msg) VALUES (1,1,0,'Alert','boss@example.com','Blank sales','Nothing sold')")
+        Destination("Disk", "Text (*.txt)", "OutputPath", "'" & sDir & "single/'")
+        Dim received = SmtpServer()
+        WithSettings(Sub() Run(), "SMTPServer", "127.0.0.1", "SMTPSenderAddress", "crd@example.com", "SMTPPassword", New crd5.clsMarsSecurity()._Encrypt(""))
+        Assert.Equal("Blank sales", MailReceived(received).Subject)
+        Assert.False(File.Exists(sDir & "single/Sales.txt"))
+    End Sub
+
+    ''' <summary>
+    ''' A destination deferred by an hour is stored by its run and left by the deferred-delivery
+    ''' pass; once its due time has passed, the pass delivers it.
+    ''' </summary>
+    <Fact>
+    Public Sub DeferredDestinationIsDeliveredOnceDue()
+        Destination("Disk", "Text (*.txt)", "OutputPath,DeferDelivery,DeferBy", "'" & sDir & "single/',1,'1'")
+        Run()
+        Dim oScheduler As New crd5.clsMarsScheduler
+        oScheduler._ScheduleDeferred()
+        Assert.False(File.Exists(sDir & "single/Sales.txt"))
+        db.Execute("UPDATE DeferDeliveryAttr SET DueDate = '2020-01-01 00:00:00'")
+        oScheduler._ScheduleDeferred()
+        Assert.Contains("Record selection: {Orders.Region} = ""South""", File.ReadAllText(sDir & "single/Sales.txt"))
+    End Sub
+
+    ''' <summary>
+    ''' An Excel destination bursting on a numeric group column, with Protect Excel on, delivers one
+    ''' workbook with a worksheet a group, named as the program names numeric groups and holding just
+    ''' that group's rows, protected by the password stored.
+    ''' </summary>
+    <Fact>
+    Public Sub SingleScheduleBurstsAProtectedWorkbookByGroup()
+        File.WriteAllLines(sDir & "sales.rpt", {"title: Sales", "table: Orders | sales.mdb | Store, Amount", "parameter: Region | string | discrete | single | North", "section: GH1 | {Orders.Store}", "row: 12 | 10.5", "row: 7 | 3", "row: 12 | 4"})
+        Destination("Disk", "MS Excel 97-2000 (*.xls)", "OutputPath", "'" & sDir & "single/'")
+        db.Execute("INSERT INTO ReportOptions (OptionID,DestinationID,ExcelBursting,ExcelBurstColumn,ProtectExcel,ExcelPassword) VALUES (1,10,1,'Orders.Store',1,'" & Encrypted("secret") & "')")
+        Run()
+        Using book = SpreadsheetDocument.Open(sDir & "single/Sales.xls", False)
+            Assert.NotNull(book.WorkbookPart.Workbook.WorkbookProtection)
+            Dim sheets = book.WorkbookPart.Workbook.Sheets.Elements(Of Xlsx.Sheet).ToDictionary(Function(s) s.Name.Value,
+                Function(s) CType(book.WorkbookPart.GetPartById(s.Id), WorksheetPart).Worksheet.Descendants(Of Xlsx.Row).Where(Function(r) r.Elements(Of Xlsx.Cell).Count = 2).Select(Function(r) String.Join("|", r.Elements(Of Xlsx.Cell).Select(Function(c) c.InnerText))).ToArray)
+            Assert.Equal({"{12}", "{7}"}, sheets.Keys.ToArray)
+            Assert.Equal({"12|10.5", "12|4"}, sheets("{12}"))
+            Assert.Equal({"7|3"}, sheets("{7}"))
+        End Using
+    End Sub
+
+    ''' <summary>A report exported in the engine's own format keeps its tables' logins, but not their passwords.</summary>
+    <Fact>
+    Public Sub SavedReportHoldsNoPassword()
+        File.AppendAllLines(sDir & "sales.rpt", {"table: Orders | sales.mdb | OrderID, Region, Amount"})
+        db.Execute("INSERT INTO ReportTable (RptTableID,ReportID,TableName,RptUserID,RptPassword,RptServer,RptDatabase) VALUES (1,1,'Orders','sa','" & Encrypted("secret") & "','','')")
+        Destination("Disk", "Crystal Reports (*.rpt)", "OutputPath", "'" & sDir & "single/'")
+        Run()
+        Dim sSaved = File.ReadAllText(sDir & "single/Sales.rpt")
+        Assert.Contains("login: Orders | User ID | sa", sSaved)
+        Assert.DoesNotContain("secret", sSaved)
     End Sub
 
     ''' <summary>An FTP destination uploads the export to the server's folder (the engine always uses port 21).</summary>
@@ -234,16 +345,7 @@ Public Class DeliveryTests
         File.WriteAllText(sDir & "pdf/a.pdf", "%PDF")
         File.WriteAllText(sDir & "pdf/b.pdf", "%PDF")
         db.Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,FileList,ReplaceFiles,OrderID) VALUES (41,101,'MergePDF','Merge','" & sDir & "merged.pdf','" & sDir & "pdf/*.pdf|',1,1)")
-        Dim sKey = CStr(TestDatabase.GetGlobal("sKey"))
-        Dim saved = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).GetValue("ErrorHandle")
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).SetValue("ErrorHandle", "log")
-        Try
-            Assert.False(New crd5.clsMarsTask().ProcessTasks(101, "NONE"))
-        Finally
-            Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey)
-                If saved Is Nothing Then k.DeleteValue("ErrorHandle", False) Else k.SetValue("ErrorHandle", saved)
-            End Using
-        End Try
+        WithSettings(Sub() Assert.False(New crd5.clsMarsTask().ProcessTasks(101, "NONE")), "ErrorHandle", "log")
         Assert.Contains("Error Description: Task Execution: Merge PDF[Merge] - Could not obtain a license for the PDF Libary", File.ReadAllText(sDir & "crderror.log"))
         Assert.False(File.Exists(sDir & "merged.pdf"))
     End Sub
@@ -270,16 +372,7 @@ Public Class DeliveryTests
     Public Sub SingleScheduleTextsTheReport()
         Destination("SMS", "Text (*.txt)", "SendTo,Message", "'07700900123','Sales:'")
         db.Execute("UPDATE DestinationAttr SET SendTo = SendTo || char(59) || '07700900456'")
-        Dim sKey = CStr(TestDatabase.GetGlobal("sKey"))
-        Dim saved = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).GetValue("SMSCPassword")
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).SetValue("SMSCPassword", New crd5.clsMarsSecurity()._Encrypt(""))
-        Try
-            Run()
-        Finally
-            Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey)
-                If saved Is Nothing Then k.DeleteValue("SMSCPassword", False) Else k.SetValue("SMSCPassword", saved)
-            End Using
-        End Try
+        WithSettings(Sub() Run(), "SMSCPassword", New crd5.clsMarsSecurity()._Encrypt(""))
         For Each sNumber In {"07700900123", "07700900456"}
             Assert.Contains(" to " & sNumber & ": Sales: Sales" & vbLf & "Parameter Region = South", File.ReadAllText(sDir & "sms.log").Replace(vbCr, ""))
         Next
