@@ -208,6 +208,9 @@ Partial Public Class clsMain
             oRS.Close()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message & vbCrLf & Err.Number & vbCrLf & _
+            System.Reflection.MethodInfo.GetCurrentMethod.Name, Application.ProductName, _
+            MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
 
@@ -227,13 +230,18 @@ Partial Public Class clsMain
 		Try
             oRS.Open(SQL, ocrd5, 0, 1)
         Catch
+            If ocrd4.State <> ObjectStateEnum.adStateClosed Then ocrd4.Close()
+            If ocrd5.State <> ObjectStateEnum.adStateClosed Then ocrd5.Close()
             _Connect()
             oRS.Open(SQL, ocrd5, 0, 1)
         End Try
 
         If oRS.EOF = False Then
-            Return oRS(0).Value
+            Dim FoundID As Int32 = oRS(0).Value
+            oRS.Close()
+            Return FoundID
         Else
+            oRS.Close()
             Dim FolderID As Integer = _CreateDataID()
 
             SQL = "INSERT INTO Folders(FolderID,FolderName,Parent) VALUES (" & _
@@ -506,10 +514,10 @@ Partial Public Class clsMain
 
         Dim FROM_CRD_SMTPPassword As String
 
-        ' Both target paths come from replacing the database file name in the lowercased path, so
-        ' they only change when the files carry exactly these names. An existing file in version 5
-        ' is overwritten.
-        File.Copy(crd4path.ToLower.Replace("reportdesklive.dat", "defmail.crd"), crd5path.ToLower.Replace("crdlive.dat", "defmsg.crd"), True)
+        ' The source path comes from replacing the database file name in the lowercased path, so
+        ' it only changes when the file carries exactly this name. The target is defmsg.crd in the
+        ' folder of the version 5 database. An existing file in version 5 is overwritten.
+        File.Copy(crd4path.ToLower.Replace("reportdesklive.dat", "defmail.crd"), Path.Combine(Path.GetDirectoryName(crd5path), "defmsg.crd"), True)
 
         lsv.Items.Clear()
         _Status("Importing application settings...")
@@ -805,6 +813,7 @@ Partial Public Class clsMain
                 ' Program tasks keep their type; the path and arguments are copied and the window
                 ' style is always Normal.
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'Program' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
+                If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
                 oRS2.Open(SQL, ocrd4, 0, 1)
 
                 Do While oRS2.EOF = False
@@ -836,6 +845,7 @@ Partial Public Class clsMain
                 ' Rename File tasks become RenameFile, with attach stored in ProgramPath and body
                 ' in FileList.
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'Rename File' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
+                If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
                 oRS2.Open(SQL, ocrd4, 0, 1)
 
                 Do While oRS2.EOF = False
@@ -867,6 +877,7 @@ Partial Public Class clsMain
             Try
                 ' Wait tasks become Pause, and taskdelay is inserted unquoted into PauseInt.
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'Wait' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
+                If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
                 oRS2.Open(SQL, ocrd4, 0, 1)
                 Do While oRS2.EOF = False
                     AlertTo = SQLPrepare(oRS2("aftertype").Value)
@@ -897,6 +908,7 @@ Partial Public Class clsMain
             Try
 
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'File' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
+                If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
                 oRS2.Open(SQL, ocrd4, 0, 1)
 
                 Do While oRS2.EOF = False
@@ -940,6 +952,7 @@ Partial Public Class clsMain
             End Try
             Try
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'SQL' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
+                If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
                 oRS2.Open(SQL, ocrd4, 0, 1)
 
                 Do While oRS2.EOF = False

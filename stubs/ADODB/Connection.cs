@@ -27,6 +27,7 @@ namespace ADODB
     public enum ParameterDirectionEnum { adParamInput = 1 }
     public enum PersistFormatEnum { adPersistADTG = 0, adPersistXML = 1 }
     public enum SchemaEnum { adSchemaTables = 20 }
+    public enum ObjectStateEnum { adStateClosed = 0, adStateOpen = 1 }
     public enum DataTypeEnum
     {
         adEmpty = 0, adSmallInt = 2, adInteger = 3, adSingle = 4, adDouble = 5, adDate = 7, adTinyInt = 16,
@@ -52,6 +53,7 @@ namespace ADODB
         public ConnectModeEnum Mode { get; set; }
         // A database file has no catalogues to choose from.
         public string DefaultDatabase => "";
+        public ObjectStateEnum State => Db == null ? ObjectStateEnum.adStateClosed : ObjectStateEnum.adStateOpen;
 
         public void Open(string ConnectionString = "", string UserID = "", string Password = "", ConnectOptionEnum Options = ConnectOptionEnum.adConnectUnspecified)
         {

@@ -27,6 +27,7 @@ namespace ADODB
         public CursorLocationEnum CursorLocation { get; set; } = CursorLocationEnum.adUseServer;
         public CursorTypeEnum CursorType { get; set; } = CursorTypeEnum.adOpenForwardOnly;
         public Field this[object Index] => Fields[Index];
+        public ObjectStateEnum State => view == null ? ObjectStateEnum.adStateClosed : ObjectStateEnum.adStateOpen;
 
         public void Open(object Source = null, object ActiveConnection = null, CursorTypeEnum CursorType = CursorTypeEnum.adOpenUnspecified,
             LockTypeEnum LockType = LockTypeEnum.adLockUnspecified, int Options = -1)
