@@ -18,6 +18,8 @@ Public Class clsMarsSecurity
   ByVal dwLogonType As Integer, ByVal dwLogonProvider As Integer, _
   ByRef phToken As IntPtr) As Integer
 
+    Private Declare Function CloseHandle Lib "kernel32.dll" (ByVal hObject As IntPtr) As Boolean
+
     Private Const LOGON32_LOGON_INTERACTIVE As Long = 2
     Private Const LOGON32_LOGON_NETWORK As Long = 3
 
@@ -35,6 +37,7 @@ Public Class clsMarsSecurity
             LOGON32_PROVIDER_DEFAULT, tokenHandle)
 
 
+        If tokenHandle <> IntPtr.Zero Then CloseHandle(tokenHandle)
         If logonOK = 0 Then Return False
         Return True
     End Function
