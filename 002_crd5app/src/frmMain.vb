@@ -81,14 +81,15 @@ Public Class frmMain
 					prc = Process.GetProcessesByName("crd5")
 					For Each prcChck In prc
 						prcChck.Kill()
+						prcChck.WaitForExit()
 					Next
 					' Under Mono the name lookup does not find crd5.exe, which runs as mono-sgen.
-					If Not sProc.HasExited Then sProc.Kill()
+					If Not sProc.HasExited Then sProc.Kill() : sProc.WaitForExit()
 					_CompactSystem()
-					' The next due time is one day after the old due time, not after now, and
-					' keeps its time of day: 03:15 becomes 03:15 the next day. If that time has
-					' already passed, the next tick compacts again.
-					Dim tNextCompact As Date = dLastCompact.AddDays(1)
+					' The next due time is the first time after now that is a whole number of days
+					' after the old due time, and keeps its time of day: 03:15 becomes 03:15 on a
+					' later day.
+					Dim tNextCompact As Date = dLastCompact.AddDays(System.Math.Floor((Date.Now - dLastCompact).TotalDays) + 1)
 					sLastCompact = tNextCompact.ToString("yyyy-MM-dd") & " " & dLastCompact.ToString("HH:mm")
 					SaveRegistry(Registry.LocalMachine, Me.gsKey, "CompactDue", sLastCompact)
 				End If
@@ -113,7 +114,11 @@ Public Class frmMain
 				.EnableRaisingEvents = True
 				.StartInfo.FileName = sPath
 				.StartInfo.Arguments = sParams
-				.Start()
+				' A failed start is tried again on the next tick.
+				Try
+					.Start()
+				Catch
+				End Try
 			End With
 		End Try
 
@@ -145,10 +150,11 @@ Public Class frmMain
 	''' </summary>
 	Private Function ReadRegistry(ByVal ParentKey As RegistryKey, ByVal SubKey As String, ByVal ValueName As String, ByRef Value As Object) As Object
 		Try
-			Dim rk As RegistryKey = ParentKey.OpenSubKey(SubKey, True)
+			Dim rk As RegistryKey = ParentKey.OpenSubKey(SubKey, False)
 			If rk Is Nothing Then
 			Else
 				Value = rk.GetValue(ValueName)
+				rk.Close()
 				Return Value
 			End If
 		Catch ex As Exception
@@ -237,7 +243,8 @@ Public Class frmMain
                 System.IO.File.Delete(strSourceFile & "temp1.tmp")
             End If
             ' crdlive.bak keeps the copy taken before compacting. Jet compacts temp.tmp into
-            ' temp1.tmp, which then replaces crdlive.dat. Exceptions are swallowed.
+            ' temp1.tmp, which then replaces crdlive.dat. On failure crdlive.bak is put back when
+            ' crdlive.dat is gone.
             System.IO.File.Copy(strSourceFile & "crdlive.dat", strSourceFile & "crdlive.bak")
             System.IO.File.Copy(strSourceFile & "crdlive.dat", strSourceFile & "temp.tmp")
             ObjJetEngine.CompactDatabase(strConnectionInfo & strSourceFile & "temp.tmp", strConnectionInfo & strSourceFile & "temp1.tmp")
@@ -245,6 +252,9 @@ Public Class frmMain
             System.IO.File.Delete(strSourceFile & "crdlive.dat")
             System.IO.File.Move(strSourceFile & "temp1.tmp", strSourceFile & "crdlive.dat")
         Catch exp As Exception
+            If Not System.IO.File.Exists(strSourceFile & "crdlive.dat") AndAlso System.IO.File.Exists(strSourceFile & "crdlive.bak") Then
+                System.IO.File.Copy(strSourceFile & "crdlive.bak", strSourceFile & "crdlive.dat")
+            End If
         End Try
     End Sub
 End Class
