@@ -1,13 +1,17 @@
 Imports System
 Public Class clsExcelMan
+    Private Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hWnd As IntPtr, ByRef lpdwProcessId As Integer) As Integer
+    Private _xlPid As Integer
     ''' <summary>
     ''' Opens the workbook in a hidden automation instance, renames the worksheet at the one-based
     ''' position WorkSheetLoc (default 1, the first sheet) and saves it. Any exception, such as a
     ''' missing file or an index past the last sheet, makes it return False.
     ''' </summary>
     Public Function _SetWorkSheetName(ByVal sFile As String, ByVal sName As String, Optional ByVal WorkSheetLoc As Integer = 1) As Boolean
+        Dim xlapp As Object = Nothing
         Try
-            Dim xlapp As Object = CreateObject("Excel.Application")
+            xlapp = CreateObject("Excel.Application")
+            _FindExcelPid(xlapp)
             xlapp.Visible = False
             Dim xlBook As Object = xlapp.Workbooks.Open(sFile)
 
@@ -26,16 +30,28 @@ Public Class clsExcelMan
 
             Return True
         Catch
+            If xlapp IsNot Nothing Then Call _KillExcel()
             Return False
         End Try
     End Function
     ''' <summary>
-    ''' Finds processes by image name EXCEL and kills each one.
+    ''' Keeps the process id of the automation instance, or 0 where its window gives none.
+    ''' </summary>
+    Private Sub _FindExcelPid(ByVal xlapp As Object)
+        _xlPid = 0
+        Try
+            GetWindowThreadProcessId(New IntPtr(CInt(xlapp.Hwnd)), _xlPid)
+        Catch
+            _xlPid = 0
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Finds processes by image name EXCEL and kills the one started by this class.
     ''' </summary>
     Private Function _KillExcel()
         Dim p() As Process = System.Diagnostics.Process.GetProcessesByName("EXCEL")
         For Each Process As Process In p
-            Process.Kill()
+            If Process.Id = _xlPid Then Process.Kill()
         Next
     End Function
     ''' <summary>
@@ -43,8 +59,10 @@ Public Class clsExcelMan
     ''' as an empty string rather than an exception.
     ''' </summary>
     Public Function _GetWorkSheetName(ByVal sFile As String, Optional ByVal WorkSheetNumber As Integer = 1) As String
+        Dim xlapp As Object = Nothing
         Try
-            Dim xlapp As Object = CreateObject("Excel.Application")
+            xlapp = CreateObject("Excel.Application")
+            _FindExcelPid(xlapp)
             Dim sReturn As String
             xlapp.Visible = False
             Dim xlBook As Object = xlapp.Workbooks.Open(sFile)
@@ -60,12 +78,15 @@ Public Class clsExcelMan
 
             Return sReturn
         Catch
+            If xlapp IsNot Nothing Then Call _KillExcel()
             Return String.Empty
         End Try
     End Function
     Public Function _SetWorkBookPassword(ByVal sFile As String, ByVal sPassword As String) As Boolean
+        Dim xlapp As Object = Nothing
         Try
-            Dim xlapp As Object = CreateObject("Excel.Application")
+            xlapp = CreateObject("Excel.Application")
+            _FindExcelPid(xlapp)
 
             xlapp.Visible = False
 
@@ -83,6 +104,7 @@ Public Class clsExcelMan
             Return True
 
         Catch
+            If xlapp IsNot Nothing Then Call _KillExcel()
             Return False
         End Try
     End Function
