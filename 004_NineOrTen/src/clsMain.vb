@@ -75,6 +75,7 @@ Public Class clsMain
             End Try
             ' The cases are exactly the four strings _GetCRVersion can return, so one of them
             ' always matches.
+            Try
             Select Case sCRVersion
                 Case "8.5"
                     ' Each version's interop file becomes crd5.exe and its versioned CRAXDRT file
@@ -91,6 +92,8 @@ Public Class clsMain
                     File.Copy(sAppPath & "interop11.dll", sAppPath & "crd5.exe", True)
                     File.Copy(sAppPath & "Interop.CRAXDRT11.dll", sAppPath & "Interop.CRAXDRT.dll", True)
             End Select
+            Catch
+            End Try
 
         Else
             'User need to specify Crystal version.
@@ -139,7 +142,7 @@ Public Class clsMain
     ''' <summary>
     ''' Returns the passed Value unchanged when the subkey is missing, the value is missing or any
     ''' exception occurs, so callers compare the result with the default they supplied. The key is
-    ''' opened writable, so a refused open also yields the default.
+    ''' opened read-only, so a refused open also yields the default.
     ''' </summary>
     Public Function _ReadRegistry(ByVal ParentKey As RegistryKey, ByVal SubKey As String, ByVal ValueName As String, ByRef Value As Object) As Object
         ' get default value if sub key is not found
@@ -148,7 +151,7 @@ Public Class clsMain
         Dim localKey As RegistryKey
 
         Try
-            localKey = ParentKey.OpenSubKey(SubKey, True)
+            localKey = ParentKey.OpenSubKey(SubKey, False)
             If localKey Is Nothing Then
                 ' if not found, just return default value
                 Return _ReadRegistry
