@@ -43,7 +43,13 @@ Private sKey As String = "Software\SelreTor\CRD"
     Try
         frmProgress = New Form1
         frmProgress.ProgressShow = Progress
+        sHome = Application.StartupPath
+        If sHome.EndsWith("\") = False Then
+            sHome = sHome & "\"
+        End If
 
+        ' Failures in the steps below are reported, and the restart steps still run afterwards.
+        Try
         '/// Crystal Service
         frmProgress._ShowProgress("Stopping the CRD scheduler...")
         ' The default "NONE" matches neither case below, so nothing is stopped here and nothing is
@@ -78,10 +84,6 @@ Private sKey As String = "Software\SelreTor\CRD"
         Next
 
         frmProgress._ShowProgress("Validating Crystal version...")
-        sHome = Application.StartupPath
-        If sHome.EndsWith("\") = False Then
-            sHome = sHome & "\"
-        End If
 
         oFVI = System.Diagnostics.FileVersionInfo.GetVersionInfo(sHome & "crd5.exe")
         ' The Comments field is split on "/" and element 1 is taken as the major version, e.g.
@@ -95,7 +97,7 @@ Private sKey As String = "Software\SelreTor\CRD"
         '/// Delete interop files
         frmProgress._ShowProgress("Cleaning Interop files...")
         ' Each known major version picks a source interop library and a source executable. Any
-        ' other value leaves both names unset.
+        ' other value stops the refresh before any file is deleted.
         Select Case sMajor
 
             Case "85"
@@ -113,6 +115,9 @@ Private sKey As String = "Software\SelreTor\CRD"
             Case "110"
                 sInteropOld = "interop.CRAXDRT11.dll"
                 sInteropNew = "interop11.dll"
+
+            Case Else
+                Throw New ApplicationException("Unsupported Crystal version: " & sMajor)
 
         End Select
 
@@ -132,6 +137,13 @@ Private sKey As String = "Software\SelreTor\CRD"
         ' remove the targets.
         System.IO.File.Copy(sHome & sInteropOld, sHome & "Interop.CRAXDRT.dll", True)
         System.IO.File.Copy(sHome & sInteropNew, sHome & "crd5.exe", True)
+
+        Catch ex As Exception
+            Windows.Forms.MessageBox.Show(ex.ToString, _
+                                          "CRD Refresh", _
+                                          Windows.Forms.MessageBoxButtons.OK, _
+                                          Windows.Forms.MessageBoxIcon.Error)
+        End Try
 
 
         ' Restarting CRD5 before its monitor reverses the stop order. Each service is started only
@@ -187,9 +199,9 @@ Private sKey As String = "Software\SelreTor\CRD"
         Dim ValueDefault As Object
         ValueDefault = Value
         Try
-            ' The key is opened for writing although only a read follows. If that open is refused,
+            ' The key is opened read-only, as only a read follows. If that open is refused,
             ' the Catch returns the default.
-            KeyRead = ParentKey.OpenSubKey(SubKey, True) 'Read the sub-key
+            KeyRead = ParentKey.OpenSubKey(SubKey, False) 'Read the sub-key
 
             If KeyRead Is Nothing Then
                 Return ValueDefault
