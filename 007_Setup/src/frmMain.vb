@@ -71,30 +71,36 @@ Public Class frmMain
             If Not p Is Nothing Then
                 Dim proc As Process
                 For Each proc In p
-                    ' A Kill that throws skips every later stop step through the outer Catch, but
-                    ' the installer thread still starts.
-                    proc.Kill()
+                    ' A Kill that throws is ignored so that the later stop steps still run.
+                    Try
+                        proc.Kill()
+                    Catch
+                        ' ignore any failure
+                    End Try
                 Next
             End If
 
             ' Each service gets its own Try so that a missing service does not skip the next step.
-            ' Stop does not wait for the service to finish stopping.
+            ' The CRD5 service is waited for until it has finished stopping.
             Try
                 ' stop the service, were it running as such
-                Dim c As New System.ServiceProcess.ServiceController("CRD5")
-                If c.Status() = ServiceControllerStatus.Running Then
-                    c.Stop()
-                End If
+                Using c As New System.ServiceProcess.ServiceController("CRD5")
+                    If c.Status() = ServiceControllerStatus.Running Then
+                        c.Stop()
+                        c.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
+                    End If
+                End Using
             Catch
                 ' ignore any failure
             End Try
 
             Try
                 ' stop the monitor, were it running as such
-                Dim c As New System.ServiceProcess.ServiceController("CRD5 Monitor")
-                If c.Status() = ServiceControllerStatus.Running Then
-                    c.Stop()
-                End If
+                Using c As New System.ServiceProcess.ServiceController("CRD5 Monitor")
+                    If c.Status() = ServiceControllerStatus.Running Then
+                        c.Stop()
+                    End If
+                End Using
             Catch
                 ' ignore any failure
             End Try
