@@ -319,6 +319,7 @@ Module MarsGlobal
                 oAdmin = New frmSetupAdmin
                 oAdmin.ShowDialog()
             End If
+            oRs.Close()
         Else
             oAdmin = New frmSetupAdmin
             oAdmin.ShowDialog()
@@ -348,7 +349,7 @@ Module MarsGlobal
                 Next
                 Process.Start(sAppPath & "crd5app.exe")
 
-            ElseIf sType = "WindowsService" Then
+            ElseIf sType = "WindowsNT" Then
                 oService = New ServiceProcess.ServiceController("CRD5")
 
                 If oService.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
@@ -905,7 +906,7 @@ Module MarsGlobal
             If System.Environment.GetCommandLineArgs.Length = 1 Then
                 sSource = Application.ExecutablePath.ToLower.Replace("crd5.exe", "crdlive.dat")
             Else
-                If System.Environment.GetCommandLineArgs(1).IndexOf("syspath") = -1 Then
+                If System.Environment.GetCommandLineArgs(1).ToLower.IndexOf("syspath") = -1 Then
                     sSource = Application.ExecutablePath.ToLower.Replace("crd5.exe", "crdlive.dat")
                 Else
                     Dim N As Integer
