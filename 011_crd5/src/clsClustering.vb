@@ -146,9 +146,9 @@ ErrHandler:
     ''' are swallowed.
     ''' </summary>
     Sub _CheckCluster()
+        Dim oRs As ADODB.Recordset = Nothing
         Try
             Dim oData As New clsMarsData
-            Dim oRs As ADODB.Recordset
             Dim SQL As String
             Dim slaveid As String
             Dim index, counter, index2, newindex As Integer
@@ -207,6 +207,7 @@ ErrHandler:
                     End Try
 
                     'lets find out if a slave is the current one!
+                    index2 = -1
 
                     For index = 0 To slave.GetUpperBound(0)
                         If slave(index) = slaveid Then
@@ -249,6 +250,9 @@ ErrHandler:
 
             oRs = Nothing
         Catch
+            If Not oRs Is Nothing AndAlso (oRs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                oRs.Close()
+            End If
         End Try
 
     End Sub
