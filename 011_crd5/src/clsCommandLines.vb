@@ -51,9 +51,10 @@ Public Class clsCommandLines
             sString &= Environment.GetCommandLineArgs(I) & " "
         Next
 
-        ' Every "-s" in the joined text is removed, not only the leading switch. Trim then drops
-        ' the trailing space added by the loop.
-        sString = sString.Replace("-s", String.Empty).Trim
+        ' Only the leading "-s" switch is removed. Trim drops the trailing space added by the
+        ' loop.
+        sString = sString.Trim
+        If sString.StartsWith("-s") Then sString = sString.Substring(2).Trim
 
         sSwitches = sString.Split(";")
 
@@ -89,10 +90,10 @@ Public Class clsCommandLines
                     ReDim Preserve gParValues(nParNo)
 
                     ' "parameter=Region:West" stores name "Region" and value "West". Text after a
-                    ' second colon is dropped. A value with no colon makes Split return one
-                    ' element, so index (1) throws before the Try below.
+                    ' second colon is dropped. A value with no colon is stored with an empty
+                    ' value.
                     gParNames(nParNo) = sParValues(I).Split(":")(0)
-                    gParValues(nParNo) = sParValues(I).Split(":")(1)
+                    gParValues(nParNo) = (sParValues(I) & ":").Split(":")(1)
 
                     nParNo += 1
 
@@ -128,6 +129,7 @@ Public Class clsCommandLines
         Catch ex As Exception
             ' gVisible is set True before the error is handled only when showmsg is yes. Otherwise
             ' the error is handled with gVisible unchanged.
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
             If sShowMsg = "yes" Then gVisible = True
             _ErrorHandle(ex.Message, Err.Number, System.Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
         End Try
@@ -172,9 +174,10 @@ Public Class clsCommandLines
             sString &= Environment.GetCommandLineArgs(I) & " "
         Next
 
-        ' This strips every "-p" in the joined arguments. The parsing that follows works the same
-        ' way as in _Single.
-        sString = sString.Replace("-p", String.Empty).Trim
+        ' Only the leading "-p" switch is removed. The parsing that follows works the same way as
+        ' in _Single.
+        sString = sString.Trim
+        If sString.StartsWith("-p") Then sString = sString.Substring(2).Trim
 
         sSwitches = sString.Split(";")
 
@@ -228,6 +231,7 @@ Public Class clsCommandLines
 
             oRs.Close()
         Catch ex As Exception
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
             ' Both branches make the same _ErrorHandle call. They differ only in setting gVisible
             ' True first when showmsg is yes.
             If sShowMsg = "yes" Then
@@ -344,9 +348,10 @@ Public Class clsCommandLines
                 sString &= Environment.GetCommandLineArgs(I) & " "
             Next
 
-            ' Every "-x" is stripped from the joined arguments. The split and GetDelimitedWord
-            ' pass below then works as in _Single.
-            sString = sString.Replace("-x", String.Empty).Trim
+            ' Only the leading "-x" switch is removed. The split and GetDelimitedWord pass below
+            ' then works as in _Single.
+            sString = sString.Trim
+            If sString.StartsWith("-x") Then sString = sString.Substring(2).Trim
 
             sSwitches = sString.Split(";")
 
@@ -407,9 +412,8 @@ Public Class clsCommandLines
                         destination = sParValues(I)
                     Case "destinationname"
                         destinationName = sParValues(I)
-                    ' The recipient key is spelled "sento". A "sendto" switch matches no case and
-                    ' is ignored here.
-                    Case "sento"
+                    ' The recipient key is "sendto". The older spelling "sento" is also accepted.
+                    Case "sendto", "sento"
                         sendTo = sParValues(I)
                     Case "cc"
                         cc = sParValues(I)
@@ -505,9 +509,6 @@ Public Class clsCommandLines
             ' StartTime stores the runat text as given. RepeatInterval is written as quoted text,
             ' and CalendarName is empty.
             bAns = oData._WriteData(SQL, True, False)
-            ' This moves ScheduleOptions rows with ScheduleID 99999 to the new schedule, whatever
-            ' happened above. Its result is not checked.
-            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & nScheduleID & " WHERE ScheduleID = 99999", True, False)
 
             ' On failure only the ReportAttr row is removed, since it is the only row written so
             ' far.
@@ -515,6 +516,10 @@ Public Class clsCommandLines
                 oData._WriteData("DELETE FROM ReportAttr WHERE ReportID = " & nNewReportID & " AND PackID = 0", True, False)
                 Return
             End If
+
+            ' This moves ScheduleOptions rows with ScheduleID 99999 to the new schedule. Its
+            ' result is not checked.
+            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & nScheduleID & " WHERE ScheduleID = 99999", True, False)
 
 
             '--update destination to indicate it's ours
@@ -565,8 +570,9 @@ Public Class clsCommandLines
             ' This ID leads the value list for the new DestinationAttr row.
             nNewDestID = oData._CreateDataID
 
-            ' Without a destination switch, destination is Nothing and ToLower throws. The Catch
-            ' then handles it after the report, schedule and parameter rows are already written.
+            ' Without a destination switch, no destination row is inserted here. Destinations
+            ' claimed from ReportID 99999 above stay with the schedule.
+            If String.IsNullOrEmpty(destination) Then Return
             sdestination = destination.ToLower
 
             ' The destination row's own columns lead, before those of its type.
