@@ -242,6 +242,7 @@ Public Class clsFolders
             oRs.Close()
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
             Exit Sub
         End Try
 
@@ -250,7 +251,7 @@ Public Class clsFolders
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
         oUI._BusyProgress(80, "Refreshing packages...", False)
-        Dim rsTemp As ADODB.Recordset
+        Dim rsTemp As ADODB.Recordset = Nothing
         Try
             Do While oRs.EOF = False
                 ' A package's member reports are found in ReportAttr through PackID, so each
@@ -262,11 +263,15 @@ Public Class clsFolders
                     oRefresh._RefreshReport(rsTemp(0).Value, "")
                     rsTemp.MoveNext()
                 Loop
+                rsTemp.Close()
 
                 oRs.MoveNext()
             Loop
+            oRs.Close()
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
+            If rsTemp IsNot Nothing AndAlso rsTemp.State = ADODB.ObjectStateEnum.adStateOpen Then rsTemp.Close()
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
             Exit Sub
         End Try
 
