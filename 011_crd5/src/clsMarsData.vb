@@ -118,6 +118,7 @@ Partial Public Class clsMarsData
                 ' The open serves only as a test; an exception here is what starts the helper
                 ' below.
                 oCon.Open(sCon)
+                oCon.Close()
             Catch ex
 
                 Dim oProcess As New Process
@@ -317,6 +318,8 @@ Partial Public Class clsMarsData
 
                 oCombo.Items.Add(sProcedure)
             Next
+
+            oCon.Close()
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, _
             Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
@@ -392,6 +395,7 @@ Partial Public Class clsMarsData
             oTable = Nothing
             oCol = Nothing
             oCat = Nothing
+            oCon.Close()
             oCon = Nothing
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, _
@@ -464,6 +468,7 @@ Partial Public Class clsMarsData
             oTable = Nothing
             oCol = Nothing
             oCat = Nothing
+            oCon.Close()
             oCon = Nothing
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, _
@@ -479,11 +484,11 @@ Partial Public Class clsMarsData
     ''' an entry taken from that list.
     ''' </summary>
     Sub _GetColumns(ByVal oCombo As Windows.Forms.ComboBox, ByVal sDSN As String, ByVal sTable As String, Optional ByVal sUserID As String = "", Optional ByVal sPassword As String = "")
+        Dim oCon As New ADODB.Connection
         Try
             Dim oTable As New ADOX.Table
             Dim oCol As New ADOX.Column
             Dim oCat As New ADOX.Catalog
-            Dim oCon As New ADODB.Connection
             Dim sCol As String
             Dim bExists As Boolean
             Dim I As Integer
@@ -541,8 +546,10 @@ Partial Public Class clsMarsData
             oTable = Nothing
             oCol = Nothing
             oCat = Nothing
+            oCon.Close()
             oCon = Nothing
         Catch ex As Exception
+            If oCon IsNot Nothing AndAlso oCon.State <> ObjectStateEnum.adStateClosed Then oCon.Close()
             _ErrorHandle(ex.Message, Err.Number, _
             Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
         End Try
@@ -579,6 +586,8 @@ Partial Public Class clsMarsData
 
         _DisposeRecordset(oRs)
 L0:
+        If oRs.State <> ObjectStateEnum.adStateClosed Then oRs.Close()
+        If oCon.State <> ObjectStateEnum.adStateClosed Then oCon.Close()
     End Sub
     ''' <summary>
     ''' Builds a numeric ID from the whole seconds elapsed between a fixed base date and now. The
@@ -738,6 +747,8 @@ Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", 
             End If
         Catch
             Return False
+        Finally
+            If oRs IsNot Nothing AndAlso oRs.State <> ObjectStateEnum.adStateClosed Then oRs.Close()
         End Try
 
     End Function
@@ -821,6 +832,8 @@ Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", 
                         End If
                     Next
                 End If
+
+                oRs.Close()
             Catch
             End Try
         End If
