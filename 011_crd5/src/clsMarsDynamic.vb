@@ -80,11 +80,12 @@ Public Class clsMarsDynamic
 200:                sPassword = s_sCon(2)
 
 210:                cn.Open(sServer, sUser, sPassword)
+                    Try
 
 220:                oRs.Open(sSQL, cn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
-230:                If oRs.EOF = True Then
-                        'we didn't get any values back...maybe strings not properly punctuated
+230:                If oRs.EOF = False Then
+                        'we got a row back...substitute each placeholder from it
                         Dim sOrigData As String
 
 240:                    While Not sIn.IndexOf("<[x]") = -1
@@ -100,6 +101,7 @@ Public Class clsMarsDynamic
 330:                            sCol2 = sCol.Split(".")(1)
 340:                        Else
 350:                            sCol2 = sCol
+                                sSplit = String.Empty
 360:                        End If
 
 370:                        Try
@@ -107,12 +109,17 @@ Public Class clsMarsDynamic
 390:                        Catch
 400:                            If sSplit.Length > 0 Then
 410:                                sIn = sIn.Replace(sOrigData, oRs(sSplit & "." & sCol2).Value)
+                                Else
+                                    Throw
 420:                            End If
 430:                        End Try
 440:                    End While
 450:                End If
 
 460:                oRs.Close()
+                    Finally
+                        cn.Close()
+                    End Try
 
 470:            End If
 490:        End If
@@ -183,6 +190,7 @@ Public Class clsMarsDynamic
                     End Try
 
 150:                cn.Open(sCon.Split("|")(0), sCon.Split("|")(1), sCon.Split("|")(2))
+                    Try
 160:                oRs.Open(sSQL, cn)
 
 161:                If oRs.EOF = True Then SaveTextToFile(Now & " " & "LinkSQL Returned no data", sAppPath & "dynamic_debug.log", "", True)
@@ -196,6 +204,9 @@ Public Class clsMarsDynamic
 220:                End While
 
 230:                oRs.Close()
+                    Finally
+                        cn.Close()
+                    End Try
 
 240:            End If
 250:        End If
