@@ -35,6 +35,7 @@ Public Class clsMarsPDF
 21:         If sAuthor.Length = 0 And sKeywords.Length = 0 And sProducer.Length = 0 And _
             szSubject.Length = 0 And sTitle.Length = 0 Then
 
+                oPDF.Dispose()
 22:             Return True
             End If
 
@@ -81,6 +82,7 @@ Public Class clsMarsPDF
             ' failed.
             SaveTextToFile(Date.Now & ": " & errs.Message & " @ " & _
             Erl(), sAppPath & "pdf.log", "", True)
+            If Not oPDF Is Nothing Then oPDF.Dispose()
             Return False
         End Try
     End Function
@@ -105,7 +107,9 @@ Public Class clsMarsPDF
 
         If sFiles.GetUpperBound(0) > 1 Then
             For X = 2 To sFiles.GetUpperBound(0)
+                Dim sPrev As String = sFinal
                 sFinal = _MergeFiles(sFinal, sFiles(X))
+                System.IO.File.Delete(sPrev)
             Next
         End If
 
@@ -149,6 +153,10 @@ Public Class clsMarsPDF
             oPDF.EncryptFile(sFile, sOut, _
             _DecryptDBValue(sOwner), _DecryptDBValue(sUser), _
             1, nPermission)
+
+            If Not System.IO.File.Exists(sOut) Then
+                Throw New Exception("Could not encrypt the PDF file")
+            End If
 
             System.IO.File.Delete(sFile)
             System.IO.File.Move(sOut, sFile)
