@@ -145,8 +145,8 @@ Partial Public Class clsMarsReport
 
                 ' Workbook protection is applied only to unmerged output. It matches any format
                 ' whose lowercased name contains "excel", such as "Microsoft Excel (*.xls)".
-                ' Errors are swallowed, so a failed password step leaves the exported file and the
-                ' success result unchanged.
+                ' Errors are passed to the outer handler, so a failed password step gives an
+                ' "{error}" result.
                 If MergeXL = False Then
                     Try
 690:                    If sFormat.ToLower.IndexOf("excel") > -1 Then
@@ -156,7 +156,10 @@ Partial Public Class clsMarsReport
 
 720:                        If oRs.EOF = False Then
 730:                            If IsNull(oRs("protectexcel").Value, "0") = "1" Then
-740:                                xl._SetWorkBookPassword(output, _DecryptDBValue(oRs("excelpassword").Value))
+740:                                If xl._SetWorkBookPassword(output, _DecryptDBValue(oRs("excelpassword").Value)) = False Then
+                                    oRs.Close()
+                                    Throw New Exception("The workbook " & output & " could not be password protected")
+                                End If
                                 End If
                             End If
 
@@ -164,7 +167,9 @@ Partial Public Class clsMarsReport
                             ' (stored as "1") has been checked.
                             oRs.Close()
                         End If
-                    Catch : End Try
+                    Catch
+                        Throw
+                    End Try
 
                 End If
 
@@ -210,6 +215,8 @@ Partial Public Class clsMarsReport
             ' Failures from the catch are still written to schedule history, using the composed
             ' package/report description.
             scheduler._SetScheduleHistory(False, gErrorDesc & " (" & gErrorNumber & ")", nReportID, nPackID, 0)
+        Finally
+            If oRsReport IsNot Nothing AndAlso oRsReport.State = ADODB.ObjectStateEnum.adStateOpen Then oRsReport.Close()
         End Try
 
         Return output
@@ -343,14 +350,18 @@ Partial Public Class clsMarsReport
             gErrorNumber = Err.Number
             gErrorSource = System.Reflection.MethodInfo.GetCurrentMethod.Name
             gErrorLine = _GetLineNumber(ex.StackTrace)
+        Finally
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
+            If oRs2.State = ADODB.ObjectStateEnum.adStateOpen Then oRs2.Close()
+            If oCn.State = ADODB.ObjectStateEnum.adStateOpen Then oCn.Close()
         End Try
 
     End Function
     ''' <summary>
     ''' Overrides connection properties for each table listed in ReportTable. A listed table is
     ''' matched by exact name against the report's 1-based table collection, and names with no match
-    ''' are skipped. Any exception shows the full exception text in a message box and ends
-    ''' processing of the remaining rows.
+    ''' are skipped. Any exception is passed to the caller and ends processing of the remaining
+    ''' rows.
     ''' </summary>
     Public Function _SetTableLogin(ByVal oRpt As CRAXDRT.Report, ByVal nReportID As Integer)
         Try
@@ -436,7 +447,7 @@ skip_table:
             End If
 
         Catch ex As Exception
-            MsgBox(ex.ToString)
+            Throw
         End Try
     End Function
 
