@@ -285,8 +285,10 @@ Partial Public Class clsMarsReport
                                 If MailType = gMailType.MAPI Then sMailFormat = "TEXT"
 
                                 If sMailFormat = "HTML" Then
+                                    Dim sMainHTMLPath As String = HTMLPath
                                     sTextBody = _ProcessReport("HTML (*.htm)", oRpt, "", nReportID, sTempPath & oData._CreateDataID, , , , , sSelFormula, , bDynamic, , 0)
                                     sMapiPath = HTMLPath
+                                    HTMLPath = sMainHTMLPath
                                 Else
                                     sMapiPath = _ProcessReport("Text (*.txt)", oRpt, "", nReportID, _
                                     sTempPath & oData._CreateDataID, , , , , sSelFormula, , bDynamic, , 0)
@@ -349,6 +351,7 @@ Partial Public Class clsMarsReport
 
                         End If
 
+                        Try
                         oUI._BusyProgress(75, "Copying reports...")
 
                         Dim sFName As String = ExtractFileName(sReport)
@@ -380,8 +383,7 @@ Partial Public Class clsMarsReport
                                 File.Copy(sFile, sOutputPath & sFName, True)
                             Next
                         End If
-
-                        Dim oTools As New clsSystemTools
+                        Finally
 
                         ' Errors while hanging up are ignored so they cannot turn a completed copy
                         ' into a failure.
@@ -390,6 +392,9 @@ Partial Public Class clsMarsReport
                                 oDun._Disconnect()
                             End If
                         Catch : End Try
+                        End Try
+
+                        Dim oTools As New clsSystemTools
 
                         ' Housekeeping receives the destination, the final UNC folder and the
                         ' custom name once the copy is done.
@@ -466,6 +471,8 @@ Partial Public Class clsMarsReport
             gErrorSource = System.Reflection.MethodBase.GetCurrentMethod.Name
             gErrorLine = _GetLineNumber(ex.StackTrace)
             Return False
+        Finally
+            If oResults IsNot Nothing AndAlso oResults.State = ADODB.ObjectStateEnum.adStateOpen Then oResults.Close()
         End Try
     End Function
 
