@@ -10,16 +10,17 @@ Partial Public Class clsMarsReport
     ''' files are skipped.
     ''' </summary>
     Public Function _PrintServer(ByVal sFiles() As String, ByVal nDestID As Integer) As Boolean
+        Dim oRs As ADODB.Recordset = Nothing
+        Dim cPrinter As clsPrinters = Nothing
+        Dim sDefaultPrinter As String = Nothing
+        Dim bPrinterSwitched As Boolean = False
         Try
             Dim SQL As String
-            Dim oRs As ADODB.Recordset
             Dim oReport As CRAXDRT.Report
             Dim gPrinterName As String
             Dim gCollate As Boolean
             Dim sFile As String
             Dim nCopies As Integer
-            Dim cPrinter As clsPrinters
-            Dim sDefaultPrinter As String
             Dim nPageDelay As Integer
             Dim Process As Process
             Dim sFile2 As String
@@ -215,6 +216,7 @@ Partial Public Class clsMarsReport
 
                             'select the printer as the default printer
                             cPrinter.SetDefaultPrinter(gPrinterName)
+                            bPrinterSwitched = True
 
                             ' Pauses after the default printer changes, before the printer is
                             ' initialised.
@@ -257,6 +259,7 @@ Partial Public Class clsMarsReport
 
                             'restore the default printer
                             cPrinter.SetDefaultPrinter(sDefaultPrinter.Split(","c)(0))
+                            bPrinterSwitched = False
 
                             ' The Process variable is reused as the loop variable. Every acrord32
                             ' process on the machine is first asked to close its window, and any
@@ -278,7 +281,7 @@ Partial Public Class clsMarsReport
 
             Loop
 
-            ' The recordset is closed here only on the success path, after every row has been
+            ' On the success path the recordset is closed here, after every row has been
             ' processed.
             oRs.Close()
             oRs = Nothing
@@ -293,6 +296,17 @@ Partial Public Class clsMarsReport
             gErrorNumber = Err.Number
             gErrorSource = System.Reflection.MethodBase.GetCurrentMethod.Name
             gErrorLine = _GetLineNumber(ex.StackTrace)
+
+            Try
+                If bPrinterSwitched Then cPrinter.SetDefaultPrinter(sDefaultPrinter.Split(","c)(0))
+            Catch
+            End Try
+
+            Try
+                If oRs IsNot Nothing Then oRs.Close()
+            Catch
+            End Try
+            oRs = Nothing
 
             Return False
         End Try
