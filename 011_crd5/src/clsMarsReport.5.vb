@@ -31,11 +31,13 @@ Partial Public Class clsMarsReport
         ' is never used.
         Dim arr(2) As String
 
+        Dim oRs As ADODB.Recordset = Nothing
+
         Try
             SQL = "SELECT * FROM ReportParameter WHERE ReportID = " & _
             nReportID & " ORDER BY ParID"
 
-            Dim oRs As ADODB.Recordset = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
+            oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
             ' Stops at whichever runs out first, the stored rows or the report's parameter fields,
             ' so extra rows are ignored and extra fields get no value from here.
@@ -266,6 +268,8 @@ Partial Public Class clsMarsReport
             ' stored alongside the other error globals.
             If Err.Number = -2147189553 Then gErrorSuggest = "The report appears to have been saved 'With Data' or you are attempting to 'Use saved data' when the report has not been saved with data.For 'With Data' reports, you cannot enter parameter values as the report must run with the data embedded in it.To enter partameter values and have CRD repopulate the report with fresh data each time, save the report again without data and uncheck the option in CRD to 'use saved data'."
 
+            If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
+
             Return False
         End Try
 
@@ -299,7 +303,7 @@ Partial Public Class clsMarsReport
 
 
         Dim sName As String
-        Dim oRs As ADODB.Recordset
+        Dim oRs As ADODB.Recordset = Nothing
 
         Try
             ' Loops only to re-prompt after a duplicate name when the user chooses Retry; Abort
@@ -426,9 +430,8 @@ Partial Public Class clsMarsReport
                         oRs.MoveNext()
                     Loop
 
+                    oRs.Close()
                 End If
-
-                oRs.Close()
             End If
 
 
@@ -449,15 +452,19 @@ Partial Public Class clsMarsReport
 ' their results are not checked.
 FailedPackageCopy:
 
+        If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
+
         With oData
-            ._WriteData("DELETE FROM PackageAttr WHERE PackID = " & NewPackID, True, False)
-            ._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & NewPackID, True, False)
-            ._WriteData("DELETE FROM DestinationAttr WHERE PackID = " & NewPackID, True, False)
-            ._WriteData("DELETE FROM ReportAttr WHERE PackID = " & NewPackID, True, False)
-            ._WriteData("DELETE FROM PackagedReportAttr WHERE PackID = " & NewPackID, True, False)
+            If NewPackID <> 0 Then
+                ._WriteData("DELETE FROM PackageAttr WHERE PackID = " & NewPackID, True, False)
+                ._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & NewPackID, True, False)
+                ._WriteData("DELETE FROM DestinationAttr WHERE PackID = " & NewPackID, True, False)
+                ._WriteData("DELETE FROM ReportAttr WHERE PackID = " & NewPackID, True, False)
+                ._WriteData("DELETE FROM PackagedReportAttr WHERE PackID = " & NewPackID, True, False)
+            End If
             ' Tasks are removed by schedule ID because they are linked to the schedule, not the
             ' package.
-            ._WriteData("DELETE FROM Tasks WHERE ScheduleID = " & NewScheduleID, True, False)
+            If NewScheduleID <> 0 Then ._WriteData("DELETE FROM Tasks WHERE ScheduleID = " & NewScheduleID, True, False)
         End With
 
 
@@ -550,6 +557,8 @@ FailedPackageCopy:
             gErrorLine = _GetLineNumber(ex.StackTrace)
 
             Return False
+        Finally
+            If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
         End Try
     End Function
 
