@@ -550,6 +550,7 @@ Partial Public Class clsMarsReport
                     ' progress display is not reset on this path.
                     If oReportData.EOF = True Then
                         oReportData.Close()
+                        oRs.Close()
 
                         Return True
                     End If
@@ -575,6 +576,8 @@ Partial Public Class clsMarsReport
                             ' Empty or "{error}" results also reach the final Else below, which
                             ' returns False as well.
                             If sFile.Length = 0 Or sFile = "{error}" Then
+                                oReportData.Close()
+                                oRs.Close()
                                 Return False
                             End If
                         End If
@@ -614,6 +617,8 @@ Partial Public Class clsMarsReport
 
                             End If
                         Else
+                            oReportData.Close()
+                            oRs.Close()
                             Return False
                         End If
 
@@ -628,11 +633,11 @@ Partial Public Class clsMarsReport
                         If o Is Nothing = False Then bOK = True
                     Next
 
-                    If bOK = False Then Return False
+                    If bOK = False Then oReportData.Close() : oRs.Close() : Return False
 
                     oReportData.Close()
 
-                    If DestinationID = 0 Then Return True
+                    If DestinationID = 0 Then oRs.Close() : Return True
 
                     '//merge the PDF reports (if necessary)
                     If bMergePDF = True Then _PreparePDF(sMerge)
@@ -685,7 +690,7 @@ Partial Public Class clsMarsReport
                         Subject = parser._ParseString(oRs("subject").Value)
                         CC = oMsg.ResolveEmailAddress(oRs("cc").Value)
                         Bcc = oMsg.ResolveEmailAddress(oRs("bcc").Value)
-                        From = oRs("extras").Value
+                        From = IsNull(oRs("extras").Value, "")
                         Message = parser._ParseString(oRs("message").Value)
                         ' Null SMTP server alias falls back to Default.
                         SenderAlias = IsNull(oRs("smtpserver").Value, "Default")
@@ -745,6 +750,7 @@ Partial Public Class clsMarsReport
 
                         oUI._BusyProgress(75, "Copying reports...", False)
 
+                        Try
                         For Each f In rptFileNames
                             fileName = MarsCommon.ExtractFileName(f)
 
@@ -772,10 +778,14 @@ Partial Public Class clsMarsReport
                             Catch : End Try
 
                         Next
-
-                        Try
-                            If bUseDUN = True Then oNet._Disconnect()
-                        Catch : End Try
+                        Catch
+                            oRs.Close()
+                            Throw
+                        Finally
+                            Try
+                                If bUseDUN = True Then oNet._Disconnect()
+                            Catch : End Try
+                        End Try
 
                     Case "ftp"
                         '//upload file(s) to remote server
