@@ -43,6 +43,7 @@ Partial Public Class clsMarsReport
         Dim oPGP As ucPGP
         Dim sExcel As String
         Dim bResult As Boolean
+        Dim bAllDelivered As Boolean = True
         Dim oSchedule As New clsMarsScheduler
         Dim oDial As clsNetworking
         Dim sHTML As String
@@ -90,7 +91,7 @@ Partial Public Class clsMarsReport
 
                 gScheduleName = rs("reporttitle").Value
 
-                Machine = IsNull(CStr(rs("cachepath").Value), "")
+                Machine = IsNull(rs("cachepath").Value, "")
 
                 If tempStorage = "" Then
                     oRpt = oApp.OpenReport(Machine)
@@ -237,12 +238,14 @@ Partial Public Class clsMarsReport
                 nReportID, sTempPath & CustomName, CustomName, "", _
                 DestinationID, CustomExt, SelectionFormula, False, False, False, 0)
 
-                ' The sentinels are compared case-insensitively. Either sentinel leaves the
-                ' function at once, so rows after the current one are never exported or delivered.
+                ' The sentinels are compared case-insensitively. An error leaves the function at
+                ' once; a skipped group moves on to the next row.
                 If strFiles.ToLower = "{error}" Then
                     Return False
                 ElseIf strFiles.ToLower = "{skip}" Then
-                    Return True
+                    bResult = True
+                    rs.MoveNext()
+                    Continue While
                 End If
 
                 ' If HTMLPath holds a path after the export, it is cut down to its directory.
@@ -264,8 +267,8 @@ Partial Public Class clsMarsReport
                 ' The after-production hook fires once per group row, not once per run.
                 TaskManager.TaskPreProcessor(nTaskID, clsMarsTask.enRunTime.AFTERPROD)
 
-                ' Errors from zipping are swallowed. If _ZipFiles throws, strFiles still names the
-                ' unzipped export and delivery goes ahead with it.
+                ' Errors from zipping are passed on to the outer handler, so the unzipped export
+                ' is never delivered in place of the zip.
                 Try
 
                     If rs("compress").Value = 1 Then
@@ -292,6 +295,7 @@ Partial Public Class clsMarsReport
                     End If
 
                 Catch
+                    Throw
                 End Try
 
                 Dim defer As Integer
@@ -351,12 +355,15 @@ Partial Public Class clsMarsReport
                                 bSend = True
                             End Try
 
+                            Dim sKeepPath As String = Me.HTMLPath
+                            sHTML = ""
+
                             Try
                                 ' For an embedded body, MAPI always forces plain text. HTML format
                                 ' exports a fresh copy under a new data ID and takes its body
-                                ' location from HTMLPath; any other format exports text and uses
-                                ' the returned path. A failure here is swallowed, and the mail
-                                ' still goes out.
+                                ' location from HTMLPath, which is then restored; any other format
+                                ' exports text and uses the returned path. A failure here goes to
+                                ' the outer handler, and the mail is not sent.
                                 If bEmbed = True Then
 
                                     If MailType = gMailType.MAPI Then
@@ -364,18 +371,23 @@ Partial Public Class clsMarsReport
                                     End If
 
                                     If sMailFormat = "HTML" Then
-                                        _ProcessReport("HTML (*.htm)", oRpt, "", nReportID, _
+                                        Me.HTMLPath = ""
+                                        sHTML = _ProcessReport("HTML (*.htm)", oRpt, "", nReportID, _
                                         sTempPath & oData._CreateDataID, "", "", _
                                         0, "", SelectionFormula, False, False, False, 0)
-                                        sHTML = HTMLPath
                                     Else
                                         sHTML = _ProcessReport("Text (*.txt)", oRpt, "", nReportID, _
                                         sTempPath & oData._CreateDataID, "", "", _
                                          0, "", SelectionFormula, False, False, False, 0)
                                     End If
 
+                                    If sHTML = "" OrElse sHTML.ToLower = "{error}" Then
+                                        Throw New Exception("The embedded mail body could not be exported")
+                                    End If
+
                                 End If
-                            Catch
+                            Finally
+                                Me.HTMLPath = sKeepPath
                             End Try
 
                             ' If HTMLPath is set at this point, from whichever export left it, the
@@ -447,25 +459,27 @@ Partial Public Class clsMarsReport
                             bResult = oParse._ParseDirectory(uname)
 
                             'now copy the files
-                            If Me.HTMLPath.Length = 0 Then
-                                ' Copies overwrite files of the same name already at the target.
-                                File.Copy(strFiles, uname & sFile, True)
-                            Else
+                            Try
+                                If Me.HTMLPath.Length = 0 Then
+                                    ' Copies overwrite files of the same name already at the target.
+                                    File.Copy(strFiles, uname & sFile, True)
+                                Else
 
-                                For Each s As String In Directory.GetFiles(Me.HTMLPath)
-                                    sFile = ExtractFileName(s)
-                                    File.Copy(s, uname & sFile, True)
-                                Next
-                            End If
+                                    For Each s As String In Directory.GetFiles(Me.HTMLPath)
+                                        sFile = ExtractFileName(s)
+                                        File.Copy(s, uname & sFile, True)
+                                    Next
+                                End If
+                            Finally
+                                Try
+                                    ' A failure while hanging up the dial-up connection is ignored, so
+                                    ' the copy still counts as done.
+                                    If UNC = True Then oDial._Disconnect()
+                                Catch
+                                End Try
+                            End Try
 
                             Dim oHouse As New clsSystemTools
-
-                            Try
-                                ' A failure while hanging up the dial-up connection is ignored, so
-                                ' the copy still counts as done.
-                                If UNC = True Then oDial._Disconnect()
-                            Catch
-                            End Try
 
                             ' Housekeeping runs on the target folder for this destination and
                             ' output name after each copy.
@@ -498,14 +512,17 @@ Partial Public Class clsMarsReport
                     End Select
                 End If
 
-                ' bResult is overwritten on every row, so the value returned and checked below is
-                ' the outcome of the last row delivered.
+                ' A failed delivery on any row is remembered, so the value returned and checked
+                ' below covers every row delivered.
+                If bResult = False Then bAllDelivered = False
                 rs.MoveNext()
             End While
 
             rs.Close()
 
-            ' The after-delivery hook fires once for the whole run. It needs the last delivery to
+            bResult = bResult And bAllDelivered
+
+            ' The after-delivery hook fires once for the whole run. It needs every delivery to
             ' have succeeded and no row to have been deferred.
             If bResult = True And DefferDelivery = False Then
                 TaskManager.TaskPreProcessor(nTaskID, clsMarsTask.enRunTime.AFTERDEL)
@@ -551,6 +568,8 @@ Partial Public Class clsMarsReport
             Me.oUI._BusyProgress(0, "Ready", True)
 
             Return False
+        Finally
+            If Not rs Is Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
         End Try
 
     End Function
