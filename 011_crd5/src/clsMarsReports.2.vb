@@ -18,8 +18,8 @@ Partial Public Class clsMarsReport
         ' Each destination's delivery overwrites Success, so only the last destination processed
         ' decides the AFTERDEL hook and the return value.
         Dim Success As Boolean
-        ' sBursting is reloaded from ReportOptions for each destination but keeps its previous
-        ' value when that destination has no ReportOptions row. binaryFlag decides whether any
+        ' sBursting is reloaded from ReportOptions for each destination and is False when that
+        ' destination has no ReportOptions row. binaryFlag decides whether any
         ' export is made at all.
         Dim sBursting As Boolean = False, binaryFlag As Boolean
         ' Read once, from the first row only. When False, the bursting path discards saved data
@@ -144,7 +144,7 @@ Partial Public Class clsMarsReport
 130:            sCustomExt = oParse._ParseString(IsNull(oRs("customext").Value, ""))
 140:            gScheduleName = oRs("reporttitle").Value
 
-150:            sTemp = IsNull(CStr(oRs("cachepath").Value), "")
+150:            sTemp = IsNull(oRs("cachepath").Value, "")
 
 160:            If oRpt Is Nothing = False Then
 170:                oRpt = Nothing
@@ -227,6 +227,7 @@ Partial Public Class clsMarsReport
 
 551:            Try
 552:                Dim oRsData As ADODB.Recordset
+                    sBursting = False
 
 553:                oRsData = oData._GetData("SELECT ExcelBursting,ExcelBurstColumn FROM ReportOptions WHERE DestinationID =" & i, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
@@ -250,7 +251,7 @@ Partial Public Class clsMarsReport
                 End If
 
                 'is this a dynamic report???
-580:            If IsNull(oRs("Dynamic").Value, "") = 1 Then
+580:            If IsNull(oRs("Dynamic").Value, "0") = 1 Then
 590:                bDynamic = True
                 Else
 610:                bDynamic = False
@@ -465,11 +466,17 @@ Partial Public Class clsMarsReport
 
                         Next
 
-                        'merge the files
-1390:                   oUI._BusyProgress(60, "Merging Excel files...", False)
-1400:                   _PrepareXLS(sTempPath & sCustomName)
+                        oRpt.GroupSelectionFormula = oldGroup
 
-1410:                   sOut = rptFileNames(0)
+                        If oItems.Count > 0 Then
+                            'merge the files
+1390:                       oUI._BusyProgress(60, "Merging Excel files...", False)
+1400:                       _PrepareXLS(sTempPath & sCustomName)
+
+1410:                       sOut = rptFileNames(0)
+                        Else
+                            sOut = String.Empty
+                        End If
 
                     Else
                         ' Used when bursting is off or binaryFlag is False. The export runs once
@@ -496,17 +503,19 @@ Partial Public Class clsMarsReport
 
 1464:                       If oRsData.EOF = False Then
 1465:                           If IsNull(oRsData("protectexcel").Value, "0") = "1" Then
-1466:                               oxls._SetWorkBookPassword(sOut, _DecryptDBValue(oRsData("excelpassword").Value))
+1466:                               If oxls._SetWorkBookPassword(sOut, _DecryptDBValue(oRsData("excelpassword").Value)) = False Then
+                                    oRsData.Close()
+                                    Throw New Exception("The workbook " & sOut & " could not be password protected")
+                                End If
                                 End If
                             End If
 
                             ' Reached only for Excel formats. The password is set only when
-                            ' protectexcel reads "1", and any failure in this block is swallowed,
-                            ' so the run continues without a workbook password.
+                            ' protectexcel reads "1", and any failure in this block is passed on.
                             oRsData.Close()
                         End If
                     Catch
-
+                        Throw
                     End Try
 
 
@@ -545,8 +554,7 @@ Partial Public Class clsMarsReport
 1550:               If oRs("compress").Value = 1 And sOut.Length > 0 Then
                         ' Zip encryption defaults to off when either column cannot be read. After
                         ' _ZipFiles, HTMLPath is cleared so the branches below send the single
-                        ' archive instead of the folder. Any failure in compression is swallowed
-                        ' and leaves sOut unzipped.
+                        ' archive instead of the folder. Any failure in compression is passed on.
                         Dim zipEncrypt As Boolean
                         Dim zipCode As String = ""
 
@@ -565,6 +573,7 @@ Partial Public Class clsMarsReport
 
                     End If
                 Catch ex As Exception
+                    Throw
                 End Try
 
 1620:           Dim numDeferred As Integer
@@ -694,6 +703,7 @@ Partial Public Class clsMarsReport
 
 
                             'embed the reports in the email body
+                            EmbedPath = ""
 
                             Try
 2271:                           If bEmbed = True Then
@@ -706,9 +716,11 @@ Partial Public Class clsMarsReport
                                     End If
 
                                     If sMailFormat = "HTML" Then
+                                        Dim sKeepPath As String = HTMLPath
 2272:                                   _ProcessReport("HTML (*.htm)", oRpt, "", nReportID, sTempPath & oData._CreateDataID(), "", "", 0, "", sSelection, False, bDynamic, False, 0)
 
                                         EmbedPath = HTMLPath
+                                        HTMLPath = sKeepPath
                                     Else
 2273:                                   EmbedPath = _ProcessReport("Text (*.txt)", oRpt, "", nReportID, sTempPath & oData._CreateDataID(), "", "", 0, "", sSelection, False, bDynamic, False, 0)
                                     End If
@@ -837,7 +849,7 @@ Partial Public Class clsMarsReport
 2740:                           If Me.HTMLPath.Length = 0 Then
                                     ' For the stored folder, a copy failure with Err.Number 57
                                     ' kills every process named excel and retries the copy once.
-                                    ' Any other copy failure is swallowed.
+                                    ' Any other copy failure is rethrown.
                                     Try
 2750:                                   System.IO.File.Copy(sOut, sPrinter & jnk, True)
                                     Catch ex As System.Exception
@@ -847,6 +859,8 @@ Partial Public Class clsMarsReport
                                             Next
 
 2756:                                       System.IO.File.Copy(sOut, sPrinter & jnk, True)
+                                        Else
+                                            Throw
                                         End If
                                     End Try
                                 Else
@@ -864,6 +878,7 @@ Partial Public Class clsMarsReport
 2831:                       Try
 2832:                           If useDUN = True Then
 2833:                               TempNetworking._Disconnect()
+                                    TempNetworking = Nothing
                                 End If
                             Catch
                             End Try
@@ -984,6 +999,15 @@ Partial Public Class clsMarsReport
 3160:       oUI._BusyProgress(0, "Ready", True)
 
 3170:       Return False
+        Finally
+            If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
+            oRpt = Nothing
+            If TempNetworking IsNot Nothing Then
+                Try
+                    TempNetworking._Disconnect()
+                Catch
+                End Try
+            End If
         End Try
     End Function
 End Class
