@@ -16,9 +16,10 @@ Partial Public Class clsMarsReport
     Public Function _CopyReport(ByVal nReportID As Integer, ByVal nParent As Integer, Optional ByVal PackCopy As Boolean = False) As Integer
         ' One WHERE clause, reused to select each child table's rows for the source report.
         Dim SQL As String = " WHERE ReportID = " & nReportID
-        ' Holds new destination IDs in the order the source destinations are read, so the burst
-        ' copy can match them by position.
+        ' Holds new destination IDs in the order the source destinations are read, beside the
+        ' source IDs, so the burst copy can match them.
         Dim nDestinationID() As Integer
+        Dim nOldDestinationID() As Integer
         Dim NewReportID As Integer
         Dim NewScheduleID As Long
         Dim sReportTitle As String = ""
@@ -77,9 +78,14 @@ Partial Public Class clsMarsReport
             'Now copy the report attributes
             sOriginal = _CacheReport(sDBPath)
 
+            If sOriginal.Length = 0 Then
+                oUI._BusyProgress(, , True)
+                Return 0
+            End If
+
             ' The report file is first copied into the cache by _CacheReport, and the cached path
-            ' is passed here with the new title and parent. If caching failed, an empty path is
-            ' passed.
+            ' is passed here with the new title and parent. If caching failed, the copy stops
+            ' before this point.
             NewReportID = oData._CopyRow("ReportAttr", nReportID, SQL, "ReportID", "ReportTitle", sReportTitle, 0, 0, 0, 0, 0, 0, sOriginal, nParent)
 
             ' A returned ID of 0 counts as failure. ExitNow then deletes the rows created for
@@ -124,6 +130,8 @@ Partial Public Class clsMarsReport
                 ' The array grows by one slot per destination and stays Nothing when there are
                 ' none.
                 ReDim Preserve nDestinationID(nCount)
+                ReDim Preserve nOldDestinationID(nCount)
+                nOldDestinationID(nCount) = oRs(0).Value
 
                 nDestinationID(nCount) = oData._CopyRow("DestinationAttr", oRs(0).Value, " WHERE DestinationID = " & oRs(0).Value, _
                 "DestinationID", , , NewReportID)
@@ -221,24 +229,33 @@ Partial Public Class clsMarsReport
 
             oRs = oData._GetData("SELECT * FROM BurstAttr " & SQL)
 
-            ' Reset so that burst rows pair by position with the destination IDs collected
-            ' earlier.
+            ' Reset before counting the burst rows.
             nCount = 0
 
-            ' The n-th burst row gets the ID of the n-th copied destination; copy failures here
-            ' are not checked.
+            ' Each burst row gets the new ID of the copied destination matching its source
+            ' destination; copy failures here are not checked.
             Do While oRs.EOF = False
-                oData._CopyRow("BurstAttr", oRs(0).Value, " WHERE BurstID =" & oRs(0).Value, "BurstID", , , NewReportID, , , , , nDestinationID(nCount))
+                Dim nNewDest As Integer = 0
+                Dim oOldDest As Object = oRs("DestinationID").Value
+
+                If nOldDestinationID IsNot Nothing AndAlso Not IsDBNull(oOldDest) Then
+                    Dim nIndex As Integer = Array.IndexOf(nOldDestinationID, CInt(oOldDest))
+                    If nIndex >= 0 Then nNewDest = nDestinationID(nIndex)
+                End If
+
+                oData._CopyRow("BurstAttr", oRs(0).Value, " WHERE BurstID =" & oRs(0).Value, "BurstID", , , NewReportID, , , , , nNewDest)
 
                 oRs.MoveNext()
                 nCount += 1
             Loop
 
+            oRs.Close()
+
             'copy report dynamics
-            oData._CopyRow("ReportTable", nReportID, SQL, "RptTableID")
+            oData._CopyRow("ReportTable", nReportID, SQL, "RptTableID", , , NewReportID)
 
             'copy sub-report dynamics
-            oData._CopyRow("SubReportTable", nReportID, SQL, "RptTableID")
+            oData._CopyRow("SubReportTable", nReportID, SQL, "RptTableID", , , NewReportID)
 
             Return NewReportID
 
@@ -254,9 +271,12 @@ Partial Public Class clsMarsReport
 ' Reached only through GoTo after a failed copy; the Return statements inside the Try skip it.
 ExitNow:
 
+        If oRs IsNot Nothing AndAlso (oRs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then oRs.Close()
+
         With oData
-            ' Removes the partial copy by the new IDs; after this block the function falls through
-            ' and returns 0.
+            ' Removes the partial copy by the new IDs, where they were given; after this block the
+            ' function falls through and returns 0.
+            If NewReportID <> 0 Then
             ._WriteData("DELETE FROM ReportAttr WHERE ReportID = " & NewReportID)
 
             ._WriteData("DELETE FROM ScheduleAttr WHERE ReportID = " & NewReportID)
@@ -275,9 +295,18 @@ ExitNow:
 
             ._WriteData("DELETE FROM BlankReportAlert WHERE ReportID =" & NewReportID)
 
-            ._WriteData("DELETE FROM ScheduleOptions WHERE ScheduleID =" & NewScheduleID)
+            If NewScheduleID <> 0 Then ._WriteData("DELETE FROM ScheduleOptions WHERE ScheduleID =" & NewScheduleID)
 
-            ._WriteData("DELETE FROM Tasks WHERE ScheduleID =" & NewScheduleID)
+            If NewScheduleID <> 0 Then ._WriteData("DELETE FROM Tasks WHERE ScheduleID =" & NewScheduleID)
+
+            ._WriteData("DELETE FROM ReportSnapshots WHERE ReportID =" & NewReportID)
+
+            ._WriteData("DELETE FROM SubReportParameters WHERE ReportID =" & NewReportID)
+
+            ._WriteData("DELETE FROM SubReportLogin WHERE ReportID =" & NewReportID)
+
+            ._WriteData("DELETE FROM CustomSections WHERE ReportID =" & NewReportID)
+            End If
 
             ' Closes the busy indicator opened during the copy.
             oUI._BusyProgress(, , True)
@@ -379,8 +408,8 @@ ExitNow:
     ''' <summary>
     ''' Sends one queued delivery by DeferID. It joins the deferral with its destination, copies the
     ''' queued file into Output under its plain name, then emails, copies to disk or uploads it
-    ''' according to DestinationType. It then deletes the queued file and row. True means no
-    ''' exception escaped, not that the send succeeded, since Success is not returned.
+    ''' according to DestinationType. It then deletes the queued file and row. A failed FTP upload
+    ''' leaves the queued file and row in place and returns False.
     ''' </summary>
     Public Function _DeliverDefered(ByVal nID As Integer) As Boolean
         Dim bcc As String
@@ -533,6 +562,11 @@ ExitNow:
                         End If
                 End Select
 
+                If Success = False And sDestType.ToLower = "ftp" Then
+                    oRs.Close()
+                    Return False
+                End If
+
             End If
 
             Try
@@ -555,6 +589,8 @@ ExitNow:
             gErrorNumber = Err.Number
             gErrorSource = System.Reflection.MethodInfo.GetCurrentMethod.Name
             gErrorLine = _GetLineNumber(ex.StackTrace)
+
+            If oRs IsNot Nothing AndAlso (oRs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then oRs.Close()
 
             Return False
         End Try
