@@ -153,6 +153,7 @@ Partial Public Class clsMarsReport
 480:            If rptRs IsNot Nothing Then
 481:                If rptRs.EOF = True Then
 482:                    rptRs.Close()
+                        oRs.Close()
 
 483:                    Return True
                     End If
@@ -182,6 +183,8 @@ Partial Public Class clsMarsReport
                             If FailOnError = True Then
                                 ' Leaves at once, so later reports, the remaining destinations and
                                 ' all delivery are abandoned.
+                                rptRs.Close()
+                                oRs.Close()
                                 Return False
                             Else
                                 ' Logs the error details that the failing _RunSingle left in the
@@ -238,6 +241,8 @@ Partial Public Class clsMarsReport
 
 837:                If reportAvailable = False Then
                         'no reports have been created, handle an errror
+                        rptRs.Close()
+                        oRs.Close()
                         Return False
                     End If
 
@@ -256,7 +261,7 @@ Partial Public Class clsMarsReport
 890:                    If rptRs.EOF = False Then
                             oPDF = New clsMarsPDF
 
-900:                        If IsNull(rptRs("pdfsecurity").Value, "") = 1 Then
+900:                        If IsNull(rptRs("pdfsecurity").Value, "0") = 1 Then
                                 Dim userPass, ownerPass As String
                                 Dim en As Integer
 
@@ -324,8 +329,8 @@ Partial Public Class clsMarsReport
                         'merge the xl
 1210:                   _PrepareXLS(sTempPath & XLFilename)
 
-                        ' Excel protection failures are swallowed, so the merged workbook is still
-                        ' delivered even if it is unprotected.
+                        ' Excel protection failures end the run, so the merged workbook is not
+                        ' delivered unprotected.
                         Try
                             Dim xLs As New ExcelMan.clsExcelMan
                             Dim xlRs As ADODB.Recordset
@@ -344,13 +349,18 @@ Partial Public Class clsMarsReport
                                     ' Protects the last entry in rptFileNames, taken as the merged
                                     ' workbook. The password is decrypted from its stored form
                                     ' first.
-                                    xLs._SetWorkBookPassword(rptFileNames(rptFileNames.GetUpperBound(0)), _DecryptDBValue(xlRs(1).Value))
+                                    If xLs._SetWorkBookPassword(rptFileNames(rptFileNames.GetUpperBound(0)), _DecryptDBValue(xlRs(1).Value)) = False Then
+                                        xlRs.Close()
+                                        Throw New Exception("The merged workbook could not be password protected")
+                                    End If
                                 End If
 
                             End If
 
                             xlRs.Close()
-                        Catch : End Try
+                        Catch
+                            Throw
+                        End Try
 
 
                     End If
@@ -412,7 +422,7 @@ Partial Public Class clsMarsReport
 
 1370:           oTask.TaskPreProcessor(PackageTaskID, clsMarsTask.enRunTime.AFTERPROD)
 
-1380:           If Count = 0 Then Return True
+1380:           If Count = 0 Then oRs.Close() : Return True
                 '//If we got miss then no point in going ahead
                 'deliver the package
 
@@ -452,7 +462,7 @@ Partial Public Class clsMarsReport
 1480:                   sMailServer = IsNull(oRs("smtpserver").Value, "Default")
 
 
-1500:                   sExtras = oRs("extras").Value
+1500:                   sExtras = IsNull(oRs("extras").Value, "")
 
 1510:                   sMessage = oParser._ParseString(oRs("message").Value)
 
@@ -525,7 +535,14 @@ Partial Public Class clsMarsReport
 
 1670:                       path = path & sFileName
 
-1680:                       File.Copy(tempFile, path, True)
+                            Try
+1680:                           File.Copy(tempFile, path, True)
+                            Catch
+                                Try
+                                    If dDefault = True Then oNet._Disconnect()
+                                Catch : End Try
+                                Throw
+                            End Try
 
                             ' Housekeeping is keyed on the text before the first dot.
                             ' "Sales.Q1.pdf" becomes "Sales", and any failure here does not stop
