@@ -100,7 +100,10 @@ Public Class clsMarsScheduler
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         ' When the query fails outright, the method returns before running anything.
-        If oRs Is Nothing Then Exit Sub
+        If oRs Is Nothing Then
+            oData._WriteData("DELETE FROM ThreadManager WHERE " & IIf(oType = enScheduleType.REPORT, "ReportID", IIf(oType = enScheduleType.PACKAGE, "PackID", "AutoID")) & " =" & nID, True, True)
+            Exit Sub
+        End If
 
         If oRs.EOF = False Then
             Frequency = oRs("Frequency").Value
@@ -180,6 +183,8 @@ Public Class clsMarsScheduler
         nextPlusOne = _GetNextRun(nScheduleID, Frequency, StartDate, _
         StartTime, Convert.ToBoolean(oRs("Repeat").Value), nInterval, _
         sUntil, CalendarName)
+
+        oRs.Close()
 
         ' The update is keyed on ScheduleID, so it touches only this schedule's row.
         SQL = "UPDATE ScheduleAttr SET NextRun = '" & ConDateTime(nextPlusOne) & "' WHERE ScheduleID =" & nScheduleID
@@ -325,6 +330,7 @@ Public Class clsMarsScheduler
 460:                    End If
 
 470:                    gErrorDesc = String.Empty
+                        bResult = False
 
                         'get all the basic schedule info
 480:                    nScheduleID = oRs("scheduleid").Value
@@ -454,9 +460,9 @@ Public Class clsMarsScheduler
                             End If
 
 1380:                       If bResult = True Then
-1390:                           _SetScheduleHistory(True, , nReportID, ePackID)
+1390:                           _SetScheduleHistory(True, , nReportID, ePackID, nAutoID)
                             Else
-1400:                           _SetScheduleHistory(False, gErrorDesc & " [" & gErrorNumber & "]", nReportID, ePackID)
+1400:                           _SetScheduleHistory(False, gErrorDesc & " [" & gErrorNumber & "]", nReportID, ePackID, nAutoID)
 1410:                           _ErrorHandle(gErrorDesc, gErrorNumber, gErrorSource, gErrorLine, gErrorSuggest, False)
                             End If
                         End If
@@ -554,6 +560,7 @@ Public Class clsMarsScheduler
                     'execute the task
 
                     ScheduleStart = Now
+                    bResult = False
 
                     If ePackID > 0 Then
                         ' The status text replaces 'Executing...', which shows on the row while
@@ -668,6 +675,8 @@ Public Class clsMarsScheduler
             Loop
         Catch ex As Exception
 
+        Finally
+            If Not oRs Is Nothing Then oRs.Close()
         End Try
     End Function
 
@@ -712,7 +721,7 @@ Public Class clsMarsScheduler
                 Dim newNext As Date = Date.Now.AddMinutes(Convert.ToDouble(Repeat) * 60)
                 Dim sNow As Date = Date.Now
 
-                If newNext <= Convert.ToDateTime(sNow.Date & " " & sUntil) Then
+                If Repeat > 0 AndAlso newNext <= Convert.ToDateTime(sNow.Date & " " & sUntil) Then
                     Do Until Convert.ToDateTime(Date.Now.Date & " " & conDestTime) > Date.Now
                         conDestTime = ConTime(Convert.ToDateTime(Date.Now.Date & " " & conDestTime).AddMinutes(Convert.ToDouble(Repeat * 60)))
                     Loop
@@ -754,6 +763,8 @@ Public Class clsMarsScheduler
                             NextDate = Date.Now.Date.AddDays(1)
                         End Try
                     End If
+
+                    If Not Result Is Nothing Then Result.Close()
                 ' Without options, StartDate moves forward in whole weeks until it passes today,
                 ' keeping its weekday. A StartDate 16 days ago gives 9 days ago, 2 days ago, then
                 ' 5 days ahead.
@@ -780,6 +791,8 @@ Public Class clsMarsScheduler
                         ' _GetNextRunForWeekly reads, and ncount the number of weeks to jump.
                         NextDate = _GetNextRunForWeekly(StartDate, Result("ncount").Value, Result("monthsin").Value)
                     End If
+
+                    If Not Result Is Nothing Then Result.Close()
 
 
                 ' Without options, whole months are added to StartDate until it passes today. Each
@@ -1083,6 +1096,7 @@ Public Class clsMarsScheduler
             oTree.EndUpdate()
 
         Catch ex As Exception
+            oTree.EndUpdate()
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
         End Try
 
@@ -1603,7 +1617,7 @@ Public Class clsMarsScheduler
                 oInTime = CDate(ConDate(oInTime) & " " & StartTime)
 
                 SQL = "UPDATE RefresherAttr SET LastRun = '" & ConDateTime(Date.Now) & "', " & _
-                "NextRun ='" & oInTime & "' WHERE RefreshID = " & refID
+                "NextRun ='" & ConDateTime(oInTime) & "' WHERE RefreshID = " & refID
 
                 oData._WriteData(SQL, False, False)
 

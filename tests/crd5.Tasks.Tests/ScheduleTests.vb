@@ -198,6 +198,14 @@ Public Class ScheduleTests
         End Using
     End Sub
     <Fact>
+    Public Sub RepeatWithoutAnIntervalStillGivesTheNextRun()
+        Using db As New TestDatabase
+            Dim nextRun = Threading.Tasks.Task.Run(Function() New clsMarsScheduler()._GetNextRun(30, "Daily", Date.Today, Date.Today, True, 0, "23:59:59"))
+            Assert.True(nextRun.Wait(30000))
+            Assert.True(nextRun.Result > Date.Now)
+        End Using
+    End Sub
+    <Fact>
     Public Sub SingleScheduleFromTheWizardTakesTheFrequencyChangedInItsProperties()
         Using db As New TestDatabase, answers As New Answerer
             db.Execute("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (10, 'Sales', 0)")
