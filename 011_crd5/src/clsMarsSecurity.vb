@@ -17,6 +17,8 @@ ByVal lpszDomain As [String], ByVal lpszPassword As [String], _
 ByVal dwLogonType As Integer, ByVal dwLogonProvider As Integer, _
 ByRef phToken As IntPtr) As Integer
 
+    Declare Function CloseHandle Lib "kernel32.dll" (ByVal hObject As IntPtr) As Boolean
+
     Public Function _VerifyLogin(ByVal sUser As String, ByVal sPassword As String, ByVal sDomain As String) As Boolean
         Dim returnValue As Long
         Dim tokenHandle As New IntPtr(0)
@@ -29,6 +31,7 @@ ByRef phToken As IntPtr) As Integer
         If returnValue = 0 Then
             Return False
         Else
+            CloseHandle(tokenHandle)
             Return True
         End If
     End Function
@@ -101,11 +104,14 @@ ByRef phToken As IntPtr) As Integer
 
             If sTemp = sPassword Then
                 gRole = oRs(1).Value
+                oRs.Close()
                 Return True
             Else
+                oRs.Close()
                 Return False
             End If
         Else
+            If Not oRs Is Nothing Then oRs.Close()
             Return False
         End If
 
