@@ -40,7 +40,7 @@ Public Class clsMarsSnapshots
                 If HTMLPath.Length > 0 Then
                     For Each oFile In System.IO.Directory.GetFiles(HTMLPath)
                         If oFile.EndsWith(".htm") = False Then
-                            System.IO.File.Copy(oFile, GetDirectory(SnapFolder) & ExtractFileName(oFile))
+                            System.IO.File.Copy(oFile, GetDirectory(SnapFolder) & ExtractFileName(oFile), True)
                         End If
                     Next
                 End If
@@ -111,7 +111,9 @@ Public Class clsMarsSnapshots
 
             oRs.Close()
         Catch ex As Exception
-
+            Try
+                oRs.Close()
+            Catch : End Try
         End Try
 
 
@@ -145,6 +147,7 @@ Public Class clsMarsSnapshots
 
             If oReport._RunSingleSchedule(nReportID, , True, lsAppDataPath & newPath) = True Then
                 MessageBox.Show("Snapshot executed successfully", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                _ExecuteSnapshot = True
             Else
                 _ErrorHandle(gErrorDesc, gErrorNumber, gErrorSource, gErrorLine, _
                     "")
