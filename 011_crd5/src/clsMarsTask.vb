@@ -25,6 +25,11 @@ Public Class clsMarsTask
     ''' thread start routine takes no arguments. It has to be set before each thread starts.
     ''' </summary>
     Dim ThreadFile As String
+    ''' <summary>
+    ''' FTPUploadThread stores any exception from its transfer here, so FTPUpload can raise it on
+    ''' the calling thread.
+    ''' </summary>
+    Dim ThreadError As Exception
 
     ''' <summary>
     ''' MoveTask uses this to choose the neighbour to swap with. Up swaps with OrderID - 1 and Down
@@ -111,6 +116,7 @@ Public Class clsMarsTask
 
         ' Assumes the TaskID exists. The first row's OrderID is read with no EOF check.
         nOrderID = CInt(oRs("orderid").Value)
+        oRs.Close()
 
         Select Case oDirection
             Case TaskDirection.Up
@@ -157,6 +163,7 @@ Public Class clsMarsTask
             Else
                 nOrderID = 0
             End If
+            oRs.Close()
         Else
             nOrderID = 0
         End If
@@ -175,6 +182,7 @@ Public Class clsMarsTask
     Public Function ProcessTasks(ByVal nScheduleID As Integer, Optional ByVal sRunTime As String = "AFTER", Optional ByVal oAfterType As enAfterType = enAfterType.DELIVERY) As Boolean
         Dim sStep As String
         Dim sTaskName As String
+        Dim oRs As ADODB.Recordset = Nothing
 
         ' Cleared so that only a suggestion set by an action during this run, such as the one in
         ' CopyFiles, reaches the error handler.
@@ -182,7 +190,6 @@ Public Class clsMarsTask
 
         Try
             Dim oDB As New clsMarsData
-            Dim oRs As ADODB.Recordset
             Dim SQL As String
             Dim sType As String
             Dim sWhere As String
@@ -408,6 +415,8 @@ Public Class clsMarsTask
             ' error.
             _ErrorHandle(gErrorDesc, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, MarsCommon._GetLineNumber(ex.StackTrace), gErrorSuggest, False)
 
+            If Not oRs Is Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
+
             Return False
         End Try
     End Function
@@ -563,9 +572,11 @@ Public Class clsMarsTask
         Dim sPath As String = MarsCommon.GetDelimitedWord(sConn, 3, "|")
 
         cn.Open(sProv, sDB, sPath)
-        cn.Execute(sCommand)
-
-        cn.Close()
+        Try
+            cn.Execute(sCommand)
+        Finally
+            cn.Close()
+        End Try
         cn = Nothing
 
     End Sub
@@ -676,11 +687,13 @@ Public Class clsMarsTask
                 Next
             Catch : End Try
 
+            Dim bEncrypt As Boolean = False
             Try
                 'embedd info
                 Dim oRs As ADODB.Recordset
                 ' The TaskOptions row for this task holds document info and security settings. Any
-                ' failure in this block is ignored and the merged file stays as copied.
+                ' failure in this block is ignored and the merged file stays as copied, unless
+                ' encryption was requested and did not complete.
                 oRs = oData._GetData("SELECT * FROM TaskOptions WHERE TaskID = " & nTaskID, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
                 If Not oRs.EOF Then
@@ -712,19 +725,23 @@ Public Class clsMarsTask
                     ' A pdfsecurity value of 1 turns on encryption. The eight permission flags are
                     ' combined by _CreatePermissions, and both passwords are parsed before use.
                     If IsNull(oRs("pdfsecurity").Value, "") = 1 Then
+                        bEncrypt = True
                         Dim nPerm As Integer = CInt(oPDF._CreatePermissions(oRs("canprint").Value, oRs("cancopy").Value, oRs("canedit").Value, oRs("cannotes").Value, oRs("canfill").Value, oRs("canaccess").Value, oRs("canassemble").Value, oRs("canprintfull").Value))
 
                         sPassword = IsNull(oRs("pdfpassword").Value, "")
                         sUser = IsNull(oRs("userpassword").Value, "")
 
                         sDestination = oPDF._EncryptPDF(sDestination, oParse._ParseString(sPassword), oParse._ParseString(sUser), nPerm)
+                        bEncrypt = False
                     End If
 
                 End If
 
                 oRs.Close()
 
-            Catch : End Try
+            Catch
+                If bEncrypt Then Throw
+            End Try
         End If
     End Sub
 
@@ -867,8 +884,11 @@ Public Class clsMarsTask
 
         If oFtp Is Nothing Then Return
 
-        oFtp.DeleteFolder(sKillDirectory, True)
-        oFtp.Disconnect()
+        Try
+            oFtp.DeleteFolder(sKillDirectory, True)
+        Finally
+            oFtp.Disconnect()
+        End Try
     End Sub
 
     Private Sub FTPCreateDirectory(ByVal sServer As String, ByVal nPort As Integer, ByVal sUser As String, ByVal sPassword As String, ByVal sDirectory As String, ByVal sNewDirectory As String)
@@ -878,8 +898,11 @@ Public Class clsMarsTask
 
         If oFtp Is Nothing Then Return
 
-        oFtp.CreateFolder(sNewDirectory)
-        oFtp.Disconnect()
+        Try
+            oFtp.CreateFolder(sNewDirectory)
+        Finally
+            oFtp.Disconnect()
+        End Try
     End Sub
 
     Private Sub FTPDeleteFile(ByVal sServer As String, ByVal nPort As Integer, ByVal sUser As String, ByVal sPassword As String, ByVal sDirectory As String, ByVal sFile As String)
@@ -889,8 +912,11 @@ Public Class clsMarsTask
 
         If oFtp Is Nothing Then Return
 
-        oFtp.DeleteFile(sFile)
-        oFtp.Disconnect()
+        Try
+            oFtp.DeleteFile(sFile)
+        Finally
+            oFtp.Disconnect()
+        End Try
     End Sub
 
     ''' <summary>
@@ -911,8 +937,11 @@ Public Class clsMarsTask
         oFtp = ConnectFTPServer(sServer, nPort, sUser, sPassword, sDirectory)
         If oFtp Is Nothing Then Return
 
-        oFtp.ReceiveFile(sFile, sLocalDir & sFile)
-        oFtp.Disconnect()
+        Try
+            oFtp.ReceiveFile(sFile, sLocalDir & sFile)
+        Finally
+            oFtp.Disconnect()
+        End Try
     End Sub
 
     ''' <summary>
@@ -929,26 +958,32 @@ Public Class clsMarsTask
 
         If oFtp Is Nothing Then Return
 
-        For Each s As String In sFiles
-            sFile = s
-            Application.DoEvents()
-            ' ThreadFile must hold the path before the thread starts, because FTPUploadThread
-            ' reads it rather than a parameter.
-            ThreadFile = sFile
+        ThreadError = Nothing
 
-            If sFile.Length > 0 Then
-                thdUpload = New Threading.Thread(AddressOf FTPUploadThread)
-                thdUpload.Name = "FTP Uploader"
-                thdUpload.Start()
-            End If
-
-            ' This loop keeps the window responsive until the current upload thread ends.
-            Do Until thdUpload.IsAlive = False
+        Try
+            For Each s As String In sFiles
+                sFile = s
                 Application.DoEvents()
-            Loop
-        Next
+                ' ThreadFile must hold the path before the thread starts, because FTPUploadThread
+                ' reads it rather than a parameter.
+                ThreadFile = sFile
 
-        oFtp.Disconnect()
+                If sFile.Length > 0 Then
+                    thdUpload = New Threading.Thread(AddressOf FTPUploadThread)
+                    thdUpload.Name = "FTP Uploader"
+                    thdUpload.Start()
+                End If
+
+                ' This loop keeps the window responsive until the current upload thread ends.
+                Do Until thdUpload Is Nothing OrElse thdUpload.IsAlive = False
+                    Application.DoEvents()
+                Loop
+
+                If Not ThreadError Is Nothing Then Throw ThreadError
+            Next
+        Finally
+            oFtp.Disconnect()
+        End Try
 
         oUI._BusyProgress(0, "Ready", True)
     End Sub
@@ -957,7 +992,11 @@ Public Class clsMarsTask
     ''' Uploads ThreadFile through the shared class-level client set up by FTPUpload.
     ''' </summary>
     Sub FTPUploadThread()
-        oFtp.SendFile(ThreadFile)
+        Try
+            oFtp.SendFile(ThreadFile)
+        Catch ex As Exception
+            ThreadError = ex
+        End Try
     End Sub
 
     ''' <summary>
@@ -968,9 +1007,14 @@ Public Class clsMarsTask
         Dim oFtp As New Xceed.Ftp.FtpClient
 
         oFtp.Connect(sServer, nPort)
-        oFtp.Login(sUser, sPassword)
+        Try
+            oFtp.Login(sUser, sPassword)
 
-        If sDirectory Is Nothing = False Then oFtp.ChangeCurrentFolder(sDirectory)
+            If sDirectory Is Nothing = False Then oFtp.ChangeCurrentFolder(sDirectory)
+        Catch
+            oFtp.Disconnect()
+            Throw
+        End Try
 
         Return oFtp
     End Function

@@ -271,6 +271,20 @@ Public Class TaskTests
                 Assert.Equal("report", File.ReadAllText(Path.Combine(root, "reports", "r.txt")))
                 Assert.True(Directory.Exists(Path.Combine(root, "reports", "archive")))
                 Assert.Equal("report", File.ReadAllText(Path.Combine(fetched, "r.txt")))
+
+                ' An upload whose local file is gone fails the task list instead of the program.
+                db.Execute("DELETE FROM Tasks")
+                Dim broken As New frmTaskFTPUpload
+                Fill(broken, broken.Text, Sub()
+                                              Field(Of TextBox)(broken, "FTP server").Text = "127.0.0.1"
+                                              Field(Of NumericUpDown)(broken, "Port").Value = port
+                                              Field(Of TextBox)(broken, "User name").Text = "crd"
+                                              Field(Of TextBox)(broken, "Password").Text = "secret"
+                                              Field(Of TextBox)(broken, "Folder on the server").Text = "/reports"
+                                              Field(Of ListView)(broken, "Files to upload").Items.Add(Path.Combine(local, "gone.txt"))
+                                          End Sub)
+                broken.AddTask(Schedule, False)
+                Assert.False(New clsMarsTask().ProcessTasks(Schedule))
             Finally
                 server.Kill()
             End Try
