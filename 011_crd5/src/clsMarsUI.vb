@@ -766,7 +766,7 @@ L0:
                 End If
             Next
 
-            sResult(0) = "SELECT * FROM ReportAttr INNER JOIN ScheduleAttr ON ReportAttr.ReportID = ScheduleAttr.ReportID WHERE " & sLib
+            sResult(0) = "SELECT * FROM ReportAttr INNER JOIN ScheduleAttr ON ReportAttr.ReportID = ScheduleAttr.ReportID WHERE (" & sLib & ")"
 
             If gRole.ToLower <> "administrator" Then
                 Dim sReps As String
@@ -788,7 +788,7 @@ L0:
                 End If
             Next
 
-            sResult(1) = "SELECT * FROM PackageAttr INNER JOIN ScheduleAttr ON PackageAttr.PackID = ScheduleAttr.PackID WHERE " & sLib
+            sResult(1) = "SELECT * FROM PackageAttr INNER JOIN ScheduleAttr ON PackageAttr.PackID = ScheduleAttr.PackID WHERE (" & sLib & ")"
 
             If gRole.ToLower <> "administrator" Then
                 Dim sReps As String
@@ -810,7 +810,7 @@ L0:
                 End If
             Next
 
-            sResult(2) = "SELECT * FROM AutomationAttr INNER JOIN ScheduleAttr ON AutomationAttr.AutoID = ScheduleAttr.AutoID WHERE " & sLib
+            sResult(2) = "SELECT * FROM AutomationAttr INNER JOIN ScheduleAttr ON AutomationAttr.AutoID = ScheduleAttr.AutoID WHERE (" & sLib & ")"
 
             If gRole.ToLower <> "administrator" Then
                 Dim sReps As String
@@ -833,7 +833,7 @@ L0:
                 End If
             Next
 
-            sResult(3) = "SELECT * FROM EventAttr WHERE " & sLib
+            sResult(3) = "SELECT * FROM EventAttr WHERE (" & sLib & ")"
 
             If gRole.ToLower <> "administrator" Then
                 Dim sReps As String
@@ -1142,7 +1142,7 @@ L0:
         Try
             Dim RegKey As Microsoft.Win32.RegistryKey
 
-            RegKey = Registry.LocalMachine.OpenSubKey(sKeyToRead, True)
+            RegKey = Registry.LocalMachine.OpenSubKey(sKeyToRead, False)
 
             Dim sSource As String
             Dim sTemp() As String = RegKey.GetValueNames
@@ -1159,9 +1159,11 @@ L0:
                 ElseIf TypeOf oValue Is Array Or TypeOf oValue Is Byte Then
                     Application.DoEvents()
                 Else
-                    sKeyContents &= """" & sName & """" & "=" & Chr(34) & RegKey.GetValue(sName, "") & Chr(34) & vbCrLf
+                    sKeyContents &= """" & sName & """" & "=" & Chr(34) & CStr(RegKey.GetValue(sName, "")).Replace("\", "\\").Replace("""", "\""") & Chr(34) & vbCrLf
                 End If
             Next
+
+            RegKey.Close()
 
             sSource = "Windows Registry Editor Version 5.00" & vbCrLf & vbCrLf & "[HKEY_LOCAL_MACHINE\" & sKeyToRead & "]" & vbCrLf
 
@@ -1181,7 +1183,7 @@ L0:
         Try
             rs = oData._GetData("SELECT FolderID FROM Folders WHERE Parent  =" & nMoved, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-            If rs.EOF = True Then Return True
+            If rs.EOF = True Then rs.Close() : Return True
 
             Do While rs.EOF = False
                 If rs(0).Value = nTarget Then
@@ -1194,10 +1196,11 @@ L0:
                 Do While rsChild.EOF = False
                     If rsChild(0).Value = nTarget Then
                         rsChild.Close()
+                        rs.Close()
                         Return False
                     End If
 
-                    If _IsNotChild(rsChild(0).Value, nTarget) = False Then Return False
+                    If _IsNotChild(rsChild(0).Value, nTarget) = False Then rsChild.Close() : rs.Close() : Return False
 
                     rsChild.MoveNext()
                 Loop
@@ -1222,7 +1225,7 @@ L0:
         '//default value
         If gPCName.Length = 0 Then
             Try
-                RegKey = ParentKey.OpenSubKey(SubKey, True)
+                RegKey = ParentKey.OpenSubKey(SubKey, False)
                 If RegKey Is Nothing Then
                     Return Si
                 Else
@@ -1282,7 +1285,9 @@ L0:
                     oReg.DeleteValueReg(RemoteRegistry.HKEYs.HKEY_CURRENT_USER, sKey, ValueName, gPCName)
                 End If
 
+                Return True
             Catch
+                Return False
             End Try
         End If
     End Function
@@ -1626,11 +1631,11 @@ L0:
                 If oView = View.Details Then
                     If oWin.tvFolders.SelectedNode Is Nothing Then
                         nFolderID = 0
+                        sType = "Desktop"
                     Else
                         nFolderID = CInt(GetDelimitedWord(oWin.tvFolders.SelectedNode.Tag, 2, ":"))
+                        sType = GetDelimitedWord(oWin.tvFolders.SelectedNode.Tag, 1, ":")
                     End If
-
-                    sType = GetDelimitedWord(oWin.tvFolders.SelectedNode.Tag, 1, ":")
 
                     If sType.ToLower = "folder" Or sType.ToLower = "desktop" Then
                         _BuildFolderDetails(nFolderID, oWin)
@@ -2005,6 +2010,7 @@ L0:
                 .Columns.Add("Name", 100, HorizontalAlignment.Left)
                 .Columns.Add("Owner", 100, HorizontalAlignment.Left)
             End With
+            rsTemp.Close()
             IsCustom = False
         Else
             Dim oCol As ColumnHeader
@@ -2066,7 +2072,7 @@ L0:
         End If
 
         'add the packages
-        If PackageSQL.Length = 0 And SysFolder = False Then
+        If PackageSQL.Length = 0 And SysFolder = False And SmartFolder = False Then
             SQL = "SELECT * FROM PackageAttr INNER JOIN ScheduleAttr ON PackageAttr.PackID = ScheduleAttr.PackID" & _
                 " WHERE PackageAttr.Parent =" & nParent
 
@@ -2149,7 +2155,7 @@ L0:
         Catch : End Try
 
         'add the singles
-        If SingleSQL.Length = 0 And SysFolder = False Then
+        If SingleSQL.Length = 0 And SysFolder = False And SmartFolder = False Then
             SQL = "SELECT * FROM ReportAttr INNER JOIN ScheduleAttr ON ReportAttr.ReportID = ScheduleAttr.ReportID" & _
                 " WHERE ReportAttr.Parent =" & nParent
 
@@ -2258,7 +2264,7 @@ L0:
         End Try
 
         'add the automation
-        If AutoSQL.Length = 0 And SysFolder = False Then
+        If AutoSQL.Length = 0 And SysFolder = False And SmartFolder = False Then
             SQL = "SELECT * FROM AutomationAttr INNER JOIN ScheduleAttr ON AutomationAttr.AutoID = ScheduleAttr.AutoID WHERE AutomationAttr.Parent = " & nParent
 
             If gRole.ToLower <> "administrator" Then
@@ -2337,7 +2343,7 @@ L0:
 
 
         'add events
-        If EventSQL.Length = 0 And SysFolder = False Then
+        If EventSQL.Length = 0 And SysFolder = False And SmartFolder = False Then
             SQL = "SELECT * FROM EventAttr WHERE Parent = " & nParent
 
             If gRole.ToLower <> "administrator" Then
@@ -2442,6 +2448,7 @@ L0:
                 .Columns.Add("Owner", 100, HorizontalAlignment.Left)
             End With
 
+            rsTemp.Close()
             IsCustom = False
         Else
             Dim oCol As ColumnHeader
@@ -2671,6 +2678,7 @@ L0:
 
                 rsTemp.MoveNext()
             Loop
+            rsTemp.Close()
         Catch ex As Exception
         End Try
 
