@@ -76,7 +76,7 @@ Public Class clsMarsUsers
             Dim b As Boolean = oData._WriteData(sSQL)
 
             'if autologin, disable it for all other users
-            If AutoLogin = True Then
+            If AutoLogin = True And b = True Then
                 b = oData._WriteData("UPDATE CRDUsers SET AutoLogin = 0 WHERE UserID <> '" & SQLPrepare(sUserID) & "'")
             End If
 
