@@ -32,6 +32,9 @@ Public Class clsNetworking
 
     Public Function _DialConnection(ByVal sName As String, Optional ByVal ScheduleInfo As String = "") As Boolean
         Try
+            IsDone = False
+            sError = ""
+            nError = 0
             connection = session.OpenConnection(sName)
 
             If connection Is Nothing = False Then
