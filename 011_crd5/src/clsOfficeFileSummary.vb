@@ -105,11 +105,14 @@ Public Class clsOfficeFileSummary
                         oWord = CreateObject("Word.Application")
                     End Try
 
-                    oDoc = oWord.Documents.Open(sFile)
-                    sNewFile = GetDirectory(sFile) & oData._CreateDataID & ".doc"
-                    oDoc.SaveAs(sNewFile, 0)
-                    oDoc.Close(False)
-                    oWord.Quit(False)
+                    Try
+                        oDoc = oWord.Documents.Open(sFile)
+                        sNewFile = GetDirectory(sFile) & oData._CreateDataID & ".doc"
+                        oDoc.SaveAs(sNewFile, 0)
+                        oDoc.Close(False)
+                    Finally
+                        oWord.Quit(False)
+                    End Try
 
                     File.Delete(sFile)
                     File.Move(sNewFile, sFile)
@@ -120,7 +123,10 @@ Public Class clsOfficeFileSummary
 
             Return _SetFileSummary(sFile, sAuthor, sTitle, sSubject, sComment, sKeywords)
 
-        Catch : End Try
+        Catch ex As Exception
+            Console.WriteLine(ex.Message)
+            Return False
+        End Try
 
 
     End Function
