@@ -13,13 +13,13 @@ Public Class clsPrinters
         Public pDatatype As String
     End Structure
 
-    Private Declare Function ClosePrinter Lib "winspool.drv" (ByVal hPrinter As Long) As Long
-    Private Declare Function EndDocPrinter Lib "winspool.drv" (ByVal hPrinter As Long) As Long
-    Private Declare Function EndPagePrinter Lib "winspool.drv" (ByVal hPrinter As Long) As Long
-    Private Declare Function OpenPrinter Lib "winspool.drv" Alias "OpenPrinterA" (ByVal pPrinterName As String, ByVal phPrinter As Long, ByVal pDefault As Long) As Long
-    Private Declare Function StartDocPrinter Lib "winspool.drv" Alias "StartDocPrinterA" (ByVal hPrinter As Long, ByVal Level As Long, ByVal pDocInfo As DOCINFO) As Long
-    Private Declare Function StartPagePrinter Lib "winspool.drv" (ByVal hPrinter As Long) As Long
-    Private Declare Function WritePrinter Lib "winspool.drv" (ByVal hPrinter As Long, ByVal pBuf As Object, ByVal cdBuf As Long, ByVal pcWritten As Long) As Long
+    Private Declare Function ClosePrinter Lib "winspool.drv" (ByVal hPrinter As IntPtr) As Integer
+    Private Declare Function EndDocPrinter Lib "winspool.drv" (ByVal hPrinter As IntPtr) As Integer
+    Private Declare Function EndPagePrinter Lib "winspool.drv" (ByVal hPrinter As IntPtr) As Integer
+    Private Declare Function OpenPrinter Lib "winspool.drv" Alias "OpenPrinterA" (ByVal pPrinterName As String, ByRef phPrinter As IntPtr, ByVal pDefault As IntPtr) As Integer
+    Private Declare Function StartDocPrinter Lib "winspool.drv" Alias "StartDocPrinterA" (ByVal hPrinter As IntPtr, ByVal Level As Integer, ByRef pDocInfo As DOCINFO) As Integer
+    Private Declare Function StartPagePrinter Lib "winspool.drv" (ByVal hPrinter As IntPtr) As Integer
+    Private Declare Function WritePrinter Lib "winspool.drv" (ByVal hPrinter As IntPtr, ByVal pBuf As String, ByVal cdBuf As Integer, ByRef pcWritten As Integer) As Integer
 
 
     Public Sub SetDefaultPrinter(ByVal sPrinterName As String)
@@ -122,6 +122,8 @@ Public Class clsPrinters
                 nPages = oRs("pagesperreport").Value
             End If
 
+            oRs.Close()
+
             Me.SetDefaultPrinter(sPrinterName)
 
             MarsGlobal._Delay(5)
@@ -171,6 +173,12 @@ Public Class clsPrinters
             gErrorSource = Reflection.MethodBase.GetCurrentMethod.Name
             gErrorLine = _GetLineNumber(ex.StackTrace)
 
+            If oldPrinter IsNot Nothing AndAlso oldPrinter.Length > 0 Then
+                Try
+                    Me.SetDefaultPrinter(oldPrinter.Split(",")(0))
+                Catch
+                End Try
+            End If
 
             Return False
         End Try
@@ -237,12 +245,12 @@ Public Class clsPrinters
 
     Public Function InitPrinter(ByVal sPrinterName As String) As Boolean
         On Error GoTo err_handler
-        Dim hPrinter As Long, lJobNumber As Long
+        Dim hPrinter As IntPtr, lJobNumber As Integer
         Dim PrinterOK As Long
         Dim DocName As String
         Dim tDocInfo As DOCINFO
 
-        PrinterOK = OpenPrinter(sPrinterName, hPrinter, 0)
+        PrinterOK = OpenPrinter(sPrinterName, hPrinter, IntPtr.Zero)
 
         If PrinterOK = False Then
             Return False
@@ -260,12 +268,17 @@ Public Class clsPrinters
 
         PrinterOK = WritePrinter(hPrinter, sChar, Len(sChar), 0) 'write one empty space to the doc
 
+        PrinterOK = EndDocPrinter(hPrinter)
+        lJobNumber = 0
+
         'close the printer handle
         PrinterOK = ClosePrinter(hPrinter)
 
         Return True
 
 err_handler:
+        If lJobNumber <> 0 Then EndDocPrinter(hPrinter)
+        If hPrinter <> IntPtr.Zero Then ClosePrinter(hPrinter)
         Return False
 
     End Function
