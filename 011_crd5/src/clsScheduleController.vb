@@ -58,8 +58,8 @@ Public Class clsServiceController
 
     ''' <summary>
     ''' Returns False if the user cancels the warning, the credentials fail verification, or MAPI
-    ''' setup is declined. Otherwise it returns True once the installer commands have been run,
-    ''' because SuperShell's result is never checked.
+    ''' setup is declined. It also returns False if a step raises an error or either service cannot
+    ''' be found after the installer commands have been run; otherwise it returns True.
     ''' </summary>
     Function InstallNTScheduler(ByVal sDomain As String, ByVal sUser As String, ByVal sPassword As String, ByVal sMailType As String) As Boolean
         Dim oController As New ServiceController("CRD5")
@@ -100,12 +100,21 @@ Public Class clsServiceController
             Return False
         End If
 
+        Dim Mapitype As frmMAPIType
+        Dim product As String
+
+        AppStatus(False)
+
+        ' The MAPI dialog is shown only when sMailType is exactly "MAPI"; the comparison is
+        ' case-sensitive.
+        If sMailType = "MAPI" Then
+            Mapitype = New frmMAPIType
+            If Mapitype.MAPISetup = False Then Return False
+        End If
+
         oUI._DeleteRegistry(oReg, "Software\Microsoft\Windows\CurrentVersion\Run", "CRD5")
 
         oInstall = New Process
-
-        Dim Mapitype As frmMAPIType
-        Dim product As String
 
         ' The process name is lowered before the comparison, so any casing of crd5app is killed.
         ' This keeps the background mode from running alongside the service.
@@ -116,16 +125,6 @@ Public Class clsServiceController
                 oProc.Kill()
             End If
         Next
-
-
-        AppStatus(False)
-
-        ' The MAPI dialog is shown only when sMailType is exactly "MAPI"; the comparison is
-        ' case-sensitive.
-        If sMailType = "MAPI" Then
-            Mapitype = New frmMAPIType
-            If Mapitype.MAPISetup = False Then Return False
-        End If
 
 
         AppStatus(True)
@@ -142,10 +141,12 @@ Public Class clsServiceController
             If Err.Number = 0 Then
                 If .Status = ServiceControllerStatus.Running Then
                     .Stop()
+                    .WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
                 End If
 
                 If oController2.Status = ServiceControllerStatus.Running Then
                     oController2.Stop()
+                    oController2.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
                 End If
 
                 'uninstall existing services first
@@ -154,6 +155,7 @@ Public Class clsServiceController
                 MarsCommon.SuperShell(sChar & sAppPath & "installUtil.exe" & sChar & " " & sChar & sAppPath & "crd5svcmonitor.exe" & sChar & " /u")
             End If
         End With
+        Err.Clear()
 
 
         oUI._BusyProgress(50, "Installing service...")
@@ -179,6 +181,13 @@ Public Class clsServiceController
         ' given.
         oUI._SaveRegistry(Registry.LocalMachine, sKey, "NTLoginPassword", oSec._Encrypt(sPassword))
         oUI._SaveRegistry(Registry.LocalMachine, sKey, "NTDomain", sDomain)
+
+        Dim oCheck As Object = New ServiceController("CRD5").Status
+        oCheck = New ServiceController("CRD5 Monitor").Status
+        If Err.Number <> 0 Then
+            oUI._BusyProgress(0, "Ready", True)
+            Return False
+        End If
 
         ' _StopScheduler reads this "WindowsNT" value to choose the service branch, and
         ' ServiceType carries the same value for the running program.
@@ -320,6 +329,7 @@ Public Class ProgressStatus
     ''' Runs on each owner-draw paint, so the bar follows its panel when the status bar is resized.
     ''' </summary>
     Private Sub Reposition(ByVal sender As Object, ByVal sbdevent As StatusBarDrawItemEventArgs) Handles MyBase.DrawItem
+        If Me.Panels.IndexOf(sbdevent.Panel) <> Me._progressBar Then Return
         ' For example, panel bounds of X=120, Y=2, Width=200 and Height=18 put the bar at (120, 2)
         ' with a size of 200 by 18, covering the panel exactly.
         Me.progressBar.Location = New Point(sbdevent.Bounds.X, sbdevent.Bounds.Y)
