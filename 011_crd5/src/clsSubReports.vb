@@ -261,6 +261,7 @@ Public Class clsSubReports
     ''' </summary>
     Public Function _SetSubParameters(ByVal oRpt As CRAXDRT.Report, _
     ByVal ReportID As Integer) As Boolean
+        Dim oRs As New ADODB.Recordset
         Try
             Dim oSecs As CRAXDRT.Sections
             Dim oSec As CRAXDRT.Section
@@ -272,7 +273,6 @@ Public Class clsSubReports
             Dim lValueCount As Integer
             Dim clsMarsData As clsMarsData
             Dim sSQL As String
-            Dim oRs As New ADODB.Recordset
             Dim sParvalue(2) As String
             Dim sParValueType As CRAXDRT.CRFieldValueType
 
@@ -329,7 +329,7 @@ Public Class clsSubReports
 
                             ' ptype is the inclusion code saved with the row. It only matters for
                             ' range parameters below.
-                            ptype = IsNull(oRs("ParType").Value, "")
+                            ptype = IsNull(oRs("ParType").Value, 0)
 
                             ' A discrete parameter takes the whole stored string. A range
                             ' parameter takes words 1 and 2 of the "|"-delimited value, so "5|20"
@@ -500,6 +500,7 @@ Public Class clsSubReports
 
             Return True
         Catch ex As Exception
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
             ' Error number 9 is treated as success: its message is written to the console and True
             ' is returned. Any other error stores the message, number, method name and a line
             ' taken from the stack trace in the global error fields, and returns False.
@@ -552,15 +553,15 @@ Public Class clsSubReports
 60:
                 For j = 1 To oObjs.Count
 70:
-                    ' Each subreport object is opened by name and looked up in SubReportLogin with
-                    ' LIKE on that name and the report ID.
+                    ' Each subreport object is opened by name and looked up in SubReportLogin by
+                    ' that name and the report ID.
                     If oObjs.Item(j).Kind = CRAXDRT.CRObjectKind.crSubreportObject Then
 80:                     sReportName = oObjs.Item(j).SubReportName
 
 90:                     oSubRpt = oRpt.OpenSubreport(sReportName)
 
 100:                    sSQL = "SELECT * FROM SubReportLogin WHERE ReportID =" & nReportID _
-                        & " AND SubName LIKE '" & SQLPrepare(sReportName) & "'"
+                        & " AND SubName = '" & SQLPrepare(sReportName) & "'"
 
 110:                    oRs = clsMarsData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 120:
@@ -668,6 +669,7 @@ Public Class clsSubReports
 407:
                                     ' The same add-if-missing handling used in the login pass is
                                     ' applied to this one table only.
+                                    If n <= oSubRpt.Database.Tables.Count Then
                                     With oSubRpt.Database.Tables.Item(n).ConnectionProperties
 408:
                                         Try
@@ -716,6 +718,7 @@ Public Class clsSubReports
 
 428:
                                     End With
+                                    End If
 
 429:                                .MoveNext()
 430:
@@ -741,6 +744,7 @@ Public Class clsSubReports
 550:        gErrorNumber = Err.Number
 560:        gErrorLine = Erl()
 570:        gErrorSource = System.Reflection.MethodInfo.GetCurrentMethod.Name
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
 580:        Return False
         End Try
     End Function
