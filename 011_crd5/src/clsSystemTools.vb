@@ -10,8 +10,8 @@ Imports Microsoft.Win32
 Public Class clsSystemTools
     Dim oData As New clsMarsData
     ''' <summary>
-    ''' Shared by _BackupSystem and _RestoreSystem. Neither checks the ShowDialog result; only an
-    ''' empty SelectedPath stops them.
+    ''' Shared by _BackupSystem and _RestoreSystem. Both stop when the dialog is cancelled or the
+    ''' SelectedPath is empty.
     ''' </summary>
     Dim ofd As New FolderBrowserDialog
 
@@ -140,7 +140,7 @@ Public Class clsSystemTools
                 With ofd
                     .Description = "Please select the folder to backup to"
                     .ShowNewFolderButton = True
-                    .ShowDialog()
+                    If .ShowDialog() <> DialogResult.OK Then Exit Sub
 
                     sLoc = .SelectedPath
                 End With
@@ -217,7 +217,7 @@ Public Class clsSystemTools
         With ofd
             .Description = "Please select the folder containing the backup files"
             .ShowNewFolderButton = False
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
 
             sPath = .SelectedPath
         End With
@@ -366,7 +366,10 @@ Public Class clsSystemTools
             If gConType <> "DAT" Then
                 Dim oSys As New frmSQLAdmin
 
-                If oSys._ReturntoDat(False, "") = False Then Exit Sub
+                If oSys._ReturntoDat(False, "") = False Then
+                    RestartScheduler(CRDMode)
+                    Exit Sub
+                End If
             End If
 
             Dim jJ As New JRO.JetEngine
@@ -454,6 +457,22 @@ Public Class clsSystemTools
             oData._OpenMainDataConnection()
         End Try
 
+    End Sub
+
+    Private Sub RestartScheduler(ByVal CRDMode As String)
+        If CRDMode = "WindowsApp" Then
+            Try
+                Process.Start(sAppPath & "crd5app.exe")
+            Catch : End Try
+        ElseIf CRDMode = "WindowsNT" Then
+            Try
+                Dim oCrd As New ServiceProcess.ServiceController("CRD5")
+
+                If oCrd.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
+                    oCrd.Start()
+                End If
+            Catch : End Try
+        End If
     End Sub
 
     ''' <summary>
@@ -555,6 +574,7 @@ Public Class clsSystemTools
                 If oRs.EOF = False Then
                     nTestVal = oRs("agevalue").Value
                     sInterval = oRs("ageunit").Value
+                    oRs.Close()
                 Else
                     oRs.Close()
                     Return Nothing
@@ -579,6 +599,7 @@ Public Class clsSystemTools
             End Select
 
             For Each oS As String In IO.Directory.GetFiles(sPath)
+                Try
                 Dim dDate As Date = IO.File.GetLastWriteTime(oS)
 
                 ' DateDiff counts interval boundaries crossed, not elapsed whole units. With "d",
@@ -601,12 +622,14 @@ Public Class clsSystemTools
                     End If
                 End If
 
+                Catch : End Try
 
             Next
 
             ' Folders are deleted recursively when their own last-write time is old, whatever
             ' their name or contents.
             For Each oS As String In IO.Directory.GetDirectories(sPath)
+                Try
                 Dim dDate As Date = IO.Directory.GetLastWriteTime(oS)
 
                 lVal = DateDiff(sInterval, dDate, Date.Now)
@@ -614,6 +637,7 @@ Public Class clsSystemTools
                 If lVal > nTestVal Then
                     IO.Directory.Delete(oS, True)
                 End If
+                Catch : End Try
             Next
         Catch ex As Exception
 
