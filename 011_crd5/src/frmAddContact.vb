@@ -27,9 +27,11 @@ Public Class frmAddContact
     Dim oData As New clsMarsData
     ''' <summary>
     ''' The Edit methods never set this, so the caller must. When it is True, the duplicate-name
-    ''' result is ignored, so a record that keeps its own name can still be saved.
+    ''' result is ignored while the name still matches the one loaded, so a record that keeps its
+    ''' own name can still be saved.
     ''' </summary>
     Public isEdit As Boolean = False
+    Dim sEditName As String = String.Empty
 
     Public Sub New()
         MyBase.New()
@@ -78,6 +80,7 @@ Public Class frmAddContact
                         ' the combo for correction.
                         ep.SetError(cmbAddress, "Could not find entry in the address book")
                         Me.cmbAddress.FindForm()
+                        oRs.Close()
                         Exit Sub
                     End If
 
@@ -151,6 +154,7 @@ Public Class frmAddContact
         ' Captured before the dialog opens, because the schedule rewrite below needs the name as
         ' it was.
         sOldName = txtGroupName.Text
+        sEditName = sOldName
 
         oRs.Close()
 
@@ -174,7 +178,7 @@ Public Class frmAddContact
         lblMain.Text = "Edit Group"
 
         ' Blocks until cmdOK_Click closes the form or Cancel is pressed.
-        Me.ShowDialog()
+        If Me.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then UserCancel = True
 
         If Me.UserCancel = True Then Return
 
@@ -316,6 +320,7 @@ Public Class frmAddContact
             End If
 
             sOldName = txtName.Text
+            sEditName = sOldName
 
             .Close()
         End With
@@ -325,7 +330,7 @@ Public Class frmAddContact
 
         lblMain.Text = "Edit Contact"
 
-        Me.ShowDialog()
+        If Me.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then UserCancel = True
 
         If Me.UserCancel = True Then Return
 
@@ -417,7 +422,7 @@ Public Class frmAddContact
         ' Must be set before ShowDialog so that cmdOK_Click applies the contact checks.
         sType = "contact"
 
-        Me.ShowDialog()
+        If Me.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then UserCancel = True
 
         If Me.UserCancel = True Then
             Return String.Empty
@@ -459,6 +464,7 @@ Public Class frmAddContact
                 ' without details.
                 If bResult = False Then
                     oData._WriteData("DELETE FROM ContactAttr WHERE ContactID =" & nID, True, False)
+                    Return String.Empty
                 End If
 
                 Return txtName.Text
@@ -501,7 +507,7 @@ Public Class frmAddContact
             oRs.Close()
         End If
 
-        Me.ShowDialog()
+        If Me.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then UserCancel = True
 
         If Me.UserCancel = True Then
             Return String.Empty
@@ -558,6 +564,7 @@ Public Class frmAddContact
                         Exit For
                     End If
                 Next
+                If bResult = False Then Return String.Empty
                 Return txtGroupName.Text
             Else
                 Return String.Empty
@@ -581,7 +588,7 @@ Public Class frmAddContact
                     ep.SetError(txtAddress, "Please enter an email address")
                     txtAddress.Focus()
                     Exit Sub
-                ElseIf oData._IsDuplicate("ContactAttr", "ContactName", txtName.Text, False) And Me.isEdit = False Then
+                ElseIf oData._IsDuplicate("ContactAttr", "ContactName", txtName.Text, False) And (Me.isEdit = False Or String.Compare(txtName.Text, sEditName, True) <> 0) Then
                     ep.SetError(txtName, "A contact already exist with this name")
                     txtName.Focus()
                     Exit Sub
@@ -602,13 +609,14 @@ Public Class frmAddContact
                     ep.SetError(lsEmails, "Please add an email address")
                     lsEmails.Focus()
                     Exit Sub
-                ElseIf oData._IsDuplicate("ContactAttr", "ContactName", txtGroupName.Text, False) And Me.isEdit = False Then
+                ElseIf oData._IsDuplicate("ContactAttr", "ContactName", txtGroupName.Text, False) And (Me.isEdit = False Or String.Compare(txtGroupName.Text, sEditName, True) <> 0) Then
                     ep.SetError(txtGroupName, "A group already exist with this name")
                     txtGroupName.Focus()
                     Exit Sub
                 End If
         End Select
 
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 
