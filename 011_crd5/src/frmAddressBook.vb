@@ -80,12 +80,12 @@ Public Class frmAddressBook
                         ' name.
                         If oData2.EOF = False Then
                             sEmail = oData2("emailaddress").Value
-                            sPhone = oData2("phonenumber").Value
-                            sFax = oData2("faxnumber").Value
+                            sPhone = IsNull(oData2("phonenumber").Value, "")
+                            sFax = IsNull(oData2("faxnumber").Value, "")
                         End If
 
-                        oData2.Close()
                     Catch : End Try
+                    Try : oData2.Close() : Catch : End Try
 
                 End If
 
@@ -269,9 +269,9 @@ Public Class frmAddressBook
         oData._WriteData("DELETE FROM ContactAttr WHERE ContactID = " & nID, True, False)
 
         ' Also removes detail rows whose address equals this entry's name. These are the name
-        ' references that OpenContact resolves. LIKE is given no wildcards here, so the whole
-        ' address is compared to the name.
-        oData._WriteData("DELETE FROM ContactDetail WHERE EmailAddress  LIKE '" & SQLPrepare(sItem) & "'", True, False)
+        ' references that OpenContact resolves. The comparison uses =, so the whole address is
+        ' compared to the name.
+        oData._WriteData("DELETE FROM ContactDetail WHERE EmailAddress = '" & SQLPrepare(sItem) & "'", True, False)
 
         ' Removes the first selected item of oList directly, so the list stays in step without a
         ' redraw.
@@ -414,7 +414,7 @@ Public Class frmAddressBook
 
         ofg.Title = "Please select the file to import"
 
-        ofg.ShowDialog()
+        If ofg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
 
         sFile = ofg.FileName
 
@@ -450,7 +450,7 @@ Public Class frmAddressBook
                 'check for duplicates
                 If oData._IsDuplicate("ContactAttr", "ContactName", sName, False) = True Then
 ' Loops until the name is unique or the line is skipped. Yes deletes the existing ContactAttr row
-' with that name. No asks for a new name: an empty answer skips the line, and a name that is still
+' with that name and its ContactDetail rows. No asks for a new name: an empty answer skips the line, and a name that is still
 ' taken asks again. Cancel skips the line.
 Retry:
                     Select Case MessageBox.Show("The name '" & sName & "' already exists in the address book." & Environment.NewLine & _
@@ -458,6 +458,7 @@ Retry:
                     Application.ProductName, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
 
                         Case Windows.Forms.DialogResult.Yes
+                            oData._WriteData("DELETE FROM ContactDetail WHERE ContactID IN (SELECT ContactID FROM ContactAttr WHERE ContactName ='" & SQLPrepare(sName) & "')", True, False)
                             oData._WriteData("DELETE FROM ContactAttr WHERE ContactName ='" & SQLPrepare(sName) & "'", True, False)
                         Case Windows.Forms.DialogResult.No
                             sName = InputBox("Please enter the new name", Application.ProductName)
@@ -518,7 +519,7 @@ Retry:
         sfg.OverwritePrompt = True
         sfg.Title = "Save export file as..."
 
-        sfg.ShowDialog()
+        If sfg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         Dim sPath As String = sfg.FileName
 
