@@ -14,6 +14,7 @@ Public Class frmAutoClose
     ''' </summary>
     Public Function _ShowMsg(ByVal sMsg As String, Optional ByVal nWait As Int32 = 20)
         lblCounter.Text = nWait
+        Label2.Text = "This message will close in " & lblCounter.Text & " seconds"
         Label1.Text = sMsg
         Me.ShowDialog()
     End Function
