@@ -655,14 +655,12 @@ Public Class frmBurstSchedule
 
             WriteSuccess = oData._WriteData(SQL, True, False)
 
-            'Update the scheduleoptions table
-            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & nSched & _
-            " WHERE ScheduleID = 99999", True, False)
-
             ' If the schedule insert failed, the report row just inserted is deleted so no report
             ' is left without a schedule.
             If WriteSuccess = False Then
                 oData._WriteData("DELETE FROM ReportAttr WHERE ReportID = " & nID & " AND PackID = 0", True, False)
+                Me.cmdFinish.Enabled = True
+                oErr._BusyProgress(0, "Ready", True)
                 Exit Sub
             End If
 
@@ -676,8 +674,14 @@ Public Class frmBurstSchedule
             If oData._WriteData(SQL, True, False) = False Then
                 oData._WriteData("DELETE FROM ScheduleAttr WHERE ReportID = " & nID & " AND PackID = 0", True, False)
                 oData._WriteData("DELETE FROM ReportAttr WHERE ReportID = " & nID & " AND PackID = 0", True, False)
+                Me.cmdFinish.Enabled = True
+                oErr._BusyProgress(0, "Ready", True)
                 Exit Sub
             End If
+
+            'Update the scheduleoptions table
+            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & nSched & _
+            " WHERE ScheduleID = 99999", True, False)
 
             'update the ReportParameter table with the report data
             oErr._BusyProgress(90, "Saving report parameters...", False)
@@ -758,6 +762,10 @@ Public Class frmBurstSchedule
 
                 oData._WriteData(SQL, True, False)
             End If
+        Else
+            Me.cmdFinish.Enabled = True
+            oErr._BusyProgress(0, "Ready", True)
+            Exit Sub
         End If
         'update the report options
         oData._WriteData("UPDATE ReportOptions SET ReportID =0 WHERE ReportID =99999", True, False)
