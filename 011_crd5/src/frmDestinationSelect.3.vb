@@ -245,7 +245,7 @@ Partial Public Class frmDestinationSelect
         oRs = oData._GetData("SELECT * FROM PGPAttr WHERE DestinationID = " & nID, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
 
-        If oRs.EOF = False Then
+        If oRs IsNot Nothing AndAlso oRs.EOF = False Then
             chkPGP.Checked = True
 
             With UcPGP
@@ -254,6 +254,8 @@ Partial Public Class frmDestinationSelect
             End With
 
         End If
+
+        If oRs IsNot Nothing Then oRs.Close()
 
         ' Modal call: execution waits here until the dialog closes, then the saving steps start.
         Me.ShowDialog()
