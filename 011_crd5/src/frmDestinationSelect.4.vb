@@ -288,6 +288,7 @@ Partial Public Class frmDestinationSelect
             ' Each installed printer is compared case-insensitively with the listed items. Exists
             ' is set on every pass of the inner loop, and Exit For on a match keeps it True, so
             ' only unlisted printers are added to the combo.
+            Try
             For Each s As String In Printing.PrinterSettings.InstalledPrinters
                 For Each obj As ListViewItem In lsvPrinters.Items
                     If s.ToLower = obj.Text.ToLower Then
@@ -302,6 +303,8 @@ Partial Public Class frmDestinationSelect
                     cmbPrinters.Items.Add(s)
                 End If
             Next
+            Catch
+            End Try
 
             ' Packages disable tabs 2 and 3, fix the format to "Package" and disable embedding,
             ' while compression stays available.
@@ -477,7 +480,7 @@ Partial Public Class frmDestinationSelect
                 Me.tabDestination.TabPages(1).Enabled = False
                 Me.tabDestination.TabPages(2).Enabled = False
                 Me.tabDestination.TabPages(3).Enabled = False
-                Me.tabDestination.TabPages(4).Enabled = False
+                Me.tbPGP.Enabled = False
                 Me.chkIncludeAttach.Checked = True
                 Me.chkIncludeAttach.Visible = False
             Case "ftp"
@@ -524,7 +527,7 @@ Partial Public Class frmDestinationSelect
                 Me.tabDestination.TabPages(1).Enabled = False
                 Me.tabDestination.TabPages(2).Enabled = False
                 Me.tabDestination.TabPages(3).Enabled = False
-                Me.tabDestination.TabPages(4).Enabled = False
+                Me.tbPGP.Enabled = False
 
                 Me.chkIncludeAttach.Checked = True
                 Me.chkIncludeAttach.Visible = False
@@ -542,7 +545,7 @@ Partial Public Class frmDestinationSelect
 
                 Me.tabDestination.TabPages(2).Enabled = False
                 Me.tabDestination.TabPages(3).Enabled = False
-                Me.tabDestination.TabPages(4).Enabled = False
+                Me.tbPGP.Enabled = False
 
                 If Package = False Then
                     Me.tabDestination.TabPages(1).Enabled = True
