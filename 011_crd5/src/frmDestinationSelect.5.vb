@@ -49,15 +49,16 @@ Partial Public Class frmDestinationSelect
             Exit Sub
         Else
 
-            ' Only one of three branches runs, chosen in order: housekeeping first, else zip
-            ' security, else the connection, PGP and destination checks.
+            ' Housekeeping is checked first, then zip security, then the connection, PGP and
+            ' destination checks.
             If chkHouseKeeping.Checked = True Then
                 If cmbUnit.Text.Length = 0 Then
                     Me.ep.SetError(cmbUnit, "Please specify the correct interval")
                     cmbUnit.Focus()
                     Exit Sub
                 End If
-            ElseIf chkZipSecurity.Checked = True Then
+            End If
+            If chkZipSecurity.Checked = True Then
                 If cmbEncryptionLevel.Text.Length = 0 Then
                     Me.ep.SetError(cmbEncryptionLevel, "Please select the encryption level")
                     cmbEncryptionLevel.Focus()
@@ -71,7 +72,7 @@ Partial Public Class frmDestinationSelect
                     txtZipCode.Focus()
                     Exit Sub
                 End If
-            Else
+            End If
                 'check that the DUN connection is selected
                 If Me.chkDUN.Checked = True AndAlso Me.cmbDUN.Text.Length = 0 Then
                     ep.SetError(cmbDUN, "Please select the connection from the drop-down list")
@@ -79,8 +80,8 @@ Partial Public Class frmDestinationSelect
                     Exit Sub
                 End If
 
-                ' When PGP is ticked, only the key user ID and key path are checked, and the
-                ' per-destination checks in the Else branch do not run.
+                ' When PGP is ticked, the key user ID and key path are checked before the
+                ' per-destination checks.
                 If chkPGP.Checked Then
                     With UcPGP
                         If .txtPGPUserID.Text.Length = 0 Then
@@ -93,7 +94,7 @@ Partial Public Class frmDestinationSelect
                             Exit Sub
                         End If
                     End With
-                Else
+                End If
 
                     ' The destination name is lower-cased before matching, so "Email" and "EMAIL"
                     ' both take the email case. A name matching none of the cases passes with no
@@ -160,8 +161,6 @@ Partial Public Class frmDestinationSelect
                                 Exit Sub
                             End If
                     End Select
-                End If
-            End If
 
             Me.Close()
         End If
@@ -302,7 +301,7 @@ Partial Public Class frmDestinationSelect
         ' it stays True here as well.
         ofg.Title = "Please select the file to read email addresses from"
 
-        ofg.ShowDialog()
+        If ofg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         If ofg.FileName.Length > 0 Then
             If oField.Text.EndsWith(";") = False And oField.Text.Length > 0 Then oField.Text &= ";"
@@ -313,7 +312,7 @@ Partial Public Class frmDestinationSelect
     Private Sub cmdAttach_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAttach.Click
         ofg.Multiselect = True
         ofg.Title = "Select files to attach"
-        ofg.ShowDialog()
+        If ofg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         ' An empty FileNames array leaves the attachment box untouched.
         If ofg.FileNames.GetLength(0) = 0 Then
