@@ -24,7 +24,7 @@ Partial Public Class frmDestinationSelect
             ' text, so the format must contain an asterisk. For example, title "Sales" with
             ' "Acrobat Format (*.pdf)" splits into "Acrobat Format (" and ".pdf)", and dropping
             ' the ")" gives "Sales.pdf".
-            If optNaming.Checked = True And sTitle.Length > 0 Then
+            If optNaming.Checked = True And sTitle.Length > 0 And cmbFormat.Text.IndexOf("*"c) >= 0 Then
                 txtDefault.Text = sTitle & cmbFormat.Text.Split(New Char() {"*"c})(1).Replace(")", String.Empty).Trim
             End If
         End If
@@ -243,10 +243,10 @@ Partial Public Class frmDestinationSelect
         ' hides the fifth tab page. Ticking clears the format so one must be chosen.
         If chkIncludeAttach.Checked = False And Me.Visible = True Then
             cmbFormat.Text = cmbMailFormat.Text & " Embeded"
-            Me.tabDestination.TabPages(4).Visible = False
+            If Me.tabDestination.TabPages.Contains(Me.tbPGP) Then Me.tabDestination.TabPages.Remove(Me.tbPGP)
         ElseIf chkIncludeAttach.Checked = True And Me.Visible = True Then
             cmbFormat.Text = String.Empty
-            Me.tabDestination.TabPages(4).Visible = True
+            If Not Me.tabDestination.TabPages.Contains(Me.tbPGP) Then Me.tabDestination.TabPages.Add(Me.tbPGP)
         End If
     End Sub
 
