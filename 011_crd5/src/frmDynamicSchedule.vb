@@ -899,6 +899,11 @@ RollBack:
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodInfo.GetCurrentMethod.Name, _
             _GetLineNumber(ex.StackTrace), sSql, False)
+        Finally
+            Try
+                If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
+                If oCon IsNot Nothing AndAlso oCon.State <> ADODB.ObjectStateEnum.adStateClosed Then oCon.Close()
+            Catch : End Try
         End Try
     End Sub
 
