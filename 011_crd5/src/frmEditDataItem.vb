@@ -97,6 +97,9 @@ Public Class frmEditDataItem
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
             cmdOK.Enabled = False
+        Finally
+            If oRs.State = ObjectStateEnum.adStateOpen Then oRs.Close()
+            If oCon.State = ObjectStateEnum.adStateOpen Then oCon.Close()
         End Try
     End Sub
 
@@ -195,7 +198,10 @@ Public Class frmEditDataItem
         Dim SQLFields As String
 
         If oRs Is Nothing Then Return Nothing
-        If oRs.EOF = True Then Return Nothing
+        If oRs.EOF = True Then
+            oRs.Close()
+            Return Nothing
+        End If
 
         sMode = "Edit"
 
@@ -211,6 +217,8 @@ Public Class frmEditDataItem
         Catch
             chkMulti.Checked = False
         End Try
+
+        oRs.Close()
 
 
         With UcDSN
