@@ -99,6 +99,7 @@ Public Class frmEventProp
         Dim nType As Integer
         Dim sSchedID, sSchedTable, sSchedType, sFields As String
         Dim sTemp As String
+        Dim oParRs As ADODB.Recordset
 
         oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
         UcTasks.ScheduleID = nEventID
@@ -110,13 +111,14 @@ Public Class frmEventProp
         UcEvents.cmdApply = cmdApply
 
         Try
-            If oRs.EOF = True Then Exit Sub
+            If oRs.EOF = True Then
+                oRs.Close()
+                Exit Sub
+            End If
 
             Me.txtName.Text = oRs("eventname").Value
 
             Me.Text = "Event-Based Schedule Properties - " & txtName.Text
-
-            Dim oParRs As ADODB.Recordset
 
             oParRs = oData._GetData("SELECT FolderName FROM Folders WHERE FolderID = " & oRs("Parent").Value, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
@@ -266,7 +268,10 @@ Public Class frmEventProp
 
             Me.ShowDialog()
         Catch ex As Exception
+            If oParRs IsNot Nothing AndAlso oParRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oParRs.Close()
+            If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
             Console.WriteLine(ex.Message)
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -492,6 +497,7 @@ Public Class frmEventProp
 
 
         sSQL = "UPDATE EventAttr SET " & sVals & " WHERE EventID = " & Me.txtID.Text
+        Dim bLinksFailed As Boolean = False
 
         If oData._WriteData(sSQL, True, False) = True Then
             nCount = 1
@@ -512,7 +518,7 @@ Public Class frmEventProp
 
                 sSQL = "INSERT INTO EventSchedule(" & sCols & ") VALUES(" & sVals & ")"
 
-                If oData._WriteData(sSQL, True, False) = False Then Exit For
+                If oData._WriteData(sSQL, True, False) = False Then bLinksFailed = True : Exit For
 
 
                 nCount += 1
@@ -531,7 +537,7 @@ Public Class frmEventProp
             End If
         Catch : End Try
 
-        Me.cmdApply.Enabled = False
+        If bLinksFailed = False Then Me.cmdApply.Enabled = False
 
     End Sub
 
@@ -552,6 +558,7 @@ Public Class frmEventProp
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         cmdApply_Click(sender, e)
+        If Me.cmdApply.Enabled = True Then Exit Sub
         Me.Close()
 
         Dim oUI As New clsMarsUI
