@@ -50,6 +50,9 @@ Public Class frmFormulaEditor
             If oRs.EOF = False Then
                 txtDefinition.Text = oRs("formuladef").Value
             End If
+        Catch : End Try
+
+        Try
             oRs.Close()
         Catch : End Try
     End Sub
