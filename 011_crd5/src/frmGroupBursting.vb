@@ -180,26 +180,26 @@ Public Class frmGroupBursting
     End Sub
 
     ''' <summary>
-    ''' Steps the hidden viewer once per page counted by the report, yielding to the message loop
-    ''' while the viewer is busy, then views the report and hides the viewer again.
+    ''' Views the report in the hidden viewer, then steps it once per page counted by the report,
+    ''' yielding to the message loop while the viewer is busy, and hides the viewer again.
     ''' </summary>
     Private Sub cmdGet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGet.Click
         Dim nPages As Long
         Dim I As Integer
 
-        nPages = Me.oRpt.PrintingStatus.NumberOfPages
-
-        For I = 1 To nPages
-            If crp.IsBusy = True Then
-                Application.DoEvents()
-            End If
-
-            crp.ShowNextPage()
-        Next
-
         crp.ReportSource = Me.oRpt
 
         crp.ViewReport()
+
+        nPages = Me.oRpt.PrintingStatus.NumberOfPages
+
+        For I = 1 To nPages
+            Do While crp.IsBusy = True
+                Application.DoEvents()
+            Loop
+
+            crp.ShowNextPage()
+        Next
 
         crp.Visible = False
     End Sub
