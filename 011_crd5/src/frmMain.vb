@@ -609,7 +609,7 @@ Partial Public Class frmMain
             Case "create support files"
 
                 ofd.Description = "Folder to deposit the support files"
-                ofd.ShowDialog()
+                If ofd.ShowDialog() <> DialogResult.OK Then Exit Sub
 
                 Dim sPath As String = ofd.SelectedPath
 
@@ -632,11 +632,13 @@ Partial Public Class frmMain
                     bResult = True
                 End If
 
-                ' The file list is pipe-separated and always starts with crdlive.dat under
-                ' sAppPath. The error log, exported registry and system info file are appended
-                ' only when they exist or were created, for example
-                ' "...\crdlive.dat|...\crderror.log".
+                ' The file list is pipe-separated and always starts with crdlive.dat, taken
+                ' from the chosen folder for a non-file store and from sAppPath otherwise. The
+                ' error log, exported registry and system info file are appended only when
+                ' they exist or were created, for example "...\crdlive.dat|...\crderror.log".
                 Dim sFiles As String = sAppPath & "crdlive.dat"
+
+                If gConType <> "DAT" Then sFiles = sPath & "crdlive.dat"
 
                 If File.Exists(sAppPath & "crderror.log") Then
                     sFiles &= "|" & sAppPath & "crderror.log"
