@@ -1,4 +1,5 @@
 Imports Microsoft.Win32
+Imports System.Data.Common
 Partial Public Class frmODBCLogin
     Inherits System.Windows.Forms.Form
 
@@ -54,12 +55,14 @@ Partial Public Class frmODBCLogin
 
         If sVal.Length > 0 Then
             With Me.UcDSN
-                ' Fields are read by position after splitting on ';': index 1 is Password, 3 is
-                ' User ID and 4 is Data Source. For example, "User ID=sa" yields "sa". This relies
-                ' on the order written below, and a ';' or '=' inside a value shifts the fields.
-                .cmbDSN.Text = sVal.Split(";")(4).Split("=")(1)
-                .txtUserID.Text = sVal.Split(";")(3).Split("=")(1)
-                .txtPassword.Text = sVal.Split(";")(1).Split("=")(1)
+                ' Fields are read by key: Password, User ID and Data Source. For example,
+                ' "User ID=sa" yields "sa". Quoted values may hold ';' or '='.
+                Dim oVal As Object = Nothing
+                Dim oCsb As New DbConnectionStringBuilder
+                oCsb.ConnectionString = sVal
+                If oCsb.TryGetValue("Data Source", oVal) Then .cmbDSN.Text = Convert.ToString(oVal)
+                If oCsb.TryGetValue("User ID", oVal) Then .txtUserID.Text = Convert.ToString(oVal)
+                If oCsb.TryGetValue("Password", oVal) Then .txtPassword.Text = Convert.ToString(oVal)
             End With
         End If
 
@@ -69,9 +72,14 @@ Partial Public Class frmODBCLogin
         If Me.UserCancel = True Then Return
 
         With Me.UcDSN
-            ' Keeps the field order that the parsing above depends on.
-            sVal = "Provider=MSDASQL.1;Password=" & .txtPassword.Text & ";Persist Security Info=True;User ID=" & .txtUserID.Text & _
-            ";Data Source=" & .cmbDSN.Text
+            ' Keeps the usual field order; values holding ';' or '=' are quoted.
+            Dim oSb As New System.Text.StringBuilder
+            DbConnectionStringBuilder.AppendKeyValuePair(oSb, "Provider", "MSDASQL.1")
+            DbConnectionStringBuilder.AppendKeyValuePair(oSb, "Password", .txtPassword.Text)
+            DbConnectionStringBuilder.AppendKeyValuePair(oSb, "Persist Security Info", "True")
+            DbConnectionStringBuilder.AppendKeyValuePair(oSb, "User ID", .txtUserID.Text)
+            DbConnectionStringBuilder.AppendKeyValuePair(oSb, "Data Source", .cmbDSN.Text)
+            sVal = oSb.ToString()
         End With
 
         oUI._SaveRegistry(Registry.LocalMachine, sKey, "ConString", sVal)
