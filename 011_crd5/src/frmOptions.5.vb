@@ -323,7 +323,7 @@ Partial Public Class frmOptions
                     ' ends at EOF, and the recordset is then closed.
                     Dim oRs As ADODB.Recordset = oData._GetData("SELECT * FROM Slaves", ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-                    Do While oRs.EOF = False
+                    Do While oRs IsNot Nothing AndAlso oRs.EOF = False
                         Dim oItem As ListViewItem = lsvSlaves.Items.Add(oRs("slavename").Value)
                         oItem.SubItems.Add(oRs("slavepath").Value)
                         oItem.Tag = oRs("slaveid").Value
