@@ -27,6 +27,8 @@ Partial Public Class frmOptions
         ' Apply is enabled first for every type; the CRDMAIL case later turns it off again, so the
         ' order of these steps matters.
         cmdApply.Enabled = True
+        cmdOK.Enabled = True
+        cmdActivate.Visible = False
 
         ' Clears any error marker that ep shows on the combo box.
         oUI._ResetError(sender, ep)
@@ -105,9 +107,11 @@ Partial Public Class frmOptions
 
                 End If
 
-                ' Here retry and clear are made visible rather than enabled.
+                ' Here retry and clear are made visible and enabled.
                 cmdClearSettings.Visible = True
                 chkEmailRetry.Visible = True
+                cmdClearSettings.Enabled = True
+                chkEmailRetry.Enabled = True
                 GroupBox11.Enabled = True
 
             ' With no mail type, every mail group is hidden and the mail-dependent controls are
