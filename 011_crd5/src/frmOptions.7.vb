@@ -101,7 +101,9 @@ Partial Public Class frmOptions
                 txtSMTPSenderName.Focus()
                 Exit Sub
             End If
-        ElseIf txtTempFolder.Text = "" Then
+        End If
+
+        If txtTempFolder.Text = "" Then
             grpHouseKeeping.Visible = True
             Label1.Text = "House Keeping"
             grpHouseKeeping.BringToFront()
@@ -341,6 +343,9 @@ L0:
 
                 ' The text is empty when no error occurred.
                 Console.WriteLine(Err.Description)
+
+                On Error GoTo -1
+                On Error Resume Next
 
                 AppStatus(False)
 
