@@ -12,9 +12,9 @@ Partial Public Class frmOptions
     ''' <summary>
     ''' Pushes the mail and error-handling settings on this form to every PC listed in lsvSlaves.
     ''' Each write goes through oUI._SaveRegistry with the same oReg and sKey, so the only thing
-    ''' that changes per PC is the shared gPCName set below. One Try wraps the whole loop. An
-    ''' exception on any PC therefore ends the loop silently, and the later PCs get nothing. gPCName
-    ''' is still cleared afterwards.
+    ''' that changes per PC is the shared gPCName set below. Each PC's writes have their own Try. An
+    ''' exception on one PC is reported, and the loop goes on to the next PC. gPCName is cleared
+    ''' afterwards.
     ''' </summary>
     Sub SaveMailSettingsToSlaves()
         Dim oSec As New clsMarsSecurity
@@ -26,8 +26,8 @@ Partial Public Class frmOptions
         Dim oComboBox As ComboBox
         Dim i As Int32
 
-        Try
-            For Each oLvw In lsvSlaves.Items
+        For Each oLvw In lsvSlaves.Items
+            Try
                 sPCName = oLvw.Text
 
                 ' gPCName is shared state read outside this method. It must hold the current PC
@@ -127,8 +127,12 @@ Partial Public Class frmOptions
                 End If
 
                 oUI._SaveRegistry(oReg, sKey, "ErrorHandle", sTemp)
-            Next
-        Catch : End Try
+            Catch ex As Exception
+                gPCName = String.Empty
+                _ErrorHandle(ex.Message, Err.Number, System.Reflection.MethodInfo.GetCurrentMethod.Name, _
+                _GetLineNumber(ex.StackTrace), "Settings could not be saved to " & sPCName, False)
+            End Try
+        Next
 
         gPCName = String.Empty
     End Sub
@@ -286,19 +290,19 @@ Partial Public Class frmOptions
                     Dim errMsg As String = ""
 
                     ' The hint is chosen by substring tests in order. "auth", in any case, wins
-                    ' first. Next, any "5" or "not implemented" gives the credentials hint; a
-                    ' message like "535 rejected" lands there. A message is checked for
-                    ' "GetHostByName" only if it contains no "5" at all.
+                    ' first. Next, "GetHostByName" gives the connection hint. After that, any "5"
+                    ' or "not implemented" gives the credentials hint; a message like
+                    ' "535 rejected" lands there.
                     If ex.Message.ToLower.IndexOf("auth") > -1 Then
                         errMsg = "Your SMTP server is not configured to use a username, password or both. " & _
                         "Please remove the username and password and try again"
-                    ElseIf ex.Message.IndexOf("5") > -1 Or ex.Message.IndexOf("not implemented") > -1 Then
-                        errMsg = "Please check the provided userid and password. " & _
-                        "Also, some SMTP servers are not configured to use a username, password or both."
                     ElseIf ex.Message.IndexOf("GetHostByName") > -1 Then
                         errMsg = "CRD cannot find a connection to your server.  Please " & _
                         "ensure that you have a connection to your server, or that the mail " & _
                         "server name has been entered correctly."
+                    ElseIf ex.Message.IndexOf("5") > -1 Or ex.Message.IndexOf("not implemented") > -1 Then
+                        errMsg = "Please check the provided userid and password. " & _
+                        "Also, some SMTP servers are not configured to use a username, password or both."
                     Else
                         ' An empty hint leaves _ErrorHandle with only the raw message, number,
                         ' method name and line.
