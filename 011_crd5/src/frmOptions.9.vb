@@ -96,16 +96,17 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
 
                     Catch ex As System.Exception
                         ' A failure to start crfr.exe is reported through the shared error
-                        ' handler. Errors from the other cases reach the outer empty Catch and are
-                        ' dropped without a message.
+                        ' handler. Errors from the other cases reach the outer Catch and are
+                        ' reported there the same way.
                         _ErrorHandle(ex.Message, Err.Number, System.Reflection.MethodBase.GetCurrentMethod.Name, _
                         _GetLineNumber(ex.StackTrace), "", False)
                     End Try
 
             End Select
 
-        Catch
-
+        Catch ex As System.Exception
+            _ErrorHandle(ex.Message, Err.Number, System.Reflection.MethodBase.GetCurrentMethod.Name, _
+            _GetLineNumber(ex.StackTrace), "", False)
         End Try
 
         Return
@@ -244,7 +245,7 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
                     ' and the matching controls are then emptied so the form agrees with the
                     ' registry.
                     ._SaveRegistry(oReg, sKey, "MAPIProfile", String.Empty)
-                    ._SaveRegistry(oReg, sKey, "MAPIPassword", 0)
+                    ._SaveRegistry(oReg, sKey, "MAPIPassword", String.Empty)
                     ._SaveRegistry(oReg, sKey, "MAPIAlias", String.Empty)
                     ._SaveRegistry(oReg, sKey, "MAPIType", String.Empty)
                     ._SaveRegistry(oReg, sKey, "MAPIDomain", String.Empty)
@@ -294,7 +295,7 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
         Me.grpGeneral.Visible = False
         Me.grpMessaging.Visible = False
         Me.grpScheduling.Visible = False
-        Me.grpHouseKeeping.Visible = True
+        Me.grpHouseKeeping.Visible = False
         Me.grpUserDefaults.Visible = False
         Me.grpClustering.Visible = False
     End Sub
@@ -350,6 +351,14 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
 
             ' The machine name is taken from a UNC path. For example, "\\SALES01\crd\" splits into
             ' "", "", "SALES01", "crd", "" and index 2 gives "SALES01", which is then uppercased.
+            If sPath.StartsWith("\\") = False Then
+                oUI._BusyProgress(100, "", True)
+                MessageBox.Show("Please select the slave's CRD folder through its network path " & vbCrLf & _
+                "(for example \\computer\share\)", Application.ProductName, MessageBoxButtons.OK, _
+                MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
+
             sPC = sPath.Split("\")(2).ToUpper
 
             ' gPCName is set only around this registry read. The chkCluster check treats a
@@ -545,6 +554,14 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
             ' The machine name comes from the UNC path as in cmdAddReport. sPC is then reused to
             ' hold that machine's ClusterType value, which must read "Master" before any
             ' connection is tried.
+            If sPath.StartsWith("\\") = False Then
+                oUI._BusyProgress(100, "", True)
+                MessageBox.Show("Please select the master's CRD folder through its network path " & vbCrLf & _
+                "(for example \\computer\share\)", Application.ProductName, MessageBoxButtons.OK, _
+                MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
+
             sPC = sPath.Split("\")(2).ToUpper
 
             gPCName = sPC
@@ -597,9 +614,15 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
 
             oUI._BusyProgress(100, "", True)
 
-            ' The path is stored whether or not the test read succeeded. The outcome shows only in
-            ' the progress text.
-            txtMaster.Text = sPath
+            ' The path is stored only if the test read succeeded. Otherwise the user is told that
+            ' the master's system file could not be read.
+            If masterExists Then
+                txtMaster.Text = sPath
+            Else
+                MessageBox.Show("Could not read from master's system file. Make sure you " & _
+                        "have read/write access to the master", Application.ProductName, _
+                        MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            End If
         Catch ex As Exception
 
             _ErrorHandle(ex.Message, Err.Number, System.Reflection.MethodBase.GetCurrentMethod.Name, _
