@@ -358,6 +358,8 @@ Public Class frmPackWizard
 
         ' Nothing else has been written yet when this insert fails.
         If oData._WriteData(SQL, True, False) = False Then
+            oErr._BusyProgress(0, "Ready", True)
+            Me.cmdFinish.Enabled = True
             Exit Sub
         End If
 
@@ -380,9 +382,9 @@ Public Class frmPackWizard
             SQLPrepare(Me.txtDesc.Text) & "','" & SQLPrepare(Me.txtKeyWord.Text) & "','" & SQLPrepare(.cmbCustom.Text) & "')"
 
             If oData._WriteData(SQL, True, False) = False Then
-                'clear any scheduleoptions where ID=99999
-                oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & ID & " WHERE ScheduleID = 99999", True, False)
-
+                oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nStep, True, False)
+                oErr._BusyProgress(0, "Ready", True)
+                Me.cmdFinish.Enabled = True
                 Exit Sub
             End If
 
@@ -399,6 +401,9 @@ Public Class frmPackWizard
             'clear out the schedule, package and destinations record
             oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nStep, True, False)
             oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nStep, True, False)
+            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = 99999 WHERE ScheduleID = " & ID, True, False)
+            oErr._BusyProgress(0, "Ready", True)
+            Me.cmdFinish.Enabled = True
             Exit Sub
         End If
 
@@ -688,7 +693,7 @@ Public Class frmPackWizard
         Dim oData As New clsMarsData
         Dim sText As String
 
-        sText = nOrder & ":" & lsv1.Text.Split(":")(1)
+        sText = nOrder & ":" & lsv1.Text.Split(New Char() {":"c}, 2)(1)
 
         Dim SQL As String = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sText) & "', PackOrderID = " & nOrder & " WHERE ReportID = " & lsv1.Tag
 
@@ -696,7 +701,7 @@ Public Class frmPackWizard
 
         lsv1.Text = sText
 
-        sText = nOrder2 & ":" & lsv2.Text.Split(":")(1)
+        sText = nOrder2 & ":" & lsv2.Text.Split(New Char() {":"c}, 2)(1)
 
         SQL = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sText) & "', PackOrderID =" & nOrder2 & " WHERE ReportID =" & lsv2.Tag
 
@@ -765,7 +770,7 @@ Public Class frmPackWizard
         Dim oData As New clsMarsData
         Dim sText As String
 
-        sText = nOrder & ":" & lsv1.Text.Split(":")(1)
+        sText = nOrder & ":" & lsv1.Text.Split(New Char() {":"c}, 2)(1)
 
         Dim SQL As String = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sText) & "', PackOrderID =" & nOrder & " WHERE ReportID =" & lsv1.Tag
 
@@ -773,7 +778,7 @@ Public Class frmPackWizard
 
         lsv1.Text = sText
 
-        sText = nOrder2 & ":" & lsv2.Text.Split(":")(1)
+        sText = nOrder2 & ":" & lsv2.Text.Split(New Char() {":"c}, 2)(1)
 
         SQL = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sText) & "', PackOrderID = " & nOrder2 & " WHERE ReportID =" & lsv2.Tag
 
