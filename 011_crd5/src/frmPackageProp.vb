@@ -26,8 +26,8 @@ Public Class frmPackageProp
     Private oMsg As clsMarsMessaging = New clsMarsMessaging
     Private ScheduleID As Integer
     ''' <summary>
-    ''' Outcome of the last cmdApply_Click: False after any failed check and True once the writes
-    ''' have run; cmdOK_Click closes the form only when it is True.
+    ''' Outcome of the last cmdApply_Click: False after any failed check or failed write and True
+    ''' once the writes have run without error; cmdOK_Click closes the form only when it is True.
     ''' </summary>
     Private OkayToClose As Boolean
 
@@ -155,9 +155,9 @@ Public Class frmPackageProp
                 Me.cmbRetry.Text = oRs("retry").Value
                 Me.cmbAssumeFail.Text = oRs("assumefail").Value
 
-                ' A stored value above 1 ticks the box, which fires chkAssumeFail_CheckedChanged
+                ' A stored value above 0 ticks the box, which fires chkAssumeFail_CheckedChanged
                 ' and enables the spinner; any other value leaves the box clear.
-                If cmbAssumeFail.Text > 1 Then
+                If cmbAssumeFail.Text > 0 Then
                     Me.chkAssumeFail.Checked = True
                 Else
                     Me.chkAssumeFail.Checked = False
@@ -215,8 +215,9 @@ Public Class frmPackageProp
                                 UcBlank.optIgnore.Checked = True
                         End Select
 
-                        oRs.Close()
                     End If
+
+                    oRs.Close()
                 Catch ex As Exception
                     _ErrorHandle(ex.Message, Err.Number, "frmSingleProp.EditSchedule", _GetLineNumber(ex.StackTrace), "", False)
                 End Try
@@ -432,7 +433,8 @@ Public Class frmPackageProp
                 Exit Sub
             End If
 
-        Else
+        End If  'Repeating Schedule
+
             If Me.chkAssumeFail.Checked = True And Me.cmbAssumeFail.Text = "" Then
                 oGrp = Me.grpOutput
                 Me.grpOutput.Visible = True
@@ -443,7 +445,9 @@ Public Class frmPackageProp
                 Me.OkayToClose = False
                 Exit Sub
 
-            ElseIf Me.UcBlank.chkBlankReport.Checked = True Then
+            End If
+
+            If Me.UcBlank.chkBlankReport.Checked = True Then
                 ' Recipients are required only for the two options that send an alert; Ignore
                 ' passes with an empty list.
                 If (Me.UcBlank.optAlert.Checked = True Or Me.UcBlank.optAlertandReport.Checked = True) And Me.UcBlank.txtAlertTo.Text = "" Then
@@ -455,7 +459,9 @@ Public Class frmPackageProp
                     Me.OkayToClose = False
                     Exit Sub
                 End If
-            ElseIf Me.UcDest.lsvDestination.Items.Count = 0 Then
+            End If
+
+            If Me.UcDest.lsvDestination.Items.Count = 0 Then
                 ' Destinations are held in UcDest, so the mark goes on UcDest's own ErrorProvider
                 ' rather than this form's.
                 Me.UcDest.ep.SetError(Me.UcDest.lsvDestination, "Please add at least one destination")
@@ -487,10 +493,11 @@ Public Class frmPackageProp
                 Me.OkayToClose = False
                 Exit Sub
             End If
-        End If  'Repeating Schedule
 
         Dim SQL As String
         Dim searchStr As String = " WHERE PackID = " & txtID.Text
+
+        Err.Clear()
 
         ' Text values have single quotes doubled by Replace or SQLPrepare, so Sales 'Q1' is sent
         ' as Sales ''Q1''. Convert.ToInt32 turns True into 1 and False into 0. The spinner texts
@@ -580,6 +587,12 @@ Public Class frmPackageProp
             oData._WriteData(SQL, True, False)
         End If
 
+        If Err.Number <> 0 Then
+            _ErrorHandle(Err.Description, Err.Number, Reflection.MethodInfo.GetCurrentMethod.Name, Erl(), "", False)
+            Me.OkayToClose = False
+            Exit Sub
+        End If
+
         ' Apply stays disabled until a change handler enables it again.
         Me.cmdApply.Enabled = False
         OkayToClose = True
@@ -663,22 +676,24 @@ Public Class frmPackageProp
             Dim SQL As String
             Dim NextID As Integer
 
-            ' Reads the title of the package's report with the highest ReportID; its numeric
-            ' prefix plus one becomes the next order number. "3:Sales" gives 4, and a package with
+            ' Reads the titles of the package's reports; the highest numeric prefix plus one
+            ' becomes the next order number. "3:Sales" as the highest gives 4, and a package with
             ' no reports starts at 1. The query runs again for every selected file.
             SQL = "SELECT ReportTitle FROM ReportAttr " & _
-            "WHERE ReportID = (SELECT MAX(ReportID) FROM ReportAttr WHERE PackID =" & Me.txtID.Text & ") AND PackID =" & Me.txtID.Text
+            "WHERE PackID =" & Me.txtID.Text
 
             oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-            If oRs Is Nothing Then
-                NextID = 1
-            ElseIf oRs.EOF = False Then
-                LastReport = oRs.Fields(0).Value()
+            NextID = 1
 
-                NextID = LastReport.Split(":")(0) + 1
-            Else
-                NextID = 1
+            If Not oRs Is Nothing Then
+                Do While oRs.EOF = False
+                    LastReport = oRs.Fields(0).Value()
+
+                    If LastReport.Split(":")(0) + 1 > NextID Then NextID = LastReport.Split(":")(0) + 1
+
+                    oRs.MoveNext()
+                Loop
             End If
 
             oRs.Close()
@@ -837,7 +852,7 @@ Public Class frmPackageProp
 
         Me.txtMergeXL.Enabled = Me.chkMergeXL.Checked
 
-        If Me.chkMergeXL.Checked = True Then
+        If Me.chkMergeXL.Checked = True And Me.Visible = True Then
             Dim oRpt As New frmRptOptions
             oRpt.PackageOptions("XLS", Me.txtID.Text)
         End If
@@ -928,7 +943,7 @@ Public Class frmPackageProp
 
         oData = New clsMarsData
 
-        sName = nextOrderID & ":" & oCurrent.Text.Split(":")(1)
+        sName = nextOrderID & ":" & oCurrent.Text.Split(New Char() {":"c}, 2)(1)
 
         ' Both rows are written before the list is rebuilt, so the ORDER BY PackOrderID query sees
         ' the swapped values.
@@ -938,7 +953,7 @@ Public Class frmPackageProp
 
         oCurrent.Text = sName
 
-        sName = currentOrderID & ":" & oNext.Text.Split(":")(1)
+        sName = currentOrderID & ":" & oNext.Text.Split(New Char() {":"c}, 2)(1)
 
         SQL = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sName) & "', PackOrderID = " & currentOrderID & " WHERE ReportID =" & oNext.Tag
 
@@ -1011,7 +1026,7 @@ Public Class frmPackageProp
 
         oData = New clsMarsData
 
-        sName = nextOrderID & ":" & oCurrent.Text.Split(":")(1)
+        sName = nextOrderID & ":" & oCurrent.Text.Split(New Char() {":"c}, 2)(1)
 
         SQL = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sName) & "', PackOrderID = " & nextOrderID & " WHERE ReportID =" & oCurrent.Tag
 
@@ -1019,7 +1034,7 @@ Public Class frmPackageProp
 
         oCurrent.Text = sName
 
-        sName = currentOrderID & ":" & oNext.Text.Split(":")(1)
+        sName = currentOrderID & ":" & oNext.Text.Split(New Char() {":"c}, 2)(1)
 
         SQL = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sName) & "', PackOrderID = " & currentOrderID & " WHERE ReportID =" & oNext.Tag
 
