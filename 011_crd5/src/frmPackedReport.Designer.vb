@@ -423,7 +423,7 @@ Partial Class frmPackedReport
         '
         Me.cmbDateTime.Enabled = False
         Me.cmbDateTime.ForeColor = System.Drawing.Color.Blue
-        Me.cmbDateTime.Items.AddRange(New Object() {"ddHH", "ddMM", "ddMMyy", "ddMMyyHHmm", "ddMMyyHHmms", "ddMMyyyy", "ddMMyyyyHHmm", "ddMMyyyyHHmmss", "HHmm", "HHmmss", "MMddyy", "MMddyyHHmm", "MMddyyHHmmss", "MMddyyyy", "MMddyyyyHHmm", "MMddyyyyHHmmss", "yyMMdd", "yyMMddHHmm", "yyMMddHHmmss", "yyyyMMdd", "yyyyMMddHHmm", "yyyyMMddHHmmss", "MMMMM"})
+        Me.cmbDateTime.Items.AddRange(New Object() {"ddHH", "ddMM", "ddMMyy", "ddMMyyHHmm", "ddMMyyHHmmss", "ddMMyyyy", "ddMMyyyyHHmm", "ddMMyyyyHHmmss", "HHmm", "HHmmss", "MMddyy", "MMddyyHHmm", "MMddyyHHmmss", "MMddyyyy", "MMddyyyyHHmm", "MMddyyyyHHmmss", "yyMMdd", "yyMMddHHmm", "yyMMddHHmmss", "yyyyMMdd", "yyyyMMddHHmm", "yyyyMMddHHmmss", "MMMMM"})
         Me.cmbDateTime.Location = New System.Drawing.Point(208, 185)
         Me.cmbDateTime.Name = "cmbDateTime"
         Me.cmbDateTime.Size = New System.Drawing.Size(168, 21)
@@ -718,7 +718,7 @@ Partial Class frmPackedReport
         '
         'ofd
         '
-        Me.ofd.DefaultExt = "*.mdb"
+        Me.ofd.DefaultExt = "rpt"
         Me.ofd.Filter = "Crystal Reports|*.rpt|All Files|*.*"
         '
         'txtFormula
