@@ -160,9 +160,10 @@ Public Class frmPackedReport
                 End Try
             End If
 
-            Rs.Close()
         Catch ex As Exception
             Console.WriteLine(ex.ToString)
+        Finally
+            If Rs IsNot Nothing Then Rs.Close()
         End Try
 
         ' Ordering by ParID lines up row n with the report's nth parameter field, which the name
@@ -209,9 +210,10 @@ Public Class frmPackedReport
                 i += 1
             Loop
 
-            Rs.Close()
         Catch ex As Exception
 
+        Finally
+            If Rs IsNot Nothing Then Rs.Close()
         End Try
 
         SQL = "SELECT * FROM CustomSections WHERE ReportID =" & nReportID
@@ -223,7 +225,10 @@ Public Class frmPackedReport
             ' report's sections and sets ReportRestore from them. The list is then cleared so only
             ' the stored rows are shown.
             If Rs.EOF = False Then
-                Me.chkBursting.Checked = True
+                Try
+                    Me.chkBursting.Checked = True
+                Catch
+                End Try
                 Me.lsvSections.Items.Clear()
             End If
 
@@ -238,8 +243,9 @@ Public Class frmPackedReport
                 Rs.MoveNext()
             Loop
 
-            Rs.Close()
         Catch
+        Finally
+            If Rs IsNot Nothing Then Rs.Close()
         End Try
 
         ' OK starts disabled in the designer; the edit path enables it even if opening the report
