@@ -42,8 +42,8 @@ Public Class frmParameters
     ''' </summary>
     Dim oData As New clsMarsData
     ''' <summary>
-    ''' Set only by cmdCancel_Click. The OK path leaves it False, and that is what lets the Set
-    ''' methods go on to save.
+    ''' Set by cmdCancel_Click, or when the dialog closes without OK. The OK path leaves it False,
+    ''' and that is what lets the Set methods go on to save.
     ''' </summary>
     Dim UserCancel As Boolean
     ''' <summary>
@@ -379,7 +379,7 @@ Public Class frmParameters
 
             ' Blocks until cmdOK or cmdCancel closes the form. The handlers keep the arrays up to
             ' date while the dialog is open.
-            Me.ShowDialog()
+            If Me.ShowDialog() <> DialogResult.OK Then UserCancel = True
 
             If UserCancel = True Then Return Nothing
 
@@ -466,7 +466,7 @@ Public Class frmParameters
             Next
         End If
 
-        Me.ShowDialog()
+        If Me.ShowDialog() <> DialogResult.OK Then UserCancel = True
 
         If UserCancel = True Then Return Nothing
         If _SaveParameters(oRpt) = False Then Return Nothing
@@ -622,6 +622,8 @@ Public Class frmParameters
             Dim oDyn As New frmDynamicParameter
             Dim sTemp As String
 
+            If Me.lsvParameters.SelectedItems.Count = 0 Then Return
+
             sTemp = oDyn._AddParameterDynamicQuery(Me.lsvParameters.SelectedItems(0).Text, Me.nID)
 
             If sTemp.Length > 0 Then
@@ -640,17 +642,18 @@ Public Class frmParameters
 
     ''' <summary>
     ''' chkLBound is visible only while a range parameter is selected, so single values are not
-    ''' checked. The upper bound is checked first and gets focus if empty; then the lower bound.
+    ''' checked. The upper bound is checked first and gets focus if empty; then the lower bound. A
+    ''' bound ticked as open is not checked.
     ''' Closing here leaves UserCancel False.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If Me.chkLBound.Visible = True Then
-            If Me.txtValue2.Text.Length = 0 Then
+            If Me.txtValue2.Text.Length = 0 And Me.chkUBound.Checked = False Then
                 MessageBox.Show("Please provide the upper bound value", Application.ProductName, _
                 MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.txtValue2.Focus()
                 Return
-            ElseIf Me.txtValue.Text.Length = 0 Then
+            ElseIf Me.txtValue.Text.Length = 0 And Me.chkLBound.Checked = False Then
                 MessageBox.Show("Please provide the lower bound value", Application.ProductName, _
                 MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.txtValue.Focus()
@@ -659,6 +662,7 @@ Public Class frmParameters
         End If
 
 
+        Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 
