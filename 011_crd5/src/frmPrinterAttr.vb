@@ -6,7 +6,7 @@ Imports System.Drawing.Printing
 ''' Collects print options for one printer destination in a modal dialog and stores them as a row in
 ''' the PrinterAttr table. A caller uses _AddPrinter to insert a new row, or _EditPrinter to load an
 ''' existing row into the controls and update it. Both methods call ShowDialog and then read the
-''' controls once the dialog closes. The UserCancel flag, set only by the Cancel button, tells them
+''' controls once the dialog closes. The UserCancel flag, cleared only by the OK button, tells them
 ''' whether to skip the write. While the dialog is open, event handlers keep the controls
 ''' consistent: the print method picks which option group shows, the range option enables the page
 ''' boxes, and the copies box is limited by edition.
@@ -14,8 +14,8 @@ Imports System.Drawing.Printing
 Public Class frmPrinterAttr
     Inherits frmTaskMaster
     ''' <summary>
-    ''' Read by _AddPrinter and _EditPrinter after ShowDialog returns; OK closes the form without
-    ''' changing it.
+    ''' Read by _AddPrinter and _EditPrinter after ShowDialog returns; only OK clears it before
+    ''' closing the form.
     ''' </summary>
     Dim UserCancel As Boolean
     ''' <summary>
@@ -76,11 +76,12 @@ Public Class frmPrinterAttr
 
     ''' <summary>
     ''' Each failed check marks its control and exits, which leaves the dialog open. Only when every
-    ''' check passes does Close hand control back with UserCancel still False. Orientation and paper
-    ''' size are required only for the Crystal method. The page range check runs only for other
-    ''' methods and rejects zero bounds or To below From, for example 5 to 3.
+    ''' check passes does Close hand control back with UserCancel set to False. Orientation and paper
+    ''' size are required only for the Crystal method. The page range check runs for every method
+    ''' and rejects zero bounds or To below From, for example 5 to 3.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        ep.Clear()
         If cmbPrintMethod.Text.Length = 0 Then
             ep.SetError(cmbPrintMethod, "Please select the printing method")
             cmbPrintMethod.Focus()
@@ -95,20 +96,21 @@ Public Class frmPrinterAttr
                 cmbPapersize.Focus()
                 Exit Sub
             End If
-        Else
-            If optPageRange.Checked = True Then
-                If txtPageFrom.Value = Nothing Or txtPageTo.Value = Nothing Then
-                    ep.SetError(txtPageTo, "Please enter a valid page range")
-                    txtPageFrom.Focus()
-                    Exit Sub
-                ElseIf txtPageTo.Value < txtPageFrom.Value Then
-                    ep.SetError(txtPageTo, "Please enter a valid page range")
-                    txtPageFrom.Focus()
-                    Exit Sub
-                End If
+        End If
+
+        If optPageRange.Checked = True Then
+            If txtPageFrom.Value = Nothing Or txtPageTo.Value = Nothing Then
+                ep.SetError(txtPageTo, "Please enter a valid page range")
+                txtPageFrom.Focus()
+                Exit Sub
+            ElseIf txtPageTo.Value < txtPageFrom.Value Then
+                ep.SetError(txtPageTo, "Please enter a valid page range")
+                txtPageFrom.Focus()
+                Exit Sub
             End If
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -149,6 +151,7 @@ Public Class frmPrinterAttr
 
         ' Blocks until the dialog closes; every value below is read from the controls as the user
         ' left them.
+        UserCancel = True
         ShowDialog()
 
         If UserCancel = True Then Return Nothing
@@ -213,6 +216,7 @@ Public Class frmPrinterAttr
             End If
             oRs.Close()
 
+            UserCancel = True
             ShowDialog()
 
             If UserCancel = True Then Exit Sub
@@ -234,6 +238,8 @@ Public Class frmPrinterAttr
             ' Any exception from reading the row, showing the dialog or running the update goes to
             ' _ErrorHandle instead of reaching the caller.
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
+        Finally
+            If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
         End Try
     End Sub
 
