@@ -84,10 +84,10 @@ Partial Public Class frmRemoteAdmin
 
         Dim SQL As String = "DELETE FROM RemoteSysAttr WHERE RemoteID =" & nID
 
-        oData._WriteData(SQL, True, False)
-
-        ' The list item is removed after the write is attempted, without reloading the table.
-        lsvRemotes.SelectedItems(0).Remove()
+        ' The list item is removed only when the write succeeds, without reloading the table.
+        If oData._WriteData(SQL, True, False) Then
+            lsvRemotes.SelectedItems(0).Remove()
+        End If
     End Sub
 
     Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
@@ -145,6 +145,7 @@ Partial Public Class frmRemoteAdmin
 
             oItem.Text = sPCName
             oItem.SubItems.Add(sPath)
+            oItem.SubItems.Add("0")
             oItem.Tag = nID
 
             lsvRemotes.Items.Add(oItem)
@@ -250,6 +251,7 @@ Partial Public Class frmRemoteAdmin
             ' The progress display is reset here so a failed check does not leave it showing a
             ' partial percentage.
             oUI._BusyProgress(0, "Ready", True)
+            If oCon IsNot Nothing AndAlso oCon.State = ObjectStateEnum.adStateOpen Then oCon.Close()
             ret = String.Empty
         End Try
 
