@@ -62,7 +62,7 @@ Partial Public Class frmRptOptions
                 txtPageFrom.Value = oRs("pagefrom").Value
                 txtPageTo.Value = oRs("pageto").Value
                 txtWorksheetName.Text = IsNull(oRs("worksheetname").Value, "")
-                If txtPageFrom.Value > 0 Or txtPageFrom.Value > 0 Then
+                If txtPageFrom.Value > 0 Or txtPageTo.Value > 0 Then
                     optPageRange.Checked = True
                 End If
                 txtCharacter.Text = oRs("scharacter").Value
