@@ -76,6 +76,8 @@ Partial Public Class frmRptOptions
                                 End If
                             Catch
                                 'Continue with processing
+                            Finally
+                                If ocn.State <> ObjectStateEnum.adStateClosed Then ocn.Close()
                             End Try
 
                         End If
