@@ -177,6 +177,7 @@ Partial Public Class frmRptOptions
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        oField = Me.txtOwnerPassword
     End Sub
 
     'Form overrides dispose to clean up the component list.
