@@ -112,11 +112,17 @@ Public Class frmSQLAdmin
         ' The same crd.sql in the application folder drives both this method and _ReturntoDat.
         sCrd = ReadTextFromFile(sAppPath & "crd.sql")
 
-        If sCrd.Length = 0 Then Return False
+        If sCrd.Length = 0 Then
+            oCon.Close()
+            MarsCommon.AppStatus(False)
+            Return False
+        End If
 
         ' GO is a batch separator understood by client tools rather than a T-SQL statement, so the
         ' script is cut at each GO and each piece is sent as its own Execute.
         Dim sData() As String = Split(sCrd, "GO")
+
+        i = 0
 
         For Each stmt As String In sData
 
@@ -133,6 +139,8 @@ Public Class frmSQLAdmin
                     ' reported through _ErrorHandle and ends the method with False.
                     If ex.Message.IndexOf("There is already an object named") = -1 Then
                         _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace))
+                        oCon.Close()
+                        MarsCommon.AppStatus(False)
                         Return False
                     End If
                 End Try
@@ -226,6 +234,8 @@ Public Class frmSQLAdmin
 
                 Dim sData() As String = Split(SQL, "GO")
 
+                i = 0
+
                 For Each stmt As String In sData
 
                     oUI._BusyProgress(i / sData.GetUpperBound(0) * 100, "Creating tables...")
@@ -315,11 +325,11 @@ Public Class frmSQLAdmin
                             oRs.Fields(n).Type = ADODB.DataTypeEnum.adSmallInt Or _
                             oRs.Fields(n).Type = ADODB.DataTypeEnum.adTinyInt Or _
                             oRs.Fields(n).Type = 139 Then
-                                ' Integer.Parse is only a test and its result is discarded: "42"
-                                ' stays "42", while "", "2.5" or a value beyond Integer range
+                                ' Double.Parse is only a test and its result is discarded: "42"
+                                ' or "2.5" stays as read, while "" or text that is not a number
                                 ' becomes 0.
                                 Try
-                                    Integer.Parse(o)
+                                    Double.Parse(o)
                                 Catch ex As Exception
                                     o = 0
                                 End Try
@@ -370,6 +380,8 @@ Public Class frmSQLAdmin
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace))
             Return False
+        Finally
+            If oCon.State = ADODB.ObjectStateEnum.adStateOpen Then oCon.Close()
         End Try
 
     End Function
@@ -390,6 +402,7 @@ Public Class frmSQLAdmin
         Dim oCon As ADODB.Connection = New ADODB.Connection
         Dim sTable As String
         Dim oItem As ComboBox.ObjectCollection
+        Dim ok As Boolean = True
         Dim oRs As ADODB.Recordset
         Dim oUI As New clsMarsUI
 
@@ -443,7 +456,7 @@ Public Class frmSQLAdmin
                     oRs.Fields(n).Type = ADODB.DataTypeEnum.adTinyInt Or _
                     oRs.Fields(n).Type = 139 Then
                         Try
-                            Integer.Parse(o)
+                            Double.Parse(o)
                         Catch ex As Exception
                             o = 0
                         End Try
@@ -457,12 +470,13 @@ Public Class frmSQLAdmin
 
                 SQL = "INSERT INTO " & sTable & " VALUES (" & SQL & ")"
 
-                ' Failed inserts are only written to the console; the copy carries on and the
-                ' method still returns True.
+                ' Failed inserts are written to the console; the copy carries on and the
+                ' method returns False at the end.
                 Try
                     oCon.Execute(SQL)
                 Catch ex As Exception
                     Console.WriteLine(ex.Message)
+                    ok = False
                 End Try
                 oRs.MoveNext()
             Loop
@@ -470,9 +484,11 @@ Public Class frmSQLAdmin
             oRs.Close()
         Next
 
+        oCon.Close()
+
         oUI._BusyProgress(0, "Ready", True)
 
-        Return True
+        Return ok
     End Function
 
     ''' <summary>
@@ -492,8 +508,14 @@ Public Class frmSQLAdmin
             If _CreateDataTables() = True Then
                 oUI._BusyProgress(50, "Copying data to database...")
 
-                _CopyData()
+                If _CopyData() = False Then
+                    oUI._BusyProgress(0, "Ready", True)
+                    Exit Sub
+                End If
 
+            Else
+                oUI._BusyProgress(0, "Ready", True)
+                Exit Sub
             End If
 
             oUI._BusyProgress(90, "Saving settings...")
@@ -604,6 +626,7 @@ Public Class frmSQLAdmin
 
             Return True
         Catch ex As Exception
+            If oCon IsNot Nothing AndAlso oCon.State = ADODB.ObjectStateEnum.adStateOpen Then oCon.Close()
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace))
             Return False
         End Try
