@@ -252,6 +252,8 @@ Partial Public Class frmSingleProp
                 Catch ex As Exception
                     _ErrorHandle(ex.Message, Err.Number, "frmSingleProp.EditSchedule", _GetLineNumber(ex.StackTrace), "", False)
                 End Try
+
+                If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
             End If
 
             ' Timing comes from ScheduleAttr. Its scheduleid is copied into Me.ScheduleID, oTask
@@ -335,8 +337,10 @@ Partial Public Class frmSingleProp
 
             ' Description and keyword are columns of the same ScheduleAttr recordset, and null
             ' values become empty text.
-            Me.txtDesc.Text = IsNull(oRs("description").Value, "")
-            Me.txtKeyWord.Text = IsNull(oRs("keyword").Value, "")
+            If oRs.EOF = False Then
+                Me.txtDesc.Text = IsNull(oRs("description").Value, "")
+                Me.txtKeyWord.Text = IsNull(oRs("keyword").Value, "")
+            End If
 
 
             oRs.Close()
@@ -434,6 +438,7 @@ Partial Public Class frmSingleProp
 
                     If oRs Is Nothing = False Then
                         If oRs.EOF = False Then Me.cmbKey.Text = oRs("keyparameter").Value
+                        oRs.Close()
                     End If
 
                     For Each oItem As ListViewItem In Me.lsvParameters.Items
