@@ -155,7 +155,8 @@ Partial Public Class frmSingleProp
                     OkayToClose = False
                     Return
                 End If
-            Else
+            End If
+
                 If chkAssumeFail.Checked = True And cmbAssumeFail.Text = "" Then
                     grpErrHandle.Visible = True
                     grpErrHandle.BringToFront()
@@ -165,7 +166,9 @@ Partial Public Class frmSingleProp
                     cmbAssumeFail.Focus()
                     OkayToClose = False
                     Return
-                ElseIf UcBlank.chkBlankReport.Checked = True Then
+                End If
+
+                If UcBlank.chkBlankReport.Checked = True Then
                     If (UcBlank.optAlert.Checked = True Or UcBlank.optAlertandReport.Checked = True) _
                     And UcBlank.txtAlertTo.Text = "" Then
                         grpErrHandle.Visible = True
@@ -176,7 +179,8 @@ Partial Public Class frmSingleProp
                         OkayToClose = False
                         Return
                     End If
-                Else
+                End If
+
                     If UcDest.lsvDestination.Items.Count = 0 Then
                         UcDest.ep.SetError(Me.UcDest.lsvDestination, "Please add at least one destination")
                         grpOutput.BringToFront()
@@ -186,15 +190,13 @@ Partial Public Class frmSingleProp
                         Return
                     ElseIf chkAssumeFail.Checked = True And cmbAssumeFail.Value = 0 Then
                         ep.SetError(Me.cmbAssumeFail, "Please provide a value greater than zero")
+                        grpErrHandle.Visible = True
                         grpErrHandle.BringToFront()
                         Label1.Text = "Error Handling"
                         cmbAssumeFail.Focus()
                         OkayToClose = False
                         Return
                     End If
-                End If
-
-            End If
 
             SQL = " WHERE PackID = 0 and ReportID = " & txtID.Text
 
@@ -231,7 +233,7 @@ Partial Public Class frmSingleProp
                 ConDate(.NextRun.Value) & " " & ConTime(.RunAt.Value) & "', StartTime = '" & _
                 ConTime(.RunAt.Value) & "', Repeat = " & Convert.ToInt32(.chkRepeat.Checked) & _
                 ",RepeatInterval = '" & nInterval & "',Status = " & Convert.ToInt32(.chkStatus.Checked) & _
-                ",RepeatUntil = '" & .RepeatUntil.Value & "', Description = '" & SQLPrepare(txtDesc.Text) & _
+                ",RepeatUntil = '" & ConTime(.RepeatUntil.Value) & "', Description = '" & SQLPrepare(txtDesc.Text) & _
                 "',KeyWord = '" & SQLPrepare(txtKeyWord.Text) & "', CalendarName = '" & _
                 SQLPrepare(.cmbCustom.Text) & "' "
 
