@@ -67,8 +67,9 @@ Partial Public Class frmSingleProp
                         If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 0 Then
                             .sParValue(oItem.Index) = oItem.SubItems(1).Text
                         ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 1 Then
-                            .sParValue(oItem.Index) = oItem.SubItems(1).Text.Split("|"c)(0)
-                            .sParValue2(oItem.Index) = oItem.SubItems(1).Text.Split("|"c)(1)
+                            Dim sParts() As String = oItem.SubItems(1).Text.Split("|"c)
+                            .sParValue(oItem.Index) = sParts(0)
+                            If sParts.Length > 1 Then .sParValue2(oItem.Index) = sParts(1)
                         End If
                     End If
                 Catch
@@ -250,8 +251,12 @@ Partial Public Class frmSingleProp
 
         For Each item As ListViewItem In lsvParameters.Items
             If item.Text = cmbKey.Text Then
-                ' Here column 1 must already exist; no column is added as in optStatic_Click.
-                item.SubItems(1).Text = sVal
+                ' Column 1 is added when the item lacks it, as in optStatic_Click.
+                If item.SubItems.Count > 1 Then
+                    item.SubItems(1).Text = sVal
+                Else
+                    item.SubItems.Add(sVal)
+                End If
 
                 oData._WriteData("UPDATE ReportParameter SET ParValue = '" & _
                 SQLPrepare(sVal) & "' WHERE ReportID = " & Val(txtID.Text) & _
@@ -298,8 +303,9 @@ Partial Public Class frmSingleProp
                         If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 0 Then
                             .sParValue(oItem.Index) = oItem.SubItems(1).Text
                         ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 1 Then
-                            .sParValue(oItem.Index) = oItem.SubItems(1).Text.Split("|"c)(0)
-                            .sParValue2(oItem.Index) = oItem.SubItems(1).Text.Split("|"c)(1)
+                            Dim sParts() As String = oItem.SubItems(1).Text.Split("|"c)
+                            .sParValue(oItem.Index) = sParts(0)
+                            If sParts.Length > 1 Then .sParValue2(oItem.Index) = sParts(1)
                         End If
                     End If
                 Catch
@@ -420,10 +426,11 @@ Partial Public Class frmSingleProp
 
             Loop
 
-            ' The recordset is closed only when the loop finishes without error.
+            ' The recordset is closed when the loop finishes; on error the catch closes it.
             oRs.Close()
 
         Catch ex As Exception
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
             _ErrorHandle(ex.Message, Err.Number, "frmSingleProp.NavBarItem9_LinkClicked", _
                 _GetLineNumber(ex.StackTrace), "", False)
         End Try
