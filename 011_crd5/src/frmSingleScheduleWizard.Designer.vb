@@ -335,7 +335,7 @@ Partial Class frmSingleScheduleWizard
         '
         'ofd
         '
-        Me.ofd.DefaultExt = "*.mdb"
+        Me.ofd.DefaultExt = "rpt"
         Me.ofd.Filter = "Crystal Reports|*.rpt|All Files|*.*"
         '
         'cmdNext
