@@ -318,8 +318,8 @@ Public Class frmSingleScheduleWizard
                 ' Back becomes usable the first time the wizard leaves step 1.
                 cmdBack.Enabled = True
             Case 2
-                ' The checks form an ElseIf chain, so only the first matching branch runs. When
-                ' Repeat is checked, the custom-calendar check below is never reached.
+                ' The date and repeat checks form an ElseIf chain, so only the first matching
+                ' branch runs. The custom-calendar check below runs separately.
                 If UcSet.StartDate.Value > UcSet.EndDate.Value Then
                     ErrProv.SetError(UcSet.StartDate, "Please select a valid date range")
                     UcSet.StartDate.Focus()
@@ -330,7 +330,9 @@ Public Class frmSingleScheduleWizard
                         UcSet.RepeatUntil.Focus()
                         Exit Sub
                     End If
-                ElseIf UcSet.optCustom.Checked = True And (UcSet.cmbCustom.Text.Length = 0 Or _
+                End If
+
+                If UcSet.optCustom.Checked = True And (UcSet.cmbCustom.Text.Length = 0 Or _
                 UcSet.cmbCustom.Text = "[New...]") Then
                     ErrProv.SetError(UcSet.cmbCustom, "Please select a valid calendar")
                     UcSet.cmbCustom.Focus()
@@ -599,8 +601,8 @@ Public Class frmSingleScheduleWizard
 
         Dim bInsert As Boolean
 
-        ' When this insert fails, every child write inside the If below is skipped. The writes
-        ' after End If still run.
+        ' When this insert fails, every child write inside the If below is skipped and the
+        ' handler leaves before the writes after End If.
         bInsert = oData._WriteData(SQL, True, False)
 
         If bInsert = True Then
@@ -629,14 +631,13 @@ Public Class frmSingleScheduleWizard
 
             bInsert = oData._WriteData(SQL, True, False)
 
-            ' ScheduleOptions rows move to the new schedule before the insert result is checked.
-            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & nScheduleID & " WHERE ScheduleID = 99999", True, False)
-
             ' Removes the report row just written, so no report is left without a schedule.
             If bInsert = False Then
                 'delete the report attr
                 oData._WriteData("DELETE FROM ReportAttr WHERE ReportID = " & nReportID & " AND PackID = 0", True, False)
 
+                cmdFinish.Enabled = True
+                oErr._BusyProgress(0, "Ready", True)
                 Exit Sub
             End If
 
@@ -656,9 +657,13 @@ Public Class frmSingleScheduleWizard
                 'delete the report attr
                 oData._WriteData("DELETE FROM ReportAttr WHERE ReportID = " & nReportID & " AND PackID = 0", True, False)
 
+                cmdFinish.Enabled = True
+                oErr._BusyProgress(0, "Ready", True)
                 Exit Sub
             End If
 
+            ' ScheduleOptions rows move to the new schedule once the schedule and destinations are saved.
+            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & nScheduleID & " WHERE ScheduleID = 99999", True, False)
 
             oErr._BusyProgress(90, "Saving report parameters...", False)
 
@@ -725,6 +730,10 @@ Public Class frmSingleScheduleWizard
                 oData._WriteData(SQL, True, False)
             End If
 
+        Else
+            cmdFinish.Enabled = True
+            oErr._BusyProgress(0, "Ready", True)
+            Exit Sub
         End If
 
         oData._WriteData("UPDATE ReportOptions SET ReportID =0 WHERE ReportID =99999", True, False)
