@@ -58,15 +58,17 @@ Public Class frmSmartReport
         ElseIf gConType = "ODBC" Then
             Dim oUI As clsMarsUI = New clsMarsUI
 
-            ' The stored string is split on ";" and the values after "=" of items 3, 1 and 4 are
-            ' taken. A string with fewer than five items throws here, before the Try below, so
-            ' _ErrorHandle does not see it.
+            ' The stored string is read by its keys, as the login dialog writes it: sDatabase takes
+            ' the User ID, sPassword the Password and sUserID the Data Source. A missing key reads
+            ' as empty.
             sServer = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "ConString", "")
-            sDatabase = sServer.Split(";")(3).Split("=")(1)
-            sPassword = sServer.Split(";")(1).Split("=")(1)
-            sUserID = sServer.Split(";")(4).Split("=")(1)
+            Dim oCsb As New System.Data.Common.DbConnectionStringBuilder
+            oCsb.ConnectionString = sServer
+            sDatabase = If(oCsb.ContainsKey("User ID"), Convert.ToString(oCsb("User ID")), "")
+            sPassword = If(oCsb.ContainsKey("Password"), Convert.ToString(oCsb("Password")), "")
+            sUserID = If(oCsb.ContainsKey("Data Source"), Convert.ToString(oCsb("Data Source")), "")
 
-            ' The value picked from item 3 decides the mode: a non-empty value gives
+            ' The User ID decides the mode: a non-empty value gives
             ' Trusted_Connection=No, and an empty one gives Trusted_Connection=Yes.
             If sDatabase.Length > 0 Then
                 sCon = "DATABASE=" & gCon.DefaultDatabase & ";PWD=" & sPassword & _
@@ -155,7 +157,7 @@ Public Class frmSmartReport
                                                 ' Outside DAT, description and keyword are cast to
                                                 ' VARCHAR(55), and the same cast is used in every
                                                 ' branch.
-                                                sPart &= "CAST(" & sCol & " AS VARCHAR(55))" & ","
+                                                sPart &= "CAST(" & sCol & " AS VARCHAR(55)) AS [" & sCol & "]" & ","
                                             End If
                                         Case Else
                                             sPart &= sCol & ","
@@ -384,8 +386,6 @@ Public Class frmSmartReport
             myGrid.ColumnHeadersVisible = True
             myGrid.ReadOnly = True
 
-            ds.WriteXml("c:\test.xml")
-
             myGrid.ParentRowsVisible = False
 
             ' The printer is created only after the table has its final column names, so printed
@@ -401,6 +401,9 @@ Public Class frmSmartReport
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
 
+        Finally
+            If Not cn Is Nothing Then cn.Close()
+            If Not cn2 Is Nothing Then cn2.Close()
         End Try
     End Function
 
@@ -434,10 +437,14 @@ Public Class frmSmartReport
 
         ' Draw the background rectangle and text.
         Dim TopMargin As Int32 = PrintDocument1.DefaultPageSettings.Margins.Top
+        Dim bBack As New SolidBrush(Label1.BackColor)
+        Dim bFore As New SolidBrush(Label1.ForeColor)
         g.FillRectangle( _
-            New SolidBrush(Label1.BackColor), Label1.Location.X, Label1.Location.Y + TopMargin, Label1.Size.Width, Label1.Size.Height)
+            bBack, Label1.Location.X, Label1.Location.Y + TopMargin, Label1.Size.Width, Label1.Size.Height)
         g.DrawString(Label1.Text, _
-            Label1.Font, New SolidBrush(Label1.ForeColor), Label1.Location.X + 50, Label1.Location.Y + TopMargin, New StringFormat())
+            Label1.Font, bFore, Label1.Location.X + 50, Label1.Location.Y + TopMargin, New StringFormat())
+        bBack.Dispose()
+        bFore.Dispose()
 
     End Sub
 
