@@ -29,7 +29,7 @@ Partial Public Class frmSubReportLogin
         Dim sField As String
         Dim sFieldValues As String
 
-        SQL = "SELECT * FROM SubReportLogin WHERE SubName LIKE '" & MarsCommon.SQLPrepare(SubName) & "' AND ReportID = " & nReportId
+        SQL = "SELECT * FROM SubReportLogin WHERE SubName = '" & MarsCommon.SQLPrepare(SubName) & "' AND ReportID = " & nReportId
 
         oRes = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
@@ -49,9 +49,9 @@ Partial Public Class frmSubReportLogin
                     .chkLogin.Checked = True
                 End If
             End With
-
-            oRes.Close()
         End If
+
+        oRes.Close()
 
         With Me.UcLogin
             ' This blocks until the form closes: OK closes it after validation, and Cancel closes
@@ -62,7 +62,7 @@ Partial Public Class frmSubReportLogin
 
             ' Deleting before inserting keeps at most one row per name and report from this path,
             ' and unticking the login box leaves no row at all.
-            SQL = "DELETE FROM SubReportLogin WHERE SubName LIKE '" & MarsCommon.SQLPrepare(SubName) & "' AND ReportID = " & nReportId
+            SQL = "DELETE FROM SubReportLogin WHERE SubName = '" & MarsCommon.SQLPrepare(SubName) & "' AND ReportID = " & nReportId
 
             oData._WriteData(SQL, True, False)
 
