@@ -57,9 +57,9 @@ Partial Public Class frmSystemMonitor
                     oGRP.Top = 48
                     oGRP.Left = 152
                     oGRP.Anchor = AnchorStyles.Top
-                    oGRP.Anchor = AnchorStyles.Bottom
-                    oGRP.Anchor = AnchorStyles.Left
-                    oGRP.Anchor = AnchorStyles.Right
+                    oGRP.Anchor = oGRP.Anchor Or AnchorStyles.Bottom
+                    oGRP.Anchor = oGRP.Anchor Or AnchorStyles.Left
+                    oGRP.Anchor = oGRP.Anchor Or AnchorStyles.Right
                 End If
             Next
         Catch ex As Exception
@@ -185,8 +185,8 @@ Partial Public Class frmSystemMonitor
 
                     With oItem.SubItems
                         .Add(Convert.ToString(oRs("entrydate").Value))
-                        .Add(oRs("pcname").Value)
-                        .Add(oRs("status").Value)
+                        .Add(IsNull(oRs("pcname").Value, ""))
+                        .Add(IsNull(oRs("status").Value, ""))
                     End With
 
                     lsvTaskManager.Items.Add(oItem)
@@ -300,11 +300,11 @@ Partial Public Class frmSystemMonitor
 
                     oSub = oItem.SubItems
 
-                    oSub.Add(oRs("addresses").Value)
-                    oSub.Add(oRs("sendcc").Value)
-                    oSub.Add(oRs("subject").Value)
+                    oSub.Add(IsNull(oRs("addresses").Value, ""))
+                    oSub.Add(IsNull(oRs("sendcc").Value, ""))
+                    oSub.Add(IsNull(oRs("subject").Value, ""))
                     oSub.Add(Convert.ToString(oRs("lastattempt").Value))
-                    oSub.Add(oRs("lastresult").Value)
+                    oSub.Add(IsNull(oRs("lastresult").Value, ""))
 
                     oRs.MoveNext()
                 Loop
@@ -368,6 +368,7 @@ Partial Public Class frmSystemMonitor
             oData._DisposeRecordset(oRs)
             lsvLog.EndUpdate()
         Catch ex As Exception
+            lsvLog.EndUpdate()
             _ErrorHandle(ex.Message, Err.Number, System.Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
         End Try
     End Sub
