@@ -433,21 +433,7 @@ Public Class clsSystemTools
 
             MessageBox.Show("System compacted and repaired successfully! CRD will now exit so that the update can be applied", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-            ' Restarts the scheduler in the same mode it was stopped in. Start failures are
-            ' ignored.
-            If CRDMode = "WindowsApp" Then
-                Try
-                    Process.Start(sAppPath & "crd5app.exe")
-                Catch : End Try
-            ElseIf CRDMode = "WindowsNT" Then
-                Try
-                    Dim oCrd As New ServiceProcess.ServiceController("CRD5")
-
-                    If oCrd.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
-                        oCrd.Start()
-                    End If
-                Catch : End Try
-            End If
+            RestartScheduler(CRDMode)
             Process.Start(Application.ExecutablePath)
             Application.Exit()
         Catch ex As Exception
@@ -459,6 +445,9 @@ Public Class clsSystemTools
 
     End Sub
 
+    ''' <summary>
+    ''' Restarts the scheduler in the same mode it was stopped in. Start failures are ignored.
+    ''' </summary>
     Private Sub RestartScheduler(ByVal CRDMode As String)
         If CRDMode = "WindowsApp" Then
             Try

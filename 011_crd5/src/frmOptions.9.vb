@@ -351,13 +351,7 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
 
             ' The machine name is taken from a UNC path. For example, "\\SALES01\crd\" splits into
             ' "", "", "SALES01", "crd", "" and index 2 gives "SALES01", which is then uppercased.
-            If sPath.StartsWith("\\") = False Then
-                oUI._BusyProgress(100, "", True)
-                MessageBox.Show("Please select the slave's CRD folder through its network path " & vbCrLf & _
-                "(for example \\computer\share\)", Application.ProductName, MessageBoxButtons.OK, _
-                MessageBoxIcon.Exclamation)
-                Exit Sub
-            End If
+            If _IsNetworkPath(sPath, "slave") = False Then Exit Sub
 
             sPC = sPath.Split("\")(2).ToUpper
 
@@ -519,6 +513,19 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
         Me.cmdApply.Enabled = True
     End Sub
 
+    ''' <summary>
+    ''' The machine name is taken from the folder's network path, so a folder picked any other way
+    ''' closes the busy display and is refused with a message naming the role, slave or master.
+    ''' </summary>
+    Private Function _IsNetworkPath(ByVal sPath As String, ByVal sRole As String) As Boolean
+        If sPath.StartsWith("\\") Then Return True
+        oUI._BusyProgress(100, "", True)
+        MessageBox.Show("Please select the " & sRole & "'s CRD folder through its network path " & vbCrLf & _
+        "(for example \\computer\share\)", Application.ProductName, MessageBoxButtons.OK, _
+        MessageBoxIcon.Exclamation)
+        Return False
+    End Function
+
     Private Sub cmdMaster_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMaster.Click
         Try
             Dim oRs As ADODB.Recordset
@@ -554,13 +561,7 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
             ' The machine name comes from the UNC path as in cmdAddReport. sPC is then reused to
             ' hold that machine's ClusterType value, which must read "Master" before any
             ' connection is tried.
-            If sPath.StartsWith("\\") = False Then
-                oUI._BusyProgress(100, "", True)
-                MessageBox.Show("Please select the master's CRD folder through its network path " & vbCrLf & _
-                "(for example \\computer\share\)", Application.ProductName, MessageBoxButtons.OK, _
-                MessageBoxIcon.Exclamation)
-                Exit Sub
-            End If
+            If _IsNetworkPath(sPath, "master") = False Then Exit Sub
 
             sPC = sPath.Split("\")(2).ToUpper
 
