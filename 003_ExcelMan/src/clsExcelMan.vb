@@ -42,7 +42,6 @@ Public Class clsExcelMan
         Try
             GetWindowThreadProcessId(New IntPtr(CInt(xlapp.Hwnd)), _xlPid)
         Catch
-            _xlPid = 0
         End Try
     End Sub
     ''' <summary>
