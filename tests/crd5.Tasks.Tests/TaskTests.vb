@@ -247,15 +247,18 @@ Public Class TaskTests
                     End Try
                 Next
 
+                Dim login As Action(Of frmTaskFTP) = Sub(task)
+                                                         Field(Of TextBox)(task, "FTP server").Text = "127.0.0.1"
+                                                         Field(Of NumericUpDown)(task, "Port").Value = port
+                                                         Field(Of TextBox)(task, "User name").Text = "crd"
+                                                         Field(Of TextBox)(task, "Password").Text = "secret"
+                                                         Field(Of TextBox)(task, "Folder on the server").Text = "/reports"
+                                                     End Sub
                 Dim editors As frmTaskFTP() = {New frmTaskFTPUpload, New frmTaskFTPCreateDirectory, New frmTaskFTPDownload}
                 For Each editor As frmTaskFTP In editors
                     Dim task As frmTaskFTP = editor
                     Fill(task, task.Text, Sub()
-                                              Field(Of TextBox)(task, "FTP server").Text = "127.0.0.1"
-                                              Field(Of NumericUpDown)(task, "Port").Value = port
-                                              Field(Of TextBox)(task, "User name").Text = "crd"
-                                              Field(Of TextBox)(task, "Password").Text = "secret"
-                                              Field(Of TextBox)(task, "Folder on the server").Text = "/reports"
+                                              login(task)
                                               If TypeOf task Is frmTaskFTPUpload Then Field(Of ListView)(task, "Files to upload").Items.Add(Path.Combine(local, "r.txt"))
                                               If TypeOf task Is frmTaskFTPCreateDirectory Then Field(Of TextBox)(task, "New directory").Text = "archive"
                                               If TypeOf task Is frmTaskFTPDownload Then
@@ -276,11 +279,7 @@ Public Class TaskTests
                 db.Execute("DELETE FROM Tasks")
                 Dim broken As New frmTaskFTPUpload
                 Fill(broken, broken.Text, Sub()
-                                              Field(Of TextBox)(broken, "FTP server").Text = "127.0.0.1"
-                                              Field(Of NumericUpDown)(broken, "Port").Value = port
-                                              Field(Of TextBox)(broken, "User name").Text = "crd"
-                                              Field(Of TextBox)(broken, "Password").Text = "secret"
-                                              Field(Of TextBox)(broken, "Folder on the server").Text = "/reports"
+                                              login(broken)
                                               Field(Of ListView)(broken, "Files to upload").Items.Add(Path.Combine(local, "gone.txt"))
                                           End Sub)
                 broken.AddTask(Schedule, False)
