@@ -46,7 +46,7 @@ Partial Public Class frmSystemMonitor
             ' nodes.
             Me.tvSingle.Nodes.Clear()
 
-            If Not oRs Is Nothing And oRs.EOF = False Then
+            If Not oRs Is Nothing AndAlso oRs.EOF = False Then
                 Do While oRs.EOF = False
                     ' The node text is reused below as the filter value, so the frequency string
                     ' must survive into the WHERE clause unchanged.
@@ -128,6 +128,8 @@ Partial Public Class frmSystemMonitor
             ' Any failure goes to _ErrorHandle with the method name and the line number taken from
             ' the stack trace; the last argument is False.
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
+            Me.tvSingle.EndUpdate()
+            Me.grpSingleSort.Enabled = True
         End Try
 
     End Sub
@@ -165,7 +167,7 @@ Partial Public Class frmSystemMonitor
 
             Me.tvPackage.Nodes.Clear()
 
-            If Not oRs Is Nothing And oRs.EOF = False Then
+            If Not oRs Is Nothing AndAlso oRs.EOF = False Then
                 Do While oRs.EOF = False
                     oFreq = Me.tvPackage.Nodes.Add(oRs("frequency").Value)
                     oFreq.ImageIndex = 2
@@ -233,6 +235,8 @@ Partial Public Class frmSystemMonitor
 
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
+            Me.tvPackage.EndUpdate()
+            Me.grpPackageSort.Enabled = True
         End Try
 
     End Sub
@@ -318,9 +322,9 @@ Partial Public Class frmSystemMonitor
         ' CheckedChanged also fires on the button that loses its check, so testing Checked makes
         ' only the newly chosen order redraw the tree.
         If Me.optPackageAsc.Checked = True Then
-            Me.grpSingleSort.Enabled = False
+            Me.grpPackageSort.Enabled = False
             oSchedule._DrawScheduleHistory(Me.tvPackage, clsMarsScheduler.enScheduleType.PACKAGE, 0, " ASC ", Me.chkPackageFilter.Checked)
-            Me.grpSingleSort.Enabled = True
+            Me.grpPackageSort.Enabled = True
         End If
     End Sub
 
@@ -330,9 +334,9 @@ Partial Public Class frmSystemMonitor
 
 
         If Me.optPackageDesc.Checked = True Then
-            Me.grpSingleSort.Enabled = False
+            Me.grpPackageSort.Enabled = False
             oSchedule._DrawScheduleHistory(Me.tvPackage, clsMarsScheduler.enScheduleType.PACKAGE, 0, " DESC ", Me.chkPackageFilter.Checked)
-            Me.grpSingleSort.Enabled = True
+            Me.grpPackageSort.Enabled = True
         End If
     End Sub
 
@@ -393,9 +397,9 @@ Partial Public Class frmSystemMonitor
             SQL = "DELETE FROM SendWait"
 
             oData._WriteData(SQL, True, False)
-        End If
 
-        Me.lsvEmailQueue.Items.Clear()
+            Me.lsvEmailQueue.Items.Clear()
+        End If
     End Sub
 
     ''' <summary>
@@ -420,25 +424,30 @@ Partial Public Class frmSystemMonitor
 
             oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-            ' Null columns are mapped to empty strings through IsNull before use.
-            If Not oRs Is Nothing And oRs.EOF = False Then
+            ' Null columns are mapped through IsNull to empty strings, or to 0 and False for
+            ' numattach and inbody.
+            If Not oRs Is Nothing AndAlso oRs.EOF = False Then
                 sTo = IsNull(oRs("addresses").Value, "")
                 sSubject = IsNull(oRs("subject").Value, "")
                 sMsg = IsNull(oRs("body").Value, "")
                 sSendType = IsNull(oRs("sendtype").Value, "")
                 sAttach = IsNull(oRs("attach").Value, "")
-                nAttach = IsNull(oRs("numattach").Value, "")
+                nAttach = IsNull(oRs("numattach").Value, 0)
                 sExtras = IsNull(oRs("extras").Value, "")
                 sCC = IsNull(oRs("sendcc").Value, "")
                 sBcc = IsNull(oRs("sendbcc").Value, "")
                 sFrom = IsNull(oRs("sname").Value, "")
-                sInbody = IsNull(oRs("inbody").Value, "")
+                sInbody = IsNull(oRs("inbody").Value, False)
                 sFormat = IsNull(oRs("sformat").Value, "")
                 sFileList = IsNull(oRs("filelist").Value, "")
 
                 ' The pipe-separated file list is split into rptFileNames before the send call, so
                 ' "a.pdf|b.xls" gives two entries.
                 rptFileNames = sFileList.Split("|")
+                oRs.Close()
+            Else
+                If Not oRs Is Nothing Then oRs.Close()
+                Continue For
             End If
 
             ' MailType selects the transport; SMTP and CRDMAIL share the SendSMTP path, while MAPI
