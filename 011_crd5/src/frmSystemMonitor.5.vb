@@ -115,7 +115,7 @@ Partial Public Class frmSystemMonitor
                     ' It is recorded as an unsuccessful entry with the automation ID in the third
                     ' slot.
                     If Log = True Then
-                        oSchedule._SetScheduleHistory(False, "User remove schedule from queue", 0, nID, 0)
+                        oSchedule._SetScheduleHistory(False, "User remove schedule from queue", 0, 0, nID)
                     End If
                     oData._WriteData("DELETE FROM ThreadManager WHERE AutoID = " & nID, False, False)
                 End If
@@ -207,13 +207,14 @@ Partial Public Class frmSystemMonitor
                 oRs.MoveNext()
             Loop
 
-            lsvDefer.EndUpdate()
             oRs.Close()
 
         Catch ex As Exception
             ' Read errors go to _ErrorHandle with this method's name and the line taken from the
             ' stack trace.
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
+        Finally
+            lsvDefer.EndUpdate()
         End Try
 
 
@@ -277,9 +278,10 @@ Partial Public Class frmSystemMonitor
 
             oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
+            nReportID = 0
+
             Try
-                ' If the join finds no row, nReportID keeps the previous item's value, or 0 for
-                ' the first item.
+                ' If the join finds no row, nReportID stays 0.
                 If oRs.EOF = False Then
                     nReportID = oRs(0).Value
                 End If
@@ -329,6 +331,8 @@ Partial Public Class frmSystemMonitor
                 _ErrorHandle(gErrorDesc, gErrorNumber, gErrorSource, gErrorLine, "", False)
 
                 oSchedule._SetScheduleHistory(False, gErrorDesc & " [" & gErrorNumber & "]", nReportID, 0, 0)
+
+                oUI._BusyProgress(0, "Ready", True)
             End If
         Next
     End Sub
@@ -357,6 +361,8 @@ Partial Public Class frmSystemMonitor
             "DestinationAttr x ON d.DestinationID = x.DestinationID WHERE d.DeferID =" & lsvItem.Tag
 
             oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
+
+            nReportID = 0
 
             ' The Try covers the whole item, so an error on one item is reported, that item stays
             ' in the list and the loop moves on to the next.
@@ -421,7 +427,7 @@ Partial Public Class frmSystemMonitor
     ''' check therefore keeps the current path when nothing is chosen.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim fd As New FolderBrowserDialog
+        Using fd As New FolderBrowserDialog
 
         With fd
             .Description = "Please select the path to backup to (a subfolder will be created for each backup)"
@@ -434,6 +440,7 @@ Partial Public Class frmSystemMonitor
             Me.txtPath.Text = .SelectedPath
 
         End With
+        End Using
     End Sub
 
     ''' <summary>
