@@ -587,8 +587,8 @@ Partial Public Class frmSystemMonitor
     End Sub
 
     ''' <summary>
-    ''' After confirmation, deletes crderror.log from sAppPath. Any delete failure is swallowed, and
-    ''' the text box is cleared either way.
+    ''' After confirmation, deletes crderror.log from sAppPath. If the delete fails, the error is
+    ''' shown and the text box is left as it is.
     ''' </summary>
     Private Sub cmdErrorLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdErrorLog.Click
         Dim ans As DialogResult
@@ -600,7 +600,10 @@ Partial Public Class frmSystemMonitor
 
             Try
                 File.Delete(sAppPath & "crderror.log")
-            Catch : End Try
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return
+            End Try
 
             txtErrorLog.Text = String.Empty
         End If
@@ -669,6 +672,7 @@ Partial Public Class frmSystemMonitor
                                 End If
                             End If
 
+                            oRs.Close()
                         End If
                     Case "package"
                         oThread.xPackID = nID
