@@ -1,17 +1,18 @@
 ''' <summary>
 ''' Edits a PDF merge task through a modal dialog. AddTask and EditTask each block in ShowDialog
-''' until OK or Cancel closes the form, then read the controls and write to the database. cmdOK only
-''' validates and closes, while Cancel sets UserCancel, which both callers check before saving
-''' anything. The file list is stored in Tasks.FileList as entries that each end in "|", and the
-''' destination goes in ProgramPath. The PDF options go in a TaskOptions row that shares the same
-''' TaskID, and afterwards frmTaskRunWhen can be asked to set the run timing.
+''' until OK or Cancel closes the form, then read the controls and write to the database. cmdOK
+''' validates, clears UserCancel and closes, while any other close leaves UserCancel set, which
+''' both callers check before saving anything. The file list is stored in Tasks.FileList as
+''' entries that each end in "|", and the destination goes in ProgramPath. The PDF options go in
+''' a TaskOptions row that shares the same TaskID, and afterwards frmTaskRunWhen can be asked to
+''' set the run timing.
 ''' </summary>
 Public Class frmTaskPDFMerge
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Only Cancel sets this flag, and nothing sets it back to False, so once the user cancels,
-    ''' both AddTask and EditTask skip every write for this instance.
+    ''' AddTask and EditTask set this flag before showing the dialog and only cmdOK clears it, so
+    ''' unless the user confirms with OK, both skip every write.
     ''' </summary>
     Private UserCancel As Boolean = False
 
@@ -43,8 +44,8 @@ Public Class frmTaskPDFMerge
 
     ''' <summary>
     ''' Checks run in order: name, then at least one file, then destination. The first failure shows
-    ''' an error icon, focuses the related control and keeps the form open. Closing with UserCancel
-    ''' still False is what tells the caller to save.
+    ''' an error icon, focuses the related control and keeps the form open. Clearing UserCancel
+    ''' before closing is what tells the caller to save.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If txtName.Text = "" Then
@@ -62,6 +63,7 @@ Public Class frmTaskPDFMerge
             txtPath.Focus()
             Exit Sub
         Else
+            UserCancel = False
             Me.Close()
         End If
     End Sub
@@ -89,6 +91,7 @@ Public Class frmTaskPDFMerge
     ''' one TaskOptions row, both keyed by the new ID nID.
     ''' </summary>
     Public Function AddTask(Optional ByVal ScheduleID As Int32 = 99999, Optional ByVal ShowAfter As Boolean = True)
+        UserCancel = True
         Me.ShowDialog()
 
         If UserCancel = True Then Exit Function
@@ -152,11 +155,11 @@ Public Class frmTaskPDFMerge
         sVals & ")", True, False)
 
         ' The run-timing form is created either way, but it is only used when ShowAfter is True.
-        ' Here it receives 0, whereas EditTask passes the task's own ID.
+        ' Here it receives the new ID nID, as EditTask passes the task's own ID.
         Dim oWhen As New frmTaskRunWhen
 
         If ShowAfter = True Then
-            oWhen.SetTaskRunWhen(0)
+            oWhen.SetTaskRunWhen(nID)
         End If
     End Function
 
@@ -174,13 +177,13 @@ Public Class frmTaskPDFMerge
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             Flist = oRs("filelist").Value
 
 
             ' Splits on the same "|" separator that AddTask appends after every entry.
-            Dim files() As String = Flist.Split("|")
+            Dim files() As String = Flist.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
             Dim s As String
 
             For Each s In files
@@ -191,7 +194,7 @@ Public Class frmTaskPDFMerge
             chkReplace.Checked = oRs("replacefiles").Value
         End If
 
-        oRs.Close()
+        If oRs Is Nothing = False Then oRs.Close()
 
         'get options if any
         Try
@@ -238,6 +241,9 @@ Public Class frmTaskPDFMerge
             End If
         Catch : End Try
 
+        If oRs Is Nothing = False AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
+
+        UserCancel = True
         Me.ShowDialog()
 
         If UserCancel = True Then Exit Sub
@@ -312,7 +318,7 @@ Public Class frmTaskPDFMerge
 
         With ofd
             .Multiselect = True
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
         End With
 
         files = ofd.FileNames
@@ -340,7 +346,7 @@ Public Class frmTaskPDFMerge
         Dim sPath As String
 
         With fbg
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
 
             If .SelectedPath.Length = 0 Then
                 Exit Sub
