@@ -49,6 +49,7 @@ Public Class frmTaskSelection
         ' double-click on it returns here and the tree just expands or collapses. "Upload File(s)"
         ' has none, so it goes on to the Select Case. Group names such as "General" and "Table"
         ' therefore never reach the Case list.
+        If tvTaskTypes.SelectedNode Is Nothing Then Return
         If tvTaskTypes.SelectedNode.GetNodeCount(False) <> 0 Then Return
 
         Dim sTaskType As String
