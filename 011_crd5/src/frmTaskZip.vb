@@ -1,8 +1,8 @@
 Public Class frmTaskZip
     Inherits crd5.frmTaskMaster
     ''' <summary>
-    ''' Set only by the Cancel button and never reset. AddTask and EditTask read it after ShowDialog
-    ''' returns, and skip all database writes when it is True.
+    ''' Set before each ShowDialog and cleared only by a valid OK. AddTask and EditTask read it
+    ''' after ShowDialog returns, and skip all database writes when it is True.
     ''' </summary>
     Dim UserCancel As Boolean
 
@@ -20,11 +20,10 @@ Public Class frmTaskZip
 		Dim oItem As ListViewItem
         Dim sFile As String
 
-        ' The dialog result is not checked. If the user cancels, FileNames is an empty array and
-        ' the loop adds nothing.
+        ' Only OK adds files: a cancelled picker keeps FileNames from the previous pick.
         With ofd
             .Multiselect = True
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
         End With
 
         Dim fs As String() = ofd.FileNames
@@ -81,6 +80,7 @@ Public Class frmTaskZip
             txtPath.Focus()
             Exit Sub
         Else
+            UserCancel = False
             Me.Close()
         End If
     End Sub
@@ -91,6 +91,7 @@ Public Class frmTaskZip
     ''' </summary>
     Public Function AddTask(Optional ByVal ScheduleID As Integer = 99999, Optional ByVal ShowAfter As Boolean = True)
 
+        UserCancel = True
         ShowDialog()
 
         If UserCancel = True Then Exit Function
@@ -115,7 +116,8 @@ Public Class frmTaskZip
 
         ' Single quotes in text values are doubled to keep the SQL literal intact, so it's becomes
         ' it''s. The numeric values are concatenated unquoted.
-        sVals = oData._CreateDataID & "," & _
+        Dim nNewID As Integer = oData._CreateDataID
+        sVals = nNewID & "," & _
         ScheduleID & ",'ZipFiles','" & txtName.Text.Replace("'", "''") & "','" & _
         txtPath.Text.Replace("'", "''") & "','" & _
         sFiles.Replace("'", "''") & "'," & _
@@ -127,9 +129,9 @@ Public Class frmTaskZip
 
         Dim oRunWhen As New frmTaskRunWhen
 
-        ' Opens the run-when settings with SetTaskRunWhen, passing 0 as the task ID.
+        ' Opens the run-when settings with SetTaskRunWhen, passing the new task's ID.
         If ShowAfter = True Then
-            oRunWhen.SetTaskRunWhen(0)
+            oRunWhen.SetTaskRunWhen(nNewID)
         End If
 
     End Function
@@ -156,19 +158,20 @@ Public Class frmTaskZip
         oRs = oDs._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         ' When no row matches, the controls stay empty and the dialog opens blank.
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             Me.txtName.Text = oRs.Fields("taskname").Value
             sf = oRs.Fields("filelist").Value
 
-            For Each sFiles In sf.Split("|")
+            For Each sFiles In sf.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
                 lsvFiles.Items.Add(sFiles)
             Next
 
             Me.txtPath.Text = oRs.Fields("programpath").Value
         End If
 
-        oRs.Close()
+        If oRs Is Nothing = False Then oRs.Close()
 
+        UserCancel = True
         Me.ShowDialog()
 
         If Me.UserCancel = True Then Exit Sub
