@@ -14,7 +14,7 @@ Partial Public Class frmWindow
     ''' Routes every toolbar and context-menu click to its action in two passes. The first Select
     ''' matches the item's caption with "&amp;" mnemonic markers removed and lower-cased. The second
     ''' matches the item's Name. Both passes run for every click, so an item whose caption and name
-    ''' both match will trigger two actions. Any exception ends the work without a message and falls
+    ''' both match will trigger two actions. Any exception ends the work, is shown in a message, and falls
     ''' through to the busy-progress reset at the end, but the Exit Sub and Return paths skip that
     ''' reset.
     ''' </summary>
@@ -351,12 +351,14 @@ Partial Public Class frmWindow
 
                         ' The smart folder's stored criteria are turned into query criteria and
                         ' shown in a report titled with the node caption. Any failure on the way
-                        ' is ignored.
+                        ' is shown in a message.
                         sCriteria = oUI._SmartQueryBuilder(nSmartID)
                         oSmart = New frmSmartReport
 
                         oSmart._ViewReport(sCriteria, oSelTree.SelectedNode.Text)
-                    Catch : End Try
+                    Catch ex As Exception
+                        MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    End Try
 
                 Case "meventcopy"
                     Call mnuEventCopy_Click(sender, e)
@@ -605,6 +607,7 @@ Partial Public Class frmWindow
                             Case "report"
                                 ' Reads the report's Dynamic flag to decide how it runs.
                                 rsTemp = oData._GetData("SELECT Dynamic FROM ReportAttr WHERE ReportID =" & nID, ADODB.CursorTypeEnum.adOpenForwardOnly)
+                                Dim bStarted As Boolean = False
                                 Try
                                     ' A report with no ReportAttr row is not run at all.
                                     If rsTemp.EOF = False Then
@@ -612,6 +615,7 @@ Partial Public Class frmWindow
                                         ' chooses the dynamic run. Any other value, including
                                         ' null, runs the report as a single schedule.
                                         If IsNull(rsTemp(0).Value, "") = "1" Then
+                                            bStarted = True
                                             If oReport._RunDynamicSchedule(nID, False) = True Then
                                                 ' History slots are report id, then package id, then
                                                 ' a third value. Reports fill the first slot with 0
@@ -621,6 +625,7 @@ Partial Public Class frmWindow
                                                 oTask._SetScheduleHistory(False, gErrorDesc & " [" & gErrorNumber & "]", nID, 0, 0)
                                             End If
                                         Else
+                                            bStarted = True
                                             If oReport._RunSingleSchedule(nID, False, False, "", "") = True Then
                                                 oTask._SetScheduleHistory(True, "", nID, 0, 0)
                                             Else
@@ -630,14 +635,17 @@ Partial Public Class frmWindow
                                     End If
 
                                 Catch
-                                    ' If the flag lookup or the run itself throws, the report is
-                                    ' run again as a plain single schedule, and that result is
-                                    ' recorded instead.
+                                    ' If the flag lookup throws before a run starts, the report
+                                    ' is run as a plain single schedule, and that result is
+                                    ' recorded instead. A run that has started is not repeated.
+                                    If bStarted Then Exit Try
                                     If oReport._RunSingleSchedule(nID, False, False, "", "") = True Then
                                         oTask._SetScheduleHistory(True, "", nID, 0, 0)
                                     Else
                                         oTask._SetScheduleHistory(False, gErrorDesc & " [" & gErrorNumber & "]", nID, 0, 0)
                                     End If
+                                Finally
+                                    If rsTemp IsNot Nothing AndAlso rsTemp.State = ADODB.ObjectStateEnum.adStateOpen Then rsTemp.Close()
                                 End Try
 
                             Case "package"
@@ -660,6 +668,7 @@ Partial Public Class frmWindow
 
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
         ' Clears the busy indicator with "Ready" after normal completion and after a caught
