@@ -69,6 +69,7 @@ Partial Public Class frmWindow
         Dim status As Boolean = True
         Dim SQL As String
         Dim nStatus As Integer
+        If lsvWindow.SelectedItems.Count = 0 Then Return
         Dim nID As Integer = GetDelimitedWord(lsvWindow.SelectedItems(0).Tag, 2, ":")
         Dim oData As New clsMarsData
         Dim oRes As ButtonItem
@@ -335,6 +336,7 @@ Partial Public Class frmWindow
         Dim sFields As String
         Dim sValues As String
         Dim sWhere As String
+        Dim sOldTitle As String = Nothing
 
         sWhere = " WHERE ReportID =" & nReportID
 
@@ -368,6 +370,13 @@ Partial Public Class frmWindow
 
             If sName.Length = 0 Then Return
         End While
+
+        oRs = oData._GetData("SELECT ReportTitle FROM ReportAttr" & sWhere)
+
+        If oRs Is Nothing = False Then
+            If oRs.EOF = False Then sOldTitle = Convert.ToString(oRs.Fields(0).Value)
+            oRs.Close()
+        End If
 
         oUI._BusyProgress(10, "Creating Package...")
 
@@ -432,6 +441,7 @@ ErrorHandler:
         '//Something went wrong so we undo eveything we have done - thank god we have a DB
         oData._WriteData("DELETE FROM PackageAttr WHERE PackID =" & nPackID)
         oData._WriteData("UPDATE ReportAttr SET PackID =0 WHERE ReportID =" & nReportID)
+        If sOldTitle IsNot Nothing Then _WriteParams("UPDATE ReportAttr SET ReportTitle = ? WHERE ReportID = ?", sOldTitle, nReportID)
         oData._WriteData("UPDATE ScheduleAttr SET PackID =0, ReportID =" & nReportID & " WHERE PackID = " & nPackID)
 
         oData._WriteData("DELETE FROM PackagedReportAttr WHERE PackID = " & nPackID)
