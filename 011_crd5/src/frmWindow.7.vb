@@ -50,7 +50,7 @@ Partial Public Class frmWindow
 
                 ' Packaged report titles are split on ':' and only the text after the first colon
                 ' is kept; a title of "3:Sales", for example, becomes "Sales".
-                ReportName = ReportName.Split(":")(1)
+                ReportName = ReportName.Split(New Char() {":"c}, 2)(1)
 
                 nFolderID = tvFolders.SelectedNode.Tag.Split(":")(1)
 
@@ -59,7 +59,11 @@ Partial Public Class frmWindow
                 ' on earlier passes stay single schedules and the package is not deleted.
                 Do While oData._IsDuplicate("ReportAttr", "ReportTitle", ReportName, True) = True
                     ReportName = InputBox("Please provide a new name for the single schedule", Application.ProductName, ReportName & "1")
-                    If ReportName.Length = 0 Then Return
+                    If ReportName.Length = 0 Then
+                        oRs.Close()
+                        oUI._BusyProgress(0, "Ready", True)
+                        Return
+                    End If
                 Loop
 
                 oUI._BusyProgress(30, "Converting report " & reportcount & " of " & oRs.RecordCount & " to single schedule", False)
@@ -188,6 +192,8 @@ Partial Public Class frmWindow
             oUI._RefreshView(Me)
             oUI._BusyProgress(0, "Ready", True)
         Catch ex As Exception
+            If oRs1 IsNot Nothing AndAlso oRs1.State = ADODB.ObjectStateEnum.adStateOpen Then oRs1.Close()
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
             _ErrorHandle(ex.Message, Err.Number, "frmWindow.mnuSplitPackage_Click", _GetLineNumber(ex.StackTrace), "", False)
         End Try
     End Sub
