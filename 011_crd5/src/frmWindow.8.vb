@@ -71,9 +71,9 @@ Partial Public Class frmWindow
 
 				Select Case sSourceType.ToLower
 					Case "folder"
-						' A folder dropped on a node with its own ID is ignored rather than made
-						' its own parent.
-						If nSourceID = nParentType Then
+						' A folder may land only on a folder or the desktop; one dropped on a node
+						' with its own ID is ignored rather than made its own parent.
+						If nSourceID = nParentType OrElse (sParentType.ToLower <> "folder" And sParentType.ToLower <> "desktop") Then
 							ResetTreeviewNodeColor(oNode)
 							oUI._RefreshView(Me)
 							Exit Sub
@@ -83,7 +83,8 @@ Partial Public Class frmWindow
 						sSQL = "UPDATE Folders SET Parent =" & nParentType _
 						& " WHERE FolderID =" & nSourceID
 					Case "package"
-						If nSourceID = nParentType Then
+						' A package may land only on a folder, which also refuses a drop on itself.
+						If sParentType.ToLower <> "folder" Then
 							ResetTreeviewNodeColor(oNode)
 							oUI._RefreshView(Me)
 							Exit Sub
