@@ -88,7 +88,9 @@ Public Class ucBursting
             For nCount = 1 To nPages
                 ' Pumps pending messages while the viewer is busy before it is asked for the next
                 ' page.
-                If crp.IsBusy = True Then Application.DoEvents()
+                Do While crp.IsBusy = True
+                    Application.DoEvents()
+                Loop
                 crp.ShowNextPage()
             Next
 
@@ -153,6 +155,7 @@ Public Class ucBursting
 
             oRs.Close()
         Catch ex As Exception
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
         End Try
     End Sub
@@ -279,7 +282,9 @@ Public Class ucBursting
             End If
 
             oRs.Close()
-        Catch : End Try
+        Catch
+            If oRs IsNot Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
+        End Try
     End Sub
 
     Private Sub txtColumn_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtColumn.SelectedIndexChanged
