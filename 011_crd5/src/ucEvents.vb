@@ -63,13 +63,13 @@ Partial Public Class ucEvents
 
     ''' <summary>
     ''' OverwritePrompt is off on sfg, so the user can type a name for a file that does not exist
-    ''' yet, which a "file exists" condition needs. txtPath changes only when the dialog yields a
-    ''' non-empty name.
+    ''' yet, which a "file exists" condition needs. txtPath changes only when the dialog is confirmed
+    ''' with a non-empty name.
     ''' </summary>
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
         sfg.Title = "Please enter the name of the file"
 
-        sfg.ShowDialog()
+        If sfg.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If sfg.FileName.Length = 0 Then
             Exit Sub
@@ -188,6 +188,8 @@ Partial Public Class ucEvents
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
             Me.SQLValid = False
+        Finally
+            If SQLconn.State <> ADODB.ObjectStateEnum.adStateClosed Then SQLconn.Close()
         End Try
 
         ep.SetError(Me.UcDSN, String.Empty)
@@ -265,8 +267,8 @@ Partial Public Class ucEvents
 
     ''' <summary>
     ''' Tests mail login by connecting to txtServer, logging in with either APOP or plain-text
-    ''' authentication (the two flags are combined), and disconnecting at once. Only authentication
-    ''' failures are caught and reported with their message.
+    ''' authentication (the two flags are combined), and disconnecting at once. Authentication
+    ''' failures are reported with their message; any other failure goes to _ErrorHandle.
     ''' </summary>
     Private Sub cmdTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTest.Click
         AppStatus(True)
@@ -284,6 +286,8 @@ Partial Public Class ucEvents
             Dim sEx As String
             sEx = "Authentication Exception: " & eX.Message
             MessageBox.Show(sEx)
+        Catch ex As Exception
+            _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
         End Try
 
         AppStatus(False)
@@ -430,6 +434,8 @@ Partial Public Class ucEvents
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
             Me.SQLValid = False
+        Finally
+            If SQLconn.State <> ADODB.ObjectStateEnum.adStateClosed Then SQLconn.Close()
         End Try
 
         ep.SetError(Me.UcDSN1, String.Empty)
@@ -454,6 +460,7 @@ Partial Public Class ucEvents
 
         ADOCN = New ADODB.Connection
 
+        Try
         With UcDSN1
             ADOCN.Open(.cmbDSN.Text, .txtUserID.Text, .txtPassword.Text)
         End With
@@ -465,6 +472,12 @@ Partial Public Class ucEvents
         Next
 
         oRs.Close()
+        Catch ex As Exception
+            _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
+        Finally
+            If oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
+            If ADOCN.State <> ADODB.ObjectStateEnum.adStateClosed Then ADOCN.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -500,6 +513,8 @@ Partial Public Class ucEvents
             ORS.Close()
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "Please check the provided credentials", False)
+        Finally
+            If ADOCN.State <> ADODB.ObjectStateEnum.adStateClosed Then ADOCN.Close()
         End Try
 
     End Sub
