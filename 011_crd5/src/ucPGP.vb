@@ -62,6 +62,7 @@ Public Class ucPGP
 
                 pgpID = oRs("pgpid").Value
                 KeyLocation = oRs("keylocation").Value
+                oRs.Close()
 
                 PGP.LicenseKey = "YOUR_LICENSE_KEY"
 
@@ -74,11 +75,11 @@ Public Class ucPGP
 
                 result = PGP.PGPFileEncrypt
 
-                ' The plain source is deleted and the encrypted file takes its name, so callers
+                ' The encrypted file overwrites the plain source under its name, so callers
                 ' keep using the same path.
                 If result = "TRUE" Then
-                    IO.File.Delete(sFile)
-                    IO.File.Move(DestinationFile, sFile)
+                    IO.File.Copy(DestinationFile, sFile, True)
+                    IO.File.Delete(DestinationFile)
 
                     If KeyLocation.EndsWith("\") = False Then KeyLocation &= "\"
 
@@ -88,10 +89,11 @@ Public Class ucPGP
                     Return Nothing
                 End If
             Else
-                ' With no row, or after any exception, the function ends returning Nothing.
+                ' With no row the function ends returning Nothing.
                 oRs.Close()
             End If
         Catch ex As Exception
+            Throw
         End Try
     End Function
 
