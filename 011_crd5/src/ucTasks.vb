@@ -474,6 +474,8 @@ Public Class ucTasks
             ' reporting the message together with the method name and a line number pulled from
             ' the stack trace.
             _ErrorHandle("Failed to export the task list (" & ex.Message & ")", Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
+        Finally
+            If Not oRs Is Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
         End Try
     End Sub
 
@@ -514,6 +516,7 @@ Public Class ucTasks
         ' OrderID for each inserted row.
         oTask = New clsMarsTask
 
+        Try
         Do While oRs.EOF = False
 
             ' Converting a null or non-numeric Value to Integer throws, so each Try turns such a
@@ -581,7 +584,9 @@ Public Class ucTasks
             oRs.MoveNext()
         Loop
 
-        oRs.Close()
+        Finally
+            oRs.Close()
+        End Try
 
         ' Reloading only after the whole loop means the imported tasks appear together, in OrderID
         ' order with the existing ones.
