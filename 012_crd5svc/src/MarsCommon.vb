@@ -2,9 +2,9 @@ Module MarsCommon
     Private Const WAIT_INFINITE = -1&
     Private Const SYNCHRONIZE = &H100000
 
-    Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Long) As Long
-    Private Declare Function OpenProcess Lib "kernel32" (ByVal dwDesiredAccess As Long, ByVal bInheritHandle As Long, ByVal dwProcessId As Long) As Long
-    Private Declare Function WaitForSingleObject Lib "kernel32" (ByVal hHandle As Long, ByVal dwMilliseconds As Long) As Long
+    Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As IntPtr) As Integer
+    Private Declare Function OpenProcess Lib "kernel32" (ByVal dwDesiredAccess As Integer, ByVal bInheritHandle As Integer, ByVal dwProcessId As Integer) As IntPtr
+    Private Declare Function WaitForSingleObject Lib "kernel32" (ByVal hHandle As IntPtr, ByVal dwMilliseconds As Integer) As Integer
 
 #Region "Common Database Functions"
     
@@ -35,7 +35,7 @@ L0:
 
         sPath = ExtractFileName(sIn)
 
-        Return sIn.Replace(sPath, String.Empty)
+        Return sIn.Substring(0, sIn.Length - sPath.Length)
     End Function
 
     Public Function RemoveNull(ByVal sIn As Object) As Object
@@ -121,13 +121,15 @@ L0:
 #Region "File Functions"
     'reads text from a text file
     Public Function ReadTextFromFile(ByVal sPath As String) As String
-        On Error Resume Next
         Dim oRead As System.IO.StreamReader
         Dim sResults As String
 
         oRead = System.IO.File.OpenText(sPath)
-        sResults = oRead.ReadToEnd
-        oRead.Close()
+        Try
+            sResults = oRead.ReadToEnd
+        Finally
+            oRead.Close()
+        End Try
 
         Return sResults
     End Function
@@ -136,9 +138,9 @@ L0:
     Public Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByVal ErrInfo As String = "", Optional ByVal Append As Boolean = False) As Boolean
 
         Dim bAns As Boolean = False
+        Dim SW As IO.StreamWriter = Nothing
         Try
             Dim Contents As String
-            Dim SW As IO.StreamWriter
 
             If Append = True Then
                 If IO.File.Exists(FullPath) Then
@@ -164,6 +166,8 @@ L0:
 
         Catch ex As Exception
             ErrInfo = ex.Message
+        Finally
+            If SW IsNot Nothing Then SW.Close()
         End Try
 
         Return bAns
@@ -174,7 +178,7 @@ L0:
     Public Function SuperShell(ByVal sCmd As String)
         On Error Resume Next
         Dim lResult As Long
-        Dim hProg As Long
+        Dim hProg As IntPtr
 
         lResult = Shell(sCmd, AppWinStyle.Hide, False)
         hProg = OpenProcess(SYNCHRONIZE, WAIT_INFINITE, lResult)
@@ -193,6 +197,8 @@ L0:
             val = ReadTextFromFile(file)
 
             i = val.ToLower.IndexOf(">first</a> <", 0)
+
+            If i < 0 Then Continue For
 
             val = val.Substring(0, i)
 
