@@ -34,6 +34,11 @@ Public Class clsMarsData
 
             Return oData
         Catch ex As Exception
+            Try
+                oCon.Close()
+                oCon = Nothing
+            Catch
+            End Try
             Return Nothing
         End Try
 
