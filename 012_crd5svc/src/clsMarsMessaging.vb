@@ -23,6 +23,10 @@ Public Class clsMarsMessaging
     ''' Registry path under LocalMachine from which every mail setting is read.
     ''' </summary>
     Dim sKey As String = "Software\SelreTor\CRD"
+    ''' <summary>
+    ''' Contact groups currently being expanded by ResolveEmailAddress.
+    ''' </summary>
+    Dim resolvingGroups As New System.Collections.Generic.List(Of String)
 
     ''' <summary>
     ''' Settings come from the registry, with the password decrypted. Logon uses the stored profile
@@ -62,6 +66,7 @@ Public Class clsMarsMessaging
         Dim sFrom As Object
         Dim sServer As String
         Dim sUsername As String
+        Dim oUt As MAPIUtils
 
         ' Any failure at logon, addressing, attaching or sending lands in the handler and makes
         ' the result False. The numeric labels are what Erl hands to _ErrorHandle to locate the
@@ -188,7 +193,7 @@ Public Class clsMarsMessaging
                 ' Copies one property from the session's default folder onto the message before
                 ' sending. DeliverNow then pushes outgoing mail at once, and Cleanup releases
                 ' Redemption's MAPI resources.
-                Dim oUt As New MAPIUtils
+                oUt = New MAPIUtils
 590:            oUt.HrSetOneProp(oSend, &HE0A0102, oUt.HrGetOneProp(gSession.GetDefaultFolder(3), &HFFF0102))
 600:            .Send()
 610:            oUt.DeliverNow()
@@ -202,7 +207,15 @@ Public Class clsMarsMessaging
         Catch ex As Exception
 670:        SendMAPI = False
 680:        _ErrorHandle(ex.Message, Err.Number, "clsMarsMessaging.SendMAPI", Erl, "")
-
+            Try
+                If oUt IsNot Nothing Then oUt.Cleanup()
+            Catch
+            End Try
+        Finally
+            Try
+                If gSession IsNot Nothing Then gSession.Logoff()
+            Catch
+            End Try
         End Try
 
     End Function
@@ -393,7 +406,7 @@ Public Class clsMarsMessaging
                 Loop
             End If
 
-            oRs.Close()
+            If oRs IsNot Nothing Then oRs.Close()
 
             oRs = Nothing
 
@@ -417,7 +430,7 @@ Public Class clsMarsMessaging
             If s.Length > 0 Then
                 Dim sToken As String
 
-                sToken = s.Substring(0, 4).ToLower
+                sToken = Left(s, 4).ToLower
 
                 ReDim Preserve arrValues(intDelim)
 
@@ -426,7 +439,7 @@ Public Class clsMarsMessaging
                         ' Removes the marker and every ">", so "<[f]list.txt>" reads the file
                         ' list.txt.
                         s = s.Replace("<[f]", String.Empty).Replace(">", String.Empty)
-                        arrValues(intDelim) = ReadTextFromFile(s)
+                        If IO.File.Exists(s) Then arrValues(intDelim) = ReadTextFromFile(s)
                     Case "<[a]"
                         s = s.Replace("<[a]", String.Empty).Replace(">", String.Empty)
                         Dim SQL As String
@@ -437,6 +450,9 @@ Public Class clsMarsMessaging
                         Dim tempString As String
 
                         If oRs IsNot Nothing Then
+                            Dim groupKey As String = s.ToLower
+                            resolvingGroups.Add(groupKey)
+                            Try
                             Do While oRs.EOF = False
                                 tempString = oRs("emailaddress").Value & ";"
 
@@ -444,7 +460,11 @@ Public Class clsMarsMessaging
                                 ' recursively, its addresses replacing the entry.
                                 If tempString.IndexOf("@") < 0 Then
                                     tempString = tempString.Replace(";", String.Empty)
-                                    tempString = ResolveEmailAddress("<[a]" & tempString & ">" & ";")
+                                    If resolvingGroups.Contains(tempString.ToLower) Then
+                                        tempString = String.Empty
+                                    Else
+                                        tempString = ResolveEmailAddress("<[a]" & tempString & ">" & ";")
+                                    End If
                                 End If
 
                                 oRs.MoveNext()
@@ -453,6 +473,9 @@ Public Class clsMarsMessaging
                                 arrValues(intDelim) &= tempString
                             Loop
                             oRs.Close()
+                            Finally
+                                resolvingGroups.Remove(groupKey)
+                            End Try
                         End If
 
                     Case "<[d]"
