@@ -12,6 +12,7 @@ Public Class clsMarsParser
         While sIn.IndexOf("<[m]") > -1
             nStart = sIn.IndexOf("<[m]")
             nEnd = sIn.IndexOf(">", nStart) + 1
+            If nEnd = 0 Then Exit While
 
             sTemp = sIn.Substring(nStart, nEnd - nStart)
             sValue = _CalculateValue(sTemp.Replace("<[m]", String.Empty).Replace(">", String.Empty))
@@ -24,6 +25,7 @@ Public Class clsMarsParser
         While sIn.IndexOf("<[u]") > -1
             nStart = sIn.IndexOf("<[u]")
             nEnd = sIn.IndexOf(">", nStart) + 1
+            If nEnd = 0 Then Exit While
 
             sTemp = sIn.Substring(nStart, nEnd - nStart)
             Dim sFormulaName As String = sTemp.Replace("<[u]", String.Empty).Replace(">", String.Empty)
@@ -33,12 +35,18 @@ Public Class clsMarsParser
 
             oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
+            ' An unknown formula name or an error while reading ends the pass, and the token stays
+            ' in the text, as in the editor.
             Try
                 If oRs.EOF = False Then
                     sIn = sIn.Replace(sTemp, oRs("formuladefinition").Value)
+                Else
+                    oRs.Close()
+                    Exit While
                 End If
             Catch ex As Exception
-
+                If oRs IsNot Nothing Then oRs.Close()
+                Exit While
             End Try
 
             oRs.Close()
@@ -47,6 +55,7 @@ Public Class clsMarsParser
         While sIn.IndexOf("<[d]") > -1
             nStart = sIn.IndexOf("<[d]")
             nEnd = sIn.IndexOf(">", nStart) + 1
+            If nEnd = 0 Then Exit While
 
             sTemp = sIn.Substring(nStart, nEnd - nStart)
             Dim dItems As New frmDataItems
