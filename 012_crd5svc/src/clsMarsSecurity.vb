@@ -12,6 +12,8 @@ Public Class clsMarsSecurity
             ByVal dwLogonType As Integer, ByVal dwLogonProvider As Integer, _
             ByRef phToken As IntPtr) As Integer
 
+    Declare Function CloseHandle Lib "kernel32.dll" (ByVal hObject As IntPtr) As Boolean
+
     Const LOGON32_LOGON_INTERACTIVE As Long = 2
     Const LOGON32_LOGON_NETWORK As Long = 3
 
@@ -32,6 +34,8 @@ Public Class clsMarsSecurity
         lngReturn = LogonUserA(sUser, sDomain, _
             sPassword, LOGON32_LOGON_INTERACTIVE, LOGON32_PROVIDER_DEFAULT, _
             tokenHandle)
+
+        If tokenHandle <> IntPtr.Zero Then CloseHandle(tokenHandle)
 
         If lngReturn = 0 Then
             Return False
