@@ -16,7 +16,7 @@ Public Class clsMarsUI
         Try
             'Open Key
 
-            oReadKey = ParentKey.OpenSubKey(SubKey, True)
+            oReadKey = ParentKey.OpenSubKey(SubKey)
 
             If oReadKey Is Nothing Then
                 Return oDefaultValue
@@ -158,6 +158,9 @@ ReadFail_Error:
 
         Catch ex As Exception
             err = ex
+            If IO.File.Exists(sPath & "crdlive.dat") = False AndAlso IO.File.Exists(sPath & "crdlive.bak") = True Then
+                IO.File.Copy(sPath & "crdlive.bak", sPath & "crdlive.dat")
+            End If
 
         End Try
 

@@ -153,8 +153,11 @@ Public Class crd5svc
 
             If doCompact = True Then
                 Dim sCompactDue As Date = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CompactDue", "")
+                Dim sNextDate As String = sCompactDue.AddDays(1).ToString("yyyy-MM-dd") & " " & sCompactDue.ToString("HH:mm")
 
-                If sCompactDue <= Now Then
+                ' Compacts only once the next due time is saved, so an account that can read the
+                ' key but not write it does not compact on every tick.
+                If sCompactDue <= Now AndAlso oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CompactDue", sNextDate) Then
                     tmMailer.Stop()
                     Dim oProcess As System.Diagnostics.Process
 
@@ -165,11 +168,6 @@ Public Class crd5svc
                     If Not sProc.HasExited Then sProc.Kill()
 
                     oUI._CompactSystem()
-
-                    Dim sNextDate As String
-                    sNextDate = sCompactDue.AddDays(1).ToString("yyyy-MM-dd") & " " & sCompactDue.ToString("HH:mm")
-
-                    oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CompactDue", sNextDate)
 
                     tmMailer.Enabled = True
                 End If
