@@ -54,7 +54,7 @@ Imports System.ServiceProcess
     End Sub
 
     Private Sub Installer1_BeforeRollBack(ByVal sender As Object, ByVal e As System.Configuration.Install.InstallEventArgs) Handles Me.BeforeRollback
-        initInstaller()
+        If Not Installers.Contains(mServiceInstaller) Then initInstaller()
     End Sub
 
     Private Sub Installer1_BeforeUninstall(ByVal sender As Object, ByVal e As System.Configuration.Install.InstallEventArgs) Handles Me.BeforeUninstall
