@@ -34,7 +34,7 @@ Public Class frmDataItems
                 Try
                     allowMultiple = Convert.ToBoolean(oRs("allowmultiple").Value)
                     multiSep = oRs("multiplesep").Value
-                    multiSep = multiSep.ToLower.Replace("<marscrlf>", Chr(13) & Chr(10))
+                    multiSep = System.Text.RegularExpressions.Regex.Replace(multiSep, "<marscrlf>", Chr(13) & Chr(10), System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 
                 Catch ex As Exception
                     allowMultiple = False
@@ -61,12 +61,15 @@ Public Class frmDataItems
                     value = String.Empty
                 End If
 
-                If allowMultiple = True Then value = value.Substring(0, value.Length - multiSep.Length)
+                If allowMultiple = True AndAlso value.Length >= multiSep.Length Then value = value.Substring(0, value.Length - multiSep.Length)
 
                 oRs.Close()
+                cn.Close()
 
                 Return value
-
+            Else
+                oRs.Close()
+                Return String.Empty
             End If
         Catch
             Return String.Empty
