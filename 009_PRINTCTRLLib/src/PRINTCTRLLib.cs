@@ -128,7 +128,7 @@ namespace PRINTCTRLLib
 						// released and both fields are cleared. With count 3, only the matching
 						// helper is unadvised. Only the first match is removed, so a handler added
 						// twice needs two removes.
-						int count = m_aEventSinkHelpers.Count;
+						int count = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
 						for (int index = 0;index < count;++index) {
 							IFmPrintEvents_SinkHelper tmpSinkHelper = (IFmPrintEvents_SinkHelper)m_aEventSinkHelpers[index];
 								if ((null != tmpSinkHelper.m_PrintCompleteDelegate) && tmpSinkHelper.m_PrintCompleteDelegate.Equals(handler)){
@@ -171,7 +171,7 @@ namespace PRINTCTRLLib
 			{
 				System.Threading.Monitor.Enter(this);
 					try {
-						int count = m_aEventSinkHelpers.Count;
+						int count = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
 						for (int index = 0;index < count;++index) {
 							IFmPrintEvents_SinkHelper tmpSinkHelper = (IFmPrintEvents_SinkHelper)m_aEventSinkHelpers[index];
 								if ((null != tmpSinkHelper.m_PrintStartDelegate) && tmpSinkHelper.m_PrintStartDelegate.Equals(handler)){
