@@ -175,7 +175,7 @@ Public Class clsMain
     ''' <summary>
     ''' Compacts a copy instead of crdlive.dat itself, so the live file is replaced only after
     ''' CompactDatabase has written temp1.tmp, and crdlive.bak keeps the pre-compaction copy. Every
-    ''' error is swallowed.
+    ''' error is swallowed, and crdlive.bak is put back where the live file is gone.
     ''' </summary>
     Public Sub _CompactSystem()
         Dim sAppPath As String = Application.StartupPath
@@ -209,6 +209,9 @@ Public Class clsMain
             IO.File.Delete(sAppPath & "crdlive.dat")
             IO.File.Move(sAppPath & "temp1.tmp", sAppPath & "crdlive.dat")
         Catch
+            If IO.File.Exists(sAppPath & "crdlive.dat") = False AndAlso IO.File.Exists(sAppPath & "crdlive.bak") = True Then
+                IO.File.Copy(sAppPath & "crdlive.bak", sAppPath & "crdlive.dat")
+            End If
         End Try
     End Sub
 

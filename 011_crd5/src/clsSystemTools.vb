@@ -437,6 +437,9 @@ Public Class clsSystemTools
             Process.Start(Application.ExecutablePath)
             Application.Exit()
         Catch ex As Exception
+            If IO.File.Exists(sAppPath & "crdlive.dat") = False AndAlso IO.File.Exists(sAppPath & "crdlive.bak") = True Then
+                IO.File.Copy(sAppPath & "crdlive.bak", sAppPath & "crdlive.dat")
+            End If
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "Please make sure that the background scheduler or the NT Service have been stopped. If this does not solve the problem then please restart your pc.", False)
             ' On failure, reconnects through the field oData, because the connection was closed
             ' above.
