@@ -56,7 +56,7 @@ Partial Public Class clsMarsReport
 120:                sCustom = oParse._ParseString(oRsReport("CustomName").Value)
 130:                sCustom = sCustom.Replace(":", "").Replace("\", "").Replace("/", "").Replace("|", "").Replace("?", "").Replace("""", "").Replace("<", "").Replace(">", "").Replace("*", "")
                 Else
-150:                sCustom = CStr(oRsReport("ReportTitle").Value).Split(":")(1)
+150:                sCustom = CStr(oRsReport("ReportTitle").Value).Split(New Char() {":"c}, 2)(1)
 160:                sCustom = sCustom.Replace(":", "").Replace("\", "").Replace("/", "").Replace("|", "").Replace("?", "").Replace("""", "").Replace("<", "").Replace(">", "").Replace("*", "")
                 End If
 180:            Dim customext As String = IsNull(oRsReport("customext").Value, "")

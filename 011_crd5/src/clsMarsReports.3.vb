@@ -52,7 +52,7 @@ Partial Public Class clsMarsReport
                     Try
                         ' For a pack copy, "Pack:Sales" becomes "Sales". With no colon the index
                         ' throws, the error is swallowed and the title is kept unchanged.
-                        sReportTitle = sReportTitle.Split(":")(1)
+                        sReportTitle = sReportTitle.Split(New Char() {":"c}, 2)(1)
                     Catch : End Try
                 End If
 

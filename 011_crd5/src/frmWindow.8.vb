@@ -416,6 +416,7 @@ Partial Public Class frmWindow
 		Dim oData As New clsMarsData
 		' The ID is the second colon-separated field of the first selected item's tag, so a
 		' selection must exist.
+		If Me.lsvWindow.SelectedItems.Count = 0 Then Return
 		nID = GetDelimitedWord(Me.lsvWindow.SelectedItems(0).Tag, 2, ":")
 		Dim oItem As DevComponents.DotNetBar.ButtonItem = DotNetBarManager1.GetItem("mPackedStatus", True)
 		Dim oLsv As ListViewItem = Me.lsvWindow.SelectedItems(0)
