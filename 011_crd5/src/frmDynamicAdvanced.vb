@@ -79,6 +79,7 @@ Public Class frmDynamicAdvanced
 
             Return True
         Catch ex As Exception
+            If oCon.State <> ADODB.ObjectStateEnum.adStateClosed Then oCon.Close()
             ep.SetError(txtQuery, ex.Message)
             Return False
         End Try
