@@ -156,7 +156,7 @@ sealed partial class DDialUpConnectionEvents_EventProvider : DDialUpConnectionEv
       // count is read before RemoveAt, so count == 1 below means the list is now empty. With sinks
       // A and B, removing A sees count 2 and keeps the point; then removing B sees count 1 and
       // releases it.
-      int count = m_aEventSinkHelpers.Count;
+      int count = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
       for (int index = 0; index < count; index++)
       {
         DDialUpConnectionEvents_SinkHelper tmpSinkHelper = (DDialUpConnectionEvents_SinkHelper)m_aEventSinkHelpers[index];
@@ -207,7 +207,7 @@ sealed partial class DDialUpConnectionEvents_EventProvider : DDialUpConnectionEv
   {
     lock (this)
     {
-      int count = m_aEventSinkHelpers.Count;
+      int count = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
       for (int index = 0; index < count; index++)
       {
         DDialUpConnectionEvents_SinkHelper tmpSinkHelper = (DDialUpConnectionEvents_SinkHelper)m_aEventSinkHelpers[index];
@@ -254,7 +254,7 @@ sealed partial class DDialUpConnectionEvents_EventProvider : DDialUpConnectionEv
   {
     lock (this)
     {
-      int count = m_aEventSinkHelpers.Count;
+      int count = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
       for (int index = 0; index < count; index++)
       {
         DDialUpConnectionEvents_SinkHelper tmpSinkHelper = (DDialUpConnectionEvents_SinkHelper)m_aEventSinkHelpers[index];
@@ -301,7 +301,7 @@ sealed partial class DDialUpConnectionEvents_EventProvider : DDialUpConnectionEv
   {
     lock (this)
     {
-      int count = m_aEventSinkHelpers.Count;
+      int count = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
       for (int index = 0; index < count; index++)
       {
         DDialUpConnectionEvents_SinkHelper tmpSinkHelper = (DDialUpConnectionEvents_SinkHelper)m_aEventSinkHelpers[index];
@@ -346,7 +346,7 @@ sealed partial class DDialUpConnectionEvents_EventProvider : DDialUpConnectionEv
   {
     lock (this)
     {
-      int count = m_aEventSinkHelpers.Count;
+      int count = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
       for (int index = 0; index < count; index++)
       {
         DDialUpConnectionEvents_SinkHelper tmpSinkHelper = (DDialUpConnectionEvents_SinkHelper)m_aEventSinkHelpers[index];
@@ -391,7 +391,7 @@ sealed partial class DDialUpConnectionEvents_EventProvider : DDialUpConnectionEv
   {
     lock (this)
     {
-      int count = m_aEventSinkHelpers.Count;
+      int count = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
       for (int index = 0; index < count; index++)
       {
         DDialUpConnectionEvents_SinkHelper tmpSinkHelper = (DDialUpConnectionEvents_SinkHelper)m_aEventSinkHelpers[index];
