@@ -15,12 +15,13 @@ Public Class clsMarsParser
         Dim iStartPos, iEndPos As Integer
 
         ' A token runs from its marker to the first '>' after it, so sWord keeps both markers, and
-        ' Replace swaps every copy of that token at once. A marker with no later '>' gives
-        ' Substring a negative length, and the call throws.
+        ' Replace swaps every copy of that token at once. A marker with no later '>' ends the pass
+        ' and stays in the text.
         Do Until sIn.IndexOf("<[m]") = -1
             iStartPos = sIn.IndexOf("<[m]")
 
             iEndPos = sIn.IndexOf(">", iStartPos) + 1
+            If iEndPos = 0 Then Exit Do
 
             sWord = sIn.Substring(iStartPos, iEndPos - iStartPos)
 
@@ -37,6 +38,7 @@ Public Class clsMarsParser
             iStartPos = sIn.IndexOf("<[u]")
 
             iEndPos = sIn.IndexOf(">", iStartPos) + 1
+            If iEndPos = 0 Then Exit Do
 
             sWord = sIn.Substring(iStartPos, iEndPos - iStartPos)
 
@@ -75,6 +77,7 @@ Public Class clsMarsParser
             iStartPos = sIn.IndexOf("<[d]")
 
             iEndPos = sIn.IndexOf(">", iStartPos) + 1
+            If iEndPos = 0 Then Exit Do
 
             sWord = sIn.Substring(iStartPos, iEndPos - iStartPos)
 
