@@ -14,6 +14,10 @@ Imports Microsoft.Win32
 Public Class clsMarsMessaging
     Dim oUI As New clsMarsUI
     Dim oSec As New clsMarsSecurity
+    ''' <summary>
+    ''' Contact groups currently being expanded by ResolveEmailAddress.
+    ''' </summary>
+    Dim resolvingGroups As New System.Collections.Generic.List(Of String)
 
     ''' <summary>
     ''' Declared WithEvents so that oSMTP_SMTPStatus receives progress while a message is sent;
@@ -562,6 +566,7 @@ Public Class clsMarsMessaging
 810:    mymapiutils.DeliverNow(0, 0)
 
 820:    mymapiutils.Cleanup()
+825:    oSess.Logoff()
 
 830:    oSafeMsg = Nothing
 840:    oSend = Nothing
@@ -602,6 +607,12 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, errDesc, "TEXT", True, "Default
             gErrorLine = Erl()
 
         End If
+
+        ' The session and the MAPI utilities are released on failure too.
+        On Error GoTo -1
+        On Error Resume Next
+        mymapiutils.Cleanup()
+        oSess.Logoff()
 
         Return False
 
@@ -1676,7 +1687,7 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message, MailFormat, Include
 
         For Each address As String In delimAddress
             ' Empty entries are skipped before they take a slot in tempArr.
-            If address.Length > 0 Then sTmp = address.Substring(0, 4).ToLower Else Continue For
+            If address.Length > 0 Then sTmp = Left(address, 4).ToLower Else Continue For
 
             ReDim Preserve tempArr(I)
 
@@ -1699,6 +1710,8 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message, MailFormat, Include
                     oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
                     If oRs Is Nothing = False Then
+                        resolvingGroups.Add(address.ToLower)
+                        Try
                         If oRs.EOF = True Then
                             tempArr(I) = String.Empty
                         Else
@@ -1706,11 +1719,11 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message, MailFormat, Include
                                 sqlFinal = oRs("emailaddress").Value & ";"
 
                                 ' A value without "@" is taken as another contact name and
-                                ' resolved with a nested "<[a]" lookup. The nested result already
-                                ' ends in ";".
+                                ' resolved with a nested "<[a]" lookup, unless that group is being
+                                ' expanded already. The nested result already ends in ";".
                                 If sqlFinal.IndexOf("@") < 0 Then
                                     sqlFinal = sqlFinal.Replace(";", String.Empty)
-                                    sqlFinal = ResolveEmailAddress("<[a]" & sqlFinal & ">;")
+                                    If resolvingGroups.Contains(sqlFinal.ToLower) Then sqlFinal = String.Empty Else sqlFinal = ResolveEmailAddress("<[a]" & sqlFinal & ">;")
                                 End If
 
                                 oRs.MoveNext()
@@ -1720,6 +1733,9 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message, MailFormat, Include
                         End If
 
                         oRs.Close()
+                        Finally
+                            resolvingGroups.Remove(address.ToLower)
+                        End Try
                     End If
 
                 ' The whole entry, prefix included, is passed to _GetDataItemValue.
