@@ -35,7 +35,7 @@ errorhandler:
 
         nFileName = ExtractFileName(sIn)
 
-        sIn = sIn.Replace(nFileName, String.Empty)
+        sIn = sIn.Substring(0, sIn.Length - nFileName.Length)
 
         If sIn Is Nothing = True Then sIn = ""
 
@@ -165,14 +165,12 @@ errorhandler:
     Public Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByVal ErrInfo As String = "", Optional ByVal Append As Boolean = False) As Boolean
         Dim bAns As Boolean = False
         Dim Contents As String
-
+        Dim objWriter As IO.StreamWriter = Nothing
 
         Try
-            Dim objWriter As IO.StreamWriter
-
             If Append = True Then
                 If IO.File.Exists(FullPath) = True Then
-                    Contents = ReadTextFromFile(FullPath)
+                    Contents = IO.File.ReadAllText(FullPath)
 
                     objWriter = New IO.StreamWriter(FullPath)
                     strData = Contents & Environment.NewLine & strData
@@ -195,6 +193,8 @@ errorhandler:
         Catch ex As Exception
 
             ErrInfo = ex.Message
+        Finally
+            If objWriter IsNot Nothing Then objWriter.Close()
         End Try
 
         Return bAns
@@ -207,7 +207,7 @@ errorhandler:
         Cursor.Current = Cursors.WaitCursor
 
         'If this process doesn't exist, it's was done processing
-        Dim lProcHandle As Long
+        Dim lProcHandle As IntPtr
         Dim lPID As Long
 
         lPID = Shell(sCmd, AppWinStyle.Hide, False, WAIT_INFINITE)
@@ -232,6 +232,8 @@ errorhandler:
             Dim sHTML As String = ReadTextFromFile(File)
 
             nStart = sHTML.ToLower.IndexOf(BREAK_TXT, 0)
+
+            If nStart < 0 Then Continue For
 
             sHTML = sHTML.Substring(0, nStart)
 
@@ -294,11 +296,11 @@ errorhandler:
         End If
     End Sub
 
-    Private Declare Function WaitForSingleObject Lib "kernel32" (ByVal hHandle As Long, ByVal dwMilliseconds As Long) As Long
-    Private Declare Function OpenProcess Lib "kernel32" (ByVal dwDesiredAccess As Long, ByVal bInheritHandle As Long, ByVal dwProcessId As Long) As Long
+    Private Declare Function WaitForSingleObject Lib "kernel32" (ByVal hHandle As IntPtr, ByVal dwMilliseconds As Integer) As Integer
+    Private Declare Function OpenProcess Lib "kernel32" (ByVal dwDesiredAccess As Integer, ByVal bInheritHandle As Integer, ByVal dwProcessId As Integer) As IntPtr
 
 
-    Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Long) As Long
+    Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As IntPtr) As Integer
 
     Public Function _GetLineNumber(ByVal sIn As String) As Integer
         Try
