@@ -32,6 +32,13 @@ Public Class AddressTests
             Dim mail As New clsMarsMessaging
             Assert.Equal("ann@example.com;bob@example.com;", mail.ResolveEmailAddress(picked(0)))
             Assert.Equal("ann@example.com;", mail.ResolveEmailAddress(picked(1)))
+
+            ' Groups that list each other give each address once, and a short entry stays as written.
+            db.Execute("INSERT INTO ContactAttr (ContactID, ContactName, ContactType) VALUES (3, 'Team', 'group');" &
+                "INSERT INTO ContactDetail (DetailID, ContactID, EmailAddress) VALUES (14, 3, 'Sales');" &
+                "INSERT INTO ContactDetail (DetailID, ContactID, EmailAddress) VALUES (15, 2, 'Team')")
+            Assert.Equal("ann@example.com;bob@example.com;", mail.ResolveEmailAddress("<[a]Team>"))
+            Assert.Equal("ann@example.com;x;", mail.ResolveEmailAddress("<[a]Ann>;x"))
         End Using
     End Sub
 

@@ -198,6 +198,33 @@ Public Class TaskTests
         End Using
     End Sub
 
+    ''' <summary>An edited zip task keeps its stored list, and a new one closed without OK is not saved.</summary>
+    <Fact>
+    Public Sub ZipTaskKeepsItsFileListWhenEditedAndSavesNothingWhenClosed()
+        Using db As New TestDatabase
+            db.Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,FileList,OrderID) VALUES (50," & Schedule & ",'ZipFiles','Zip','C:\out.zip','C:\a.txt|C:\b.txt|',1)")
+            Dim edit As New frmTaskZip
+            Dim listed As Integer = -1
+            AddHandler edit.Shown, Sub()
+                                       listed = Part(Of ListView)(edit, "lsvFiles").Items.Count
+                                       Part(Of Button)(edit, "cmdOK").PerformClick()
+                                   End Sub
+            edit.EditTask(50, False)
+
+            Assert.Equal(2, listed)
+            Assert.Equal("C:\a.txt|C:\b.txt|", db.Value("SELECT FileList FROM Tasks WHERE TaskID = 50"))
+
+            Dim add As New frmTaskZip
+            AddHandler add.Shown, Sub()
+                                      Part(Of TextBox)(add, "txtName").Text = "Closed"
+                                      add.Close()
+                                  End Sub
+            add.AddTask(Schedule, False)
+
+            Assert.Equal(1, db.Values("SELECT TaskID FROM Tasks").Count)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub EditTaskShowsTheStoredTaskAndSavesTheChange()
         Using db As New TestDatabase

@@ -182,6 +182,21 @@ Public Class DesktopWindowTests
         End Using
     End Sub
 
+    ''' <summary>A packed report's title keeps all that follows its package number.</summary>
+    <Fact>
+    Public Sub SplitAPackageIntoSingleSchedules()
+        Using db As New TestDatabase, answers As New Answerer
+            db.Execute(Contents & ";INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, PackOrderID, Dynamic, Bursting, Owner) VALUES (41, '1:Orders: North', 0, 40, 1, 0, 0, 'admin')")
+            Dim w As frmWindow = OpenWindow("Folder:10")
+
+            Choose(w, "Package:40", "mnuSplitPackage")
+
+            Assert.Equal("Orders: North|0|10", db.Value("SELECT ReportTitle || '|' || PackID || '|' || Parent FROM ReportAttr WHERE ReportID = 41"))
+            Assert.Empty(db.Values("SELECT PackID FROM PackageAttr"))
+            w.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DetailsViewListsThePackagesAndThePackedReportsOwners()
         Using db As New TestDatabase
