@@ -38,10 +38,10 @@ Public Class frmSmartReport
         Dim cn As Data.Odbc.OdbcConnection
         Dim cn2 As OleDb.OleDbConnection
         Dim sCon As String
-        Dim sServer As String
+        Dim sConString As String
         Dim sPassword As String
+        Dim sDSN As String
         Dim sUserID As String
-        Dim sDatabase As String
 
         ' The DAT store uses a Jet OLE DB connection to crdlive.dat in the application folder. Any
         ' other type reads a stored connection string and builds an ODBC one.
@@ -58,26 +58,25 @@ Public Class frmSmartReport
         ElseIf gConType = "ODBC" Then
             Dim oUI As clsMarsUI = New clsMarsUI
 
-            ' The stored string is read by its keys, as the login dialog writes it: sDatabase takes
-            ' the User ID, sPassword the Password and sUserID the Data Source. A missing key reads
+            ' The stored string is read by its keys, as the login dialog writes it. A missing key reads
             ' as empty.
-            sServer = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "ConString", "")
+            sConString = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "ConString", "")
             Dim oCsb As New System.Data.Common.DbConnectionStringBuilder
-            oCsb.ConnectionString = sServer
-            sDatabase = If(oCsb.ContainsKey("User ID"), Convert.ToString(oCsb("User ID")), "")
+            oCsb.ConnectionString = sConString
+            sUserID = If(oCsb.ContainsKey("User ID"), Convert.ToString(oCsb("User ID")), "")
             sPassword = If(oCsb.ContainsKey("Password"), Convert.ToString(oCsb("Password")), "")
-            sUserID = If(oCsb.ContainsKey("Data Source"), Convert.ToString(oCsb("Data Source")), "")
+            sDSN = If(oCsb.ContainsKey("Data Source"), Convert.ToString(oCsb("Data Source")), "")
 
             ' The User ID decides the mode: a non-empty value gives
             ' Trusted_Connection=No, and an empty one gives Trusted_Connection=Yes.
-            If sDatabase.Length > 0 Then
+            If sUserID.Length > 0 Then
                 sCon = "DATABASE=" & gCon.DefaultDatabase & ";PWD=" & sPassword & _
-                        ";DSN=" & sUserID & ";APP=Microsoft® Visual Studio .NET;AnsiNPW=No;AutoTranslate=No;QuotedId=No;WSID=" & _
-                        Environment.MachineName & ";UID=" & sDatabase & ";Trusted_Connection=No"
+                        ";DSN=" & sDSN & ";APP=Microsoft® Visual Studio .NET;AnsiNPW=No;AutoTranslate=No;QuotedId=No;WSID=" & _
+                        Environment.MachineName & ";UID=" & sUserID & ";Trusted_Connection=No"
             Else
                 sCon = "DATABASE=" & gCon.DefaultDatabase & ";PWD=" & sPassword & _
-                ";DSN=" & sUserID & ";APP=Microsoft® Visual Studio .NET;AnsiNPW=No;AutoTranslate=No;QuotedId=No;WSID=" & _
-                Environment.MachineName & ";UID=" & sDatabase & ";Trusted_Connection=Yes"
+                ";DSN=" & sDSN & ";APP=Microsoft® Visual Studio .NET;AnsiNPW=No;AutoTranslate=No;QuotedId=No;WSID=" & _
+                Environment.MachineName & ";UID=" & sUserID & ";Trusted_Connection=Yes"
             End If
 
             cn = New Data.Odbc.OdbcConnection(sCon)
