@@ -20,7 +20,7 @@ Partial Public Class clsMain
             Application.DoEvents()
 
             ' Static cursor so that RecordCount is valid for the progress percentage.
-            oRS.Open("SELECT * FROM ReportAttr WHERE PackID = 0", ocrd4, 3, 1)
+            oRS.Open("SELECT * FROM ReportAttr WHERE PackID = 0", ocrd4, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
             Scount = oRS.RecordCount
 
             Do While oRS.EOF = False
@@ -75,7 +75,7 @@ Partial Public Class clsMain
             _Status("Importing package schedules...")
             Application.DoEvents()
 
-            oRS.Open("SELECT * FROM PackageAttr", ocrd4, 3, 1)
+            oRS.Open("SELECT * FROM PackageAttr", ocrd4, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
             Scount = oRS.RecordCount
 
             Do While oRS.EOF = False
@@ -161,7 +161,7 @@ Partial Public Class clsMain
         Dim sMarks As String = ""
         Dim i As Integer
 
-        oNew.Open("SELECT * FROM " & sTable & " WHERE 0 = 1", ocrd5, 0, 1)
+        oNew.Open("SELECT * FROM " & sTable & " WHERE 0 = 1", ocrd5, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
         For Each oCol As ADODB.Field In oNew.Fields
             For Each oField As ADODB.Field In oRS.Fields

@@ -73,7 +73,7 @@ Partial Public Class clsMain
         ' Cursor type 0 (forward-only) and lock type 1 (read-only) are enough here, because only a
         ' single pass is made. RecordCount is not reliable with this cursor, and Scount is never
         ' read.
-        oROld.Open(SQL, ocrd4, 0, 1)
+        oROld.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         Scount = oROld.RecordCount
 
 
@@ -82,7 +82,7 @@ Partial Public Class clsMain
             Dim NewFolderID As Integer
 
             SQL = "SELECT * FROM Folders WHERE FolderID =" & oROld("folderid").Value
-            oRNew.Open(SQL, ocrd5, 0, 1)
+            oRNew.Open(SQL, ocrd5, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
             ' A match means an ID collision. The clashing version 5 folder gets a new ID, and then
             ' its child folders and the four schedule attribute tables that point to it through
@@ -116,7 +116,7 @@ Partial Public Class clsMain
         Dim FolderID As Integer
 
         SQL = "SELECT Folderid FROM Folders WHERE FolderName ='Imported From CRD4'"
-        oRS.Open(SQL, ocrd5, 0, 1)
+        oRS.Open(SQL, ocrd5, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
         If oRS.EOF = False Then
             FolderID = oRS(0).Value
@@ -156,7 +156,7 @@ Partial Public Class clsMain
 
             SQL = "SELECT * FROM Folders WHERE Parent =" & folderID
 
-            oRS.Open(SQL, ocrd5, 0, 1)
+            oRS.Open(SQL, ocrd5, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
             ' If the import folder already has children, folders are taken to have been imported
             ' before, and the method returns without inserting anything, so a second run does not
@@ -172,7 +172,7 @@ Partial Public Class clsMain
             ' Cursor type 3 (static) makes RecordCount return the real row count, which the
             ' progress bar needs. If the count is 0, the loop body never runs and nothing is
             ' divided.
-            oRS.Open(SQL, ocrd4, 3, 1)
+            oRS.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
             Scount = oRS.RecordCount
 
             ' This has to run before the inserts below, otherwise inserting an old FolderID that
@@ -228,12 +228,12 @@ Partial Public Class clsMain
 		' If the open fails, both connections are opened again with _Connect and the query is
 		' retried once; a second failure reaches the caller.
 		Try
-            oRS.Open(SQL, ocrd5, 0, 1)
+            oRS.Open(SQL, ocrd5, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         Catch
             If ocrd4.State <> ObjectStateEnum.adStateClosed Then ocrd4.Close()
             If ocrd5.State <> ObjectStateEnum.adStateClosed Then ocrd5.Close()
             _Connect()
-            oRS.Open(SQL, ocrd5, 0, 1)
+            oRS.Open(SQL, ocrd5, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         End Try
 
         If oRS.EOF = False Then
@@ -364,7 +364,7 @@ Partial Public Class clsMain
             Application.DoEvents()
 
             ' Static cursor so that RecordCount is valid for the progress percentage.
-            oRS.Open(sSQL, ocrd4, 3, 1)
+            oRS.Open(sSQL, ocrd4, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
             Scount = oRS.RecordCount
 
             Do While oRS.EOF = False
@@ -423,7 +423,7 @@ Partial Public Class clsMain
 
         Try
             SQL = "SELECT * FROM Calendar"
-            oRS.Open(SQL, ocrd4, 3, 1)
+            oRS.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
             Scount = oRS.RecordCount
 
             Do While oRS.EOF = False
@@ -470,7 +470,7 @@ Partial Public Class clsMain
             SQL = "SELECT * FROM Formula"
             sCols = "FormulaID,FormulaName,FormulaDef"
 
-            oRS.Open(SQL, ocrd4, 3, 1)
+            oRS.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
             Scount = oRS.RecordCount
 
             Do While oRS.EOF = False
@@ -771,7 +771,7 @@ Partial Public Class clsMain
         Try
             SQL = "SELECT * FROM Tasks WHERE TaskType = 'Email' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
             Try
-                oRS2.Open(SQL, ocrd4, 0, 1)
+                oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 Do While oRS2.EOF = False
                     ' AfterType mapping used by every block: "delivered" in any case becomes
@@ -814,7 +814,7 @@ Partial Public Class clsMain
                 ' style is always Normal.
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'Program' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
                 If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
-                oRS2.Open(SQL, ocrd4, 0, 1)
+                oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 Do While oRS2.EOF = False
                     AlertTo = SQLPrepare(oRS2("aftertype").Value)
@@ -846,7 +846,7 @@ Partial Public Class clsMain
                 ' in FileList.
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'Rename File' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
                 If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
-                oRS2.Open(SQL, ocrd4, 0, 1)
+                oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 Do While oRS2.EOF = False
                     AlertTo = SQLPrepare(oRS2("aftertype").Value)
@@ -878,7 +878,7 @@ Partial Public Class clsMain
                 ' Wait tasks become Pause, and taskdelay is inserted unquoted into PauseInt.
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'Wait' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
                 If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
-                oRS2.Open(SQL, ocrd4, 0, 1)
+                oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
                 Do While oRS2.EOF = False
                     AlertTo = SQLPrepare(oRS2("aftertype").Value)
                     If AlertTo.ToLower = "delivered" Then
@@ -909,7 +909,7 @@ Partial Public Class clsMain
 
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'File' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
                 If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
-                oRS2.Open(SQL, ocrd4, 0, 1)
+                oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 Do While oRS2.EOF = False
                     AlertTo = SQLPrepare(oRS2("aftertype").Value)
@@ -953,7 +953,7 @@ Partial Public Class clsMain
             Try
                 SQL = "SELECT * FROM Tasks WHERE TaskType = 'SQL' AND ReportType ='" & SQLPrepare(ScheduleType) & "'" & sWhere
                 If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
-                oRS2.Open(SQL, ocrd4, 0, 1)
+                oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 Do While oRS2.EOF = False
                     AlertTo = SQLPrepare(oRS2("aftertype").Value)

@@ -200,9 +200,9 @@ Partial Public Class frmRemoteAdmin
             'try to query a value from report attr
             SQL = "SELECT TOP 1 * FROM ReportAttr"
 
-            ' The cursor opens forward-only (0) and read-only (1). A missing ReportAttr table
+            ' The cursor opens forward-only and read-only. A missing ReportAttr table
             ' throws into the Catch, so a folder that lacks the expected catalog returns empty.
-            oRs.Open(SQL, oCon, 0, 1)
+            oRs.Open(SQL, oCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
             oRs.Close()
 
