@@ -106,7 +106,7 @@ Public Class frmDynamicSchedule
             End If
 
             For Each oPar In oRpt.ParameterFields
-                If oPar.DiscreteOrRangeKind = 0 Then
+                If oPar.DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                     Me.cmbKey.Items.Add(oPar.ParameterFieldName)
                 End If
 
@@ -156,9 +156,9 @@ Public Class frmDynamicSchedule
 
             Try
                 If oItem.SubItems(1) IsNot Nothing Then
-                    If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 0 Then
+                    If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                         oPar.sParValue(oItem.Index) = oItem.SubItems(1).Text
-                    ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 1 Then
+                    ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crRangeValue Then
                         oPar.sParValue(oItem.Index) = oItem.SubItems(1).Text.Split("|")(0)
                         oPar.sParValue2(oItem.Index) = oItem.SubItems(1).Text.Split("|")(1)
                     End If
@@ -297,7 +297,7 @@ Public Class frmDynamicSchedule
                 sVals = "ParId, ReportID, ParName,ParValue, ParType"
 
                 For Each oItem In lsvParameters.Items
-                    If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 0 Then
+                    If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                         X = 0
                     Else
                         X = 111
@@ -940,9 +940,9 @@ RollBack:
 
             Try
                 If oItem.SubItems(1) IsNot Nothing Then
-                    If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 0 Then
+                    If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                         oPar.sParValue(oItem.Index) = oItem.SubItems(1).Text
-                    ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 1 Then
+                    ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crRangeValue Then
                         oPar.sParValue(oItem.Index) = oItem.SubItems(1).Text.Split("|")(0)
                         oPar.sParValue2(oItem.Index) = oItem.SubItems(1).Text.Split("|")(1)
                     End If

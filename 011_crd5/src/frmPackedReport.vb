@@ -513,7 +513,7 @@ Public Class frmPackedReport
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Dim lsv As ListViewItem
-        Dim nul As DialogResult
+        Dim ans As DialogResult
 
 
         If txtReportName.Text = "" Then
@@ -566,17 +566,17 @@ Public Class frmPackedReport
         For Each lsv In Me.lsvParameters.Items
             Try
                 If lsv.SubItems(1).Text.Length = 0 Then
-                    nul = MessageBox.Show("One or more parameters has been left blank. Edit the parameters?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+                    ans = MessageBox.Show("One or more parameters has been left blank. Edit the parameters?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-                    If nul = DialogResult.Yes Then
+                    If ans = DialogResult.Yes Then
                         Me.cmdParameters_Click(sender, e)
                         Exit Sub
                     End If
                 End If
             Catch
-                nul = MessageBox.Show("One or more parameters has been left blank. Edit the parameters?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+                ans = MessageBox.Show("One or more parameters has been left blank. Edit the parameters?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-                If nul = DialogResult.Yes Then
+                If ans = DialogResult.Yes Then
                     Me.cmdParameters_Click(sender, e)
                     Exit Sub
                 End If
@@ -1031,11 +1031,11 @@ Public Class frmPackedReport
 
             End If
 
-            Dim s As New clsMarsReport
-            Dim o As New clsSubReports
+            Dim oReport As New clsMarsReport
+            Dim oSub As New clsSubReports
 
-            s._SetTableLogin(Me.oRpt, Me.ReportID)
-            o._SetSubReportLogin(Me.oRpt, Me.ReportID)
+            oReport._SetTableLogin(Me.oRpt, Me.ReportID)
+            oSub._SetSubReportLogin(Me.oRpt, Me.ReportID)
 
             pview._PreviewReport(Me.oRpt, True)
         Catch ex As Exception

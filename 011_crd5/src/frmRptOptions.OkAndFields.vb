@@ -129,7 +129,7 @@ Partial Public Class frmRptOptions
         Me.Close()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPDFSecurity.CheckedChanged
+    Private Sub chkPDFSecurity_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPDFSecurity.CheckedChanged
         ' PDF security needs the ENTERPRISEPROPLUS edition or higher. Lower editions see the
         ' upgrade prompt, and the box is forced back to unchecked.
         If gnEdition < gEdition.ENTERPRISEPROPLUS Then
@@ -248,7 +248,7 @@ Partial Public Class frmRptOptions
         End If
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optObject.CheckedChanged
+    Private Sub optObject_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optObject.CheckedChanged
         ' A report object can be picked only while the object option is selected.
         cmbObject.Enabled = optObject.Checked
     End Sub
@@ -339,7 +339,7 @@ Partial Public Class frmRptOptions
         Next
     End Sub
 
-    Private Sub chkBurst_CheckedChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkBurst.CheckedChanged
+    Private Sub chkBurst_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkBurst.CheckedChanged
         ' The edition check applies only when the box becomes checked. The reset to False
         ' therefore passes through this handler without a second upgrade prompt.
         If gnEdition < gEdition.ENTERPRISEPROPLUS And chkBurst.Checked Then

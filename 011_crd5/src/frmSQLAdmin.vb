@@ -61,7 +61,7 @@ Public Class frmSQLAdmin
         Dim i As Integer = 1
         Dim oCon As ADODB.Connection
         Dim SQL As String
-        Dim sea As String
+        Dim sTable As String
         Dim sCrdCon As String
         Dim oData As clsMarsData = New clsMarsData
         Dim oTmp As ComboBox
@@ -99,9 +99,9 @@ Public Class frmSQLAdmin
             ' table that cannot be dropped does not stop the run.
             With oTmp.Items
                 For i = 0 To .Count - 1
-                    sea = .Item(i)
+                    sTable = .Item(i)
                     Try
-                        oCon.Execute("DROP TABLE " & sea)
+                        oCon.Execute("DROP TABLE " & sTable)
                     Catch : End Try
                 Next
             End With
@@ -394,7 +394,6 @@ Public Class frmSQLAdmin
     Public Function _CopyData(Optional ByVal sCon As String = "") As Boolean
         Dim i As Integer
         Dim SQL As String
-        Dim sea As String
         Dim o As Object
         Dim sCrdCon As String
         Dim oData As clsMarsData = New clsMarsData

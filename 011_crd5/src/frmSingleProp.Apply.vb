@@ -388,11 +388,11 @@ Partial Public Class frmSingleProp
     End Sub
 
     Private Sub cmdAdvanced_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdvanced.Click
-        Dim n As New frmReportAdvanced
+        Dim oForm As New frmReportAdvanced
 
-        n.oRpt = oRpt
+        oForm.oRpt = oRpt
 
-        Dim sFormula As String = n.GetFormula(txtFormula.Text, False, Nothing)
+        Dim sFormula As String = oForm.GetFormula(txtFormula.Text, False, Nothing)
 
         If sFormula IsNot Nothing Then
             txtFormula.Text = sFormula

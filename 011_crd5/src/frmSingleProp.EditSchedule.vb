@@ -174,8 +174,8 @@ Partial Public Class frmSingleProp
                 oRpt = oApp.OpenReport(sCache)
 
                 If IsDynamic = False Then
-                    Dim clsMars As New clsMarsReport
-                    clsMars._SetReportParameters(oRpt, txtID.Text)
+                    Dim oReport As New clsMarsReport
+                    oReport._SetReportParameters(oRpt, txtID.Text)
                 End If
             Catch ex As Exception
                 ' Missing-file errors are recognised from their message text, "invalid directory"

@@ -62,11 +62,11 @@ Partial Public Class frmSingleProp
                 .sParName(oItem.Index) = oItem.Text
                 Try
                     If oItem.SubItems(1) IsNot Nothing Then
-                        ' Kind 0 takes the stored text whole; kind 1 splits it on "|", so "10|20"
+                        ' A discrete value takes the stored text whole; a range splits it on "|", so "10|20"
                         ' gives a first value of 10 and a second value of 20.
-                        If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 0 Then
+                        If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                             .sParValue(oItem.Index) = oItem.SubItems(1).Text
-                        ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 1 Then
+                        ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crRangeValue Then
                             Dim sParts() As String = oItem.SubItems(1).Text.Split("|"c)
                             .sParValue(oItem.Index) = sParts(0)
                             If sParts.Length > 1 Then .sParValue2(oItem.Index) = sParts(1)
@@ -300,9 +300,9 @@ Partial Public Class frmSingleProp
                 .sParName(oItem.Index) = oItem.Text
                 Try
                     If oItem.SubItems(1) IsNot Nothing Then
-                        If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 0 Then
+                        If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                             .sParValue(oItem.Index) = oItem.SubItems(1).Text
-                        ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = 1 Then
+                        ElseIf oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crRangeValue Then
                             Dim sParts() As String = oItem.SubItems(1).Text.Split("|"c)
                             .sParValue(oItem.Index) = sParts(0)
                             If sParts.Length > 1 Then .sParValue2(oItem.Index) = sParts(1)
@@ -391,7 +391,7 @@ Partial Public Class frmSingleProp
     Private Sub NavBarItem9_LinkClicked(ByVal sender As System.Object, ByVal e As NavBarLinkEventArgs) Handles NavBarItem9.LinkClicked
         _ShowGroupBox(grpSnapshots)
 
-        CType(Me.Label1, Label).Text = "Snapshots"
+        Me.Label1.Text = "Snapshots"
 
         ' The list loads once: it is skipped when already filled or when snapshots are turned off.
         If lsvSnapshots.Items.Count > 0 Then Return
@@ -474,7 +474,7 @@ Partial Public Class frmSingleProp
     Private Sub NavBarItem10_LinkClicked(ByVal sender As System.Object, ByVal e As NavBarLinkEventArgs) Handles NavBarItem10.LinkClicked
         _ShowGroupBox(grpLogin)
 
-        CType(Me.Label1, Label).Text = "Report Options"
+        Me.Label1.Text = "Report Options"
     End Sub
 #End Region
 
@@ -535,7 +535,7 @@ Partial Public Class frmSingleProp
     ''' </summary>
     Private Sub cmdRequery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRequery.Click
         Dim I As Integer
-        Dim o1 As ListViewItem
+        Dim lsvItem As ListViewItem
 
         Dim res As DialogResult = MessageBox.Show("Requery the report for parameters? This is will delete your stored parameter values and custom record selection formula", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
@@ -546,9 +546,9 @@ Partial Public Class frmSingleProp
         oData._WriteData("DELETE FROM ReportParameter " & "WHERE ReportID =" & Val(txtID.Text), True, False)
 
         For I = 1 To oRpt.ParameterFields.Count
-            o1 = lsvParameters.Items.Add(oRpt.ParameterFields(I).ParameterFieldName)
+            lsvItem = lsvParameters.Items.Add(oRpt.ParameterFields(I).ParameterFieldName)
             ' Each item gets an empty column 1, so later code can set SubItems(1).Text directly.
-            o1.SubItems.Add("")
+            lsvItem.SubItems.Add("")
         Next
 
         ' Only the textbox is reset to the report's own selection formula; nothing is saved here.
@@ -587,13 +587,12 @@ Partial Public Class frmSingleProp
         ' The sort options are locked while the tree is redrawn.
         grSort.Enabled = False
 
-        ' This local oRpt is a scheduler object and hides the report field inside this method.
-        Dim oRpt As clsMarsScheduler = New clsMarsScheduler
+        Dim oSched As clsMarsScheduler = New clsMarsScheduler
 
         If optDesc.Checked Then
-            oRpt._DrawScheduleHistory(tvHistory, clsMarsScheduler.enScheduleType.REPORT, txtID.Text, " DESC ", False)
+            oSched._DrawScheduleHistory(tvHistory, clsMarsScheduler.enScheduleType.REPORT, txtID.Text, " DESC ", False)
         Else
-            oRpt._DrawScheduleHistory(tvHistory, clsMarsScheduler.enScheduleType.REPORT, txtID.Text, " ASC ", False)
+            oSched._DrawScheduleHistory(tvHistory, clsMarsScheduler.enScheduleType.REPORT, txtID.Text, " ASC ", False)
         End If
 
         grSort.Enabled = True

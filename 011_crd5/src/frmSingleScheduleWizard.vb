@@ -162,7 +162,7 @@ Public Class frmSingleScheduleWizard
     ''' <summary>
     ''' Opens the parameter editor focused on the double-clicked parameter. Values are passed in per
     ''' list row and the edited display strings are written back afterwards. Apart from the selected
-    ''' name and early exit, this matches Button1_Click.
+    ''' name and early exit, this matches cmdParameters_Click.
     ''' </summary>
     Private Sub lsvParameters_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lsvParameters.DoubleClick
         ' One-based index into oRpt.ParameterFields. It advances with each list row, which works
@@ -186,12 +186,12 @@ Public Class frmSingleScheduleWizard
                 ' Before a value has been set, the row holds only its name. Reading SubItems(1)
                 ' then throws, and the Catch passes an empty value.
                 If Not item.SubItems(1) Is Nothing Then
-                    ' Kind 0 is a single value. Kind 1 is a range stored as "low|high": for
+                    ' A discrete parameter is a single value. A range parameter is stored as "low|high": for
                     ' example "1|10" passes "1" as sParValue and "10" as sParValue2. Any other
                     ' kind passes no value.
-                    If oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = 0 Then
+                    If oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                         oTemp.sParValue(item.Index) = item.SubItems(1).Text
-                    ElseIf oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = 1 Then
+                    ElseIf oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crRangeValue Then
                         oTemp.sParValue(item.Index) = item.SubItems(1).Text.Split("|")(0)
                         oTemp.sParValue2(item.Index) = item.SubItems(1).Text.Split("|")(1)
                     End If
@@ -368,7 +368,7 @@ Public Class frmSingleScheduleWizard
                             ans = MessageBox.Show("One or more parameters has been left blank. Edit the parameters?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
                             If ans = Windows.Forms.DialogResult.Yes Then
-                                Button1_Click(sender, e)
+                                cmdParameters_Click(sender, e)
                                 Exit Sub
                             End If
                         End If
@@ -380,7 +380,7 @@ Public Class frmSingleScheduleWizard
                         ans = MessageBox.Show("One or more parameters has been left blank. Edit the parameters?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
                         If ans = Windows.Forms.DialogResult.Yes Then
-                            Button1_Click(sender, e)
+                            cmdParameters_Click(sender, e)
                             Exit Sub
                         End If
                     End Try
@@ -817,7 +817,7 @@ eInsert:
     ''' agrees to fill in blank parameters. It builds and writes back the same arrays as the
     ''' double-click handler, but passes no selected parameter name.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdParameters.Click
+    Private Sub cmdParameters_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdParameters.Click
         Dim x As Integer = 1
 
         If lsvParameters.Items.Count = 0 Then
@@ -840,9 +840,9 @@ eInsert:
 
             Try
                 If Not item.SubItems(1) Is Nothing Then
-                    If oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = 0 Then
+                    If oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                         oTemp.sParValue(item.Index) = item.SubItems(1).Text
-                    ElseIf oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = 1 Then
+                    ElseIf oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crRangeValue Then
                         oTemp.sParValue(item.Index) = item.SubItems(1).Text.Split("|")(0)
                         oTemp.sParValue2(item.Index) = item.SubItems(1).Text.Split("|")(1)
                     End If

@@ -96,31 +96,31 @@ Partial Public Class frmSystemMonitor
         If Me.IsLoaded = False Then Return
 
         Dim I As Integer = 0
-        Dim isPaused As Boolean = False
-        Dim where As String
+        Dim bProcessingOnly As Boolean = False
+        Dim sInterval As String
         Dim X As Integer = 0
         Dim oItem As ListViewItem
 
         ' Any filter text not listed below keeps the "None" behaviour, which is days with I = 0.
-        where = "d"
+        sInterval = "d"
 
         Select Case sFilter
             Case "None"
-                where = "d"
+                sInterval = "d"
                 I = 0
             Case "Being Processed"
-                isPaused = True
+                bProcessingOnly = True
             Case "DueToday -All"
-                where = "d"
+                sInterval = "d"
                 I = 0
             Case "Due Today - Next 5 Minutes"
-                where = "n"
+                sInterval = "n"
                 I = 5
             Case "Due Today - Next 30 Minutes"
-                where = "n"
+                sInterval = "n"
                 I = 30
             Case "Due Today - Next 60 Minutes"
-                where = "n"
+                sInterval = "n"
                 I = 60
 
         End Select
@@ -128,7 +128,7 @@ Partial Public Class frmSystemMonitor
         ' For the DAT connection the interval goes in as a quoted string. The other connection
         ' takes it as a bare datepart.
         If gConType = "DAT" Then
-            where = "'" & where & "'"
+            sInterval = "'" & sInterval & "'"
         End If
 
         Try
@@ -197,15 +197,15 @@ Partial Public Class frmSystemMonitor
             End If
 
             ' The "Being Processed" filter stops here, so only items in TaskManager are shown.
-            If isPaused = True Then Return
+            If bProcessingOnly = True Then Return
             'get the list of scheduled items for today
             ReDim SQL(2)
 
             ' Reports and packages that already appear in TaskManager are left out so they are not
             ' listed twice. Only schedules with Status 1 are included.
-            SQL(0) = "SELECT ReportTitle,ReportAttr.ReportID, NextRun FROM ReportAttr, ScheduleAttr WHERE (ReportAttr.ReportID = ScheduleAttr.ReportID) AND DATEDIFF(" & where & ", [CurrentDate], NextRun) <= " & I & " AND Status =1 AND ReportAttr.ReportID NOT IN (SELECT ReportID FROM TaskManager)"
-            SQL(1) = "SELECT PackageName, PackageAttr.PackID, NextRun FROM PackageAttr, ScheduleAttr WHERE (PackageAttr.PackID = ScheduleAttr.PackID) AND DATEDIFF(" & where & ", [CurrentDate], NextRun) <= " & I & " AND Status =1 AND PackageAttr.PackID NOT IN (SELECT PackID FROM TaskManager)"
-            SQL(2) = "SELECT AutoName, AutomationAttr.AutoID, NextRun FROM AutomationAttr, ScheduleAttr WHERE (AutomationAttr.AutoID = ScheduleAttr.AutoID) AND DATEDIFF(" & where & ", [CurrentDate], NextRun) <= " & I & " AND Status =1"
+            SQL(0) = "SELECT ReportTitle,ReportAttr.ReportID, NextRun FROM ReportAttr, ScheduleAttr WHERE (ReportAttr.ReportID = ScheduleAttr.ReportID) AND DATEDIFF(" & sInterval & ", [CurrentDate], NextRun) <= " & I & " AND Status =1 AND ReportAttr.ReportID NOT IN (SELECT ReportID FROM TaskManager)"
+            SQL(1) = "SELECT PackageName, PackageAttr.PackID, NextRun FROM PackageAttr, ScheduleAttr WHERE (PackageAttr.PackID = ScheduleAttr.PackID) AND DATEDIFF(" & sInterval & ", [CurrentDate], NextRun) <= " & I & " AND Status =1 AND PackageAttr.PackID NOT IN (SELECT PackID FROM TaskManager)"
+            SQL(2) = "SELECT AutoName, AutomationAttr.AutoID, NextRun FROM AutomationAttr, ScheduleAttr WHERE (AutomationAttr.AutoID = ScheduleAttr.AutoID) AND DATEDIFF(" & sInterval & ", [CurrentDate], NextRun) <= " & I & " AND Status =1"
 
             ' Each query swaps the [CurrentDate] placeholder for its own dialect's clock function
             ' before it runs: Now() for DAT, GetDate() otherwise.
