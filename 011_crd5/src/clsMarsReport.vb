@@ -5,8 +5,7 @@ Partial Public Class clsMarsReport
     Dim oData As New clsMarsData
     Dim oMsg As New clsMarsMessaging
     ''' <summary>
-    ''' Used for the registry read and the progress messages; _PrepareXLS and _PreparePDF each
-    ''' declare a local oUI of another type that hides this field inside those methods.
+    ''' Used for the registry read and the progress messages.
     ''' </summary>
     Dim oUI As New clsMarsUI
 	Public gReportID As Int32
@@ -175,12 +174,12 @@ Partial Public Class clsMarsReport
             End If
         Next
 
-        Dim oUI As New ucXLConv
+        Dim oXLConv As New ucXLConv
 
         ' Extension is forced, e.g. Monthly becomes Monthly.xls.
         If sFileName.ToLower.EndsWith(".xls") = False Then sFileName &= ".xls"
 
-        bRes = oUI._MergeXLFiles(sXLFiles, sFileName)
+        bRes = oXLConv._MergeXLFiles(sXLFiles, sFileName)
 
         ' Shared list is cleared before it is rebuilt from the two groups.
         rptFileNames = Nothing
@@ -241,12 +240,12 @@ Partial Public Class clsMarsReport
             End If
         Next
 
-        Dim oUI As New clsMarsPDF
+        Dim oPDF As New clsMarsPDF
 
         If sFileName.ToLower.EndsWith(".pdf") = False Then sFileName &= ".pdf"
 
         ' Returned value, not sFileName, is what ends up in rptFileNames below.
-        sMerge = oUI._MergePDF(sPDFFiles, sFileName)
+        sMerge = oPDF._MergePDF(sPDFFiles, sFileName)
 
         rptFileNames = Nothing
 
@@ -454,11 +453,11 @@ Partial Public Class clsMarsReport
         Dim sMerge As String
 
         Try
-            Dim DestinationID As Integer = 0
+            Dim nFileCount As Integer = 0
 
             Dim PGPFile As String
-            Dim ReplyTo As String
-            Dim From As String, CC As String, Bcc As String, Subject As String
+            Dim sSendTo As String
+            Dim sExtras As String, CC As String, Bcc As String, Subject As String
             Dim Message As String
             Dim SenderAlias As String
             Dim nTaskID As Integer
@@ -499,7 +498,7 @@ Partial Public Class clsMarsReport
             Else
                 If oRs.EOF = False Then
 
-                    DestinationID = 0
+                    nFileCount = 0
 
                     ReportName = oRs("PackageName").Value
 
@@ -556,9 +555,9 @@ Partial Public Class clsMarsReport
                     End If
 
                     While oReportData.EOF = False
-                        ' DestinationID counts files collected, not reports, so after an HTML
+                        ' nFileCount counts files collected, not reports, so after an HTML
                         ' report yielding three files the label number jumps by three.
-                        oUI._BusyProgress(35, "Processing report " & DestinationID + 1 & "...", False)
+                        oUI._BusyProgress(35, "Processing report " & nFileCount + 1 & "...", False)
 
                         If oRs("destinationtype").Value = "Printer" Then
                             bPrinterDestination = True
@@ -582,7 +581,7 @@ Partial Public Class clsMarsReport
                             End If
                         End If
 
-                        ' Skipped report leaves both the list and DestinationID unchanged.
+                        ' Skipped report leaves both the list and nFileCount unchanged.
                         If sFile = "{skip}" Then
                             '//blank report but we don't care
                             '//so do not add it to the list of reports to deliver
@@ -597,22 +596,22 @@ Partial Public Class clsMarsReport
 
                             If HTMLPath.Length = 0 Then
                                 '//not an HTML file
-                                ReDim Preserve rptFileNames(DestinationID)
+                                ReDim Preserve rptFileNames(nFileCount)
 
-                                rptFileNames(DestinationID) = sFile
+                                rptFileNames(nFileCount) = sFile
                                 gExportedFileName = sFile
-                                DestinationID += 1
+                                nFileCount += 1
                             Else
 
                                 ' Every file in the HTML folder becomes its own entry, e.g. a page
                                 ' and its images.
                                 For Each s As String In Directory.GetFiles(HTMLPath)
-                                    ReDim Preserve rptFileNames(DestinationID)
+                                    ReDim Preserve rptFileNames(nFileCount)
 
-                                    rptFileNames(DestinationID) = s
+                                    rptFileNames(nFileCount) = s
                                     gExportedFileName = s
 
-                                    DestinationID += 1
+                                    nFileCount += 1
                                 Next
 
                             End If
@@ -637,7 +636,7 @@ Partial Public Class clsMarsReport
 
                     oReportData.Close()
 
-                    If DestinationID = 0 Then oRs.Close() : Return True
+                    If nFileCount = 0 Then oRs.Close() : Return True
 
                     '//merge the PDF reports (if necessary)
                     If bMergePDF = True Then _PreparePDF(sMerge)
@@ -685,12 +684,12 @@ Partial Public Class clsMarsReport
 
                     Case "email"
                         '//emailing section.
-                        ReplyTo = oMsg.ResolveEmailAddress(oRs("sendto").Value)
+                        sSendTo = oMsg.ResolveEmailAddress(oRs("sendto").Value)
 
                         Subject = parser._ParseString(oRs("subject").Value)
                         CC = oMsg.ResolveEmailAddress(oRs("cc").Value)
                         Bcc = oMsg.ResolveEmailAddress(oRs("bcc").Value)
-                        From = IsNull(oRs("extras").Value, "")
+                        sExtras = IsNull(oRs("extras").Value, "")
                         Message = parser._ParseString(oRs("message").Value)
                         ' Null SMTP server alias falls back to Default.
                         SenderAlias = IsNull(oRs("smtpserver").Value, "Default")
@@ -699,15 +698,13 @@ Partial Public Class clsMarsReport
 
                         If MailType = gMailType.MAPI Then
 
-                            ' DestinationID at this point is the number of files collected, not a
-                            ' database ID.
-                            Success = oMsg.SendMAPI(ReplyTo, Subject, Message, _
-                            "Package", "", DestinationID, From, _
+                            Success = oMsg.SendMAPI(sSendTo, Subject, Message, _
+                            "Package", "", nFileCount, sExtras, _
                             CC, Bcc, False, "", ReportName, True, "")
 
                         ElseIf MailType = gMailType.SMTP Or MailType = gMailType.CRDMAIL Then
 
-                            Success = oMsg.SendSMTP(ReplyTo, Subject, Message, "Package", "", DestinationID, From, CC, Bcc, ReportName, _
+                            Success = oMsg.SendSMTP(sSendTo, Subject, Message, "Package", "", nFileCount, sExtras, CC, Bcc, ReportName, _
                             False, "", True, True, IsNull(oRs("MailFormat").Value, ""), SenderAlias, "")
 
                         Else

@@ -6,13 +6,13 @@ Partial Public Class clsMarsReport
 
 #Region "Bursting reports"
     Public Function _RunBurstingSchedule(ByVal nReportID As Integer, Optional ByVal ShowFinish As Boolean = False) As Boolean
-        Dim tempStorage As String
+        Dim sCluster As String
         Dim repName As String
         Dim SQL As String
         Dim DestinationID As Integer
         Dim CustomName As String
         Dim CustomExt As String
-        Dim Machine As String
+        Dim sCachePath As String
         Dim dateformat As String
         Dim IsHTMLSplit As Boolean
         Dim cmdstring As String
@@ -23,25 +23,25 @@ Partial Public Class clsMarsReport
         Dim SelectionFormula As String
         Dim oRpt As CRAXDRT.Report
         Dim nTaskID As Integer
-        Dim sAttach As String
+        Dim sExtras As String
         Dim sCC As String
         Dim sBCC As String
         Dim sSubj As String
         Dim ExportFormat As String
         Dim SendTo As String
-        Dim sExtras As String
-        Dim sFormat As String
+        Dim sMessage As String
+        Dim sSendType As String
         Dim sMailFormat As String
         Dim sFtpOptions As String
         Dim sFile As String
-        Dim DefferDelivery As Boolean = False
-        Dim UNC As Boolean
+        Dim bDeferred As Boolean = False
+        Dim bUseDUN As Boolean
         Dim sUID As String
         Dim sPwd As String
         Dim sServer As String
         Dim sDb As String
         Dim oPGP As ucPGP
-        Dim sExcel As String
+        Dim sPGP As String
         Dim bResult As Boolean
         Dim bAllDelivered As Boolean = True
         Dim oSchedule As New clsMarsScheduler
@@ -59,7 +59,7 @@ Partial Public Class clsMarsReport
 
         ' An empty registry value means the report opens from its stored cache path. Otherwise the
         ' same file name is opened from the application's Cache folder.
-        tempStorage = Me.oUI._ReadRegistry(Registry.LocalMachine, sKey, "SystemEnvironment", "")
+        sCluster = Me.oUI._ReadRegistry(Registry.LocalMachine, sKey, "SystemEnvironment", "")
 
         ' HTMLPath is a shared field that the export and delivery steps read, so it is cleared
         ' before any row is processed.
@@ -91,13 +91,13 @@ Partial Public Class clsMarsReport
 
                 gScheduleName = rs("reporttitle").Value
 
-                Machine = IsNull(rs("cachepath").Value, "")
+                sCachePath = IsNull(rs("cachepath").Value, "")
 
-                If tempStorage = "" Then
-                    oRpt = oApp.OpenReport(Machine)
+                If sCluster = "" Then
+                    oRpt = oApp.OpenReport(sCachePath)
                 Else
-                    Machine = sAppPath & "\Cache\" & ExtractFileName(Machine)
-                    oRpt = oApp.OpenReport(Machine)
+                    sCachePath = sAppPath & "\Cache\" & ExtractFileName(sCachePath)
+                    oRpt = oApp.OpenReport(sCachePath)
                 End If
 
                 ' The login flag is accepted as either "-1" or "1", the two true values it may be
@@ -227,7 +227,7 @@ Partial Public Class clsMarsReport
 
                 ' Every burst copy is a single file, and this value is passed to the zip, mail and
                 ' FTP steps.
-                sFormat = "Single"
+                sSendType = "Single"
 
                 'export the report
                 Dim strFiles As String
@@ -256,13 +256,13 @@ Partial Public Class clsMarsReport
                 ' Only the bare file name is stored in the global, not the temp folder path.
                 gExportedFileName = ExtractFileName(strFiles)
 
-                sAttach = oParse._ParseString(IsNull(rs("extras").Value, ""))
+                sExtras = oParse._ParseString(IsNull(rs("extras").Value, ""))
 
                 oPGP = New ucPGP
 
                 ' The encryption call runs on the exported file before the after-production hook
                 ' and before any zipping.
-                sExcel = oPGP._EncryptFile(strFiles, DestinationID)
+                sPGP = oPGP._EncryptFile(strFiles, DestinationID)
 
                 ' The after-production hook fires once per group row, not once per run.
                 TaskManager.TaskPreProcessor(nTaskID, clsMarsTask.enRunTime.AFTERPROD)
@@ -287,7 +287,7 @@ Partial Public Class clsMarsReport
                             bZipCode = False
                         End Try
 
-                        strFiles = _ZipFiles(sFormat, sTempPath, strFiles, bZipCode, sZipCode)
+                        strFiles = _ZipFiles(sSendType, sTempPath, strFiles, bZipCode, sZipCode)
 
                         ' HTMLPath is cleared so that the zip is delivered on its own and not the
                         ' folder of HTML files.
@@ -315,7 +315,7 @@ Partial Public Class clsMarsReport
                     timeFrame = CType(rs("deferby").Value, Integer)
 
                     bResult = Me._DeferDelivery(CType(rs("destinationid").Value, Integer), strFiles, timeFrame, CustomName)
-                    DefferDelivery = True
+                    bDeferred = True
                 Else
                     ' The destination type is lower-cased, so "Email" and "EMAIL" take the same
                     ' branch.
@@ -334,7 +334,7 @@ Partial Public Class clsMarsReport
                             sMailFormat = rs("mailformat").Value
                             Dim smtp As String = IsNull(rs("smtpserver").Value, "Default")
 
-                            sExtras = oParse._ParseString(rs("message").Value)
+                            sMessage = oParse._ParseString(rs("message").Value)
 
                             Me.oUI._BusyProgress(75, "Emailing report...", False)
 
@@ -406,12 +406,12 @@ Partial Public Class clsMarsReport
                             ' SMTP is configured, the exception goes to the outer handler and the
                             ' whole run returns False.
                             If MailType = gMailType.MAPI Then
-                                bResult = oMsg.SendMAPI(SendTo, sSubj, sExtras, _
-                                sFormat, strFiles, 1, sAttach, sCC, sBCC, _
+                                bResult = oMsg.SendMAPI(SendTo, sSubj, sMessage, _
+                                sSendType, strFiles, 1, sExtras, sCC, sBCC, _
                                 bEmbed, "", CustomName, True, sHTML)
                             ElseIf MailType = gMailType.SMTP Or MailType = gMailType.CRDMAIL Then
-                                bResult = oMsg.SendSMTP(SendTo, sSubj, sExtras, _
-                                sFormat, strFiles, 1, sAttach, sCC, sBCC, _
+                                bResult = oMsg.SendSMTP(SendTo, sSubj, sMessage, _
+                                sSendType, strFiles, 1, sExtras, sCC, sBCC, _
                                 CustomName, bEmbed, "", True, bSend, _
                                 sMailFormat, smtp, sHTML)
                             Else
@@ -420,19 +420,19 @@ Partial Public Class clsMarsReport
 
                         Case "disk"
                             Dim oUnc As New GetUNC.clsUNCClass
-                            Dim uname As String
+                            Dim sOutputPath As String
                             Dim dunName As String
 
                             ' If the dial-up columns cannot be read, the copy uses the existing
                             ' network and does not dial.
                             Try
-                                UNC = Convert.ToBoolean(rs("usedun").Value)
+                                bUseDUN = Convert.ToBoolean(rs("usedun").Value)
                                 dunName = IsNull(rs("dunname").Value, "")
                             Catch ex As Exception
-                                UNC = False
+                                bUseDUN = False
                             End Try
 
-                            If UNC = True Then
+                            If bUseDUN = True Then
                                 oDial = New clsNetworking
 
                                 ' A failed dial ends the whole run at once with False, and the
@@ -446,35 +446,35 @@ Partial Public Class clsMarsReport
 
                             sFile = ExtractFileName(strFiles)
 
-                            uname = oParse._ParseString(rs("outputpath").Value)
+                            sOutputPath = oParse._ParseString(rs("outputpath").Value)
 
                             ' A trailing backslash is added unless the path is empty, so "D:\Out"
                             ' becomes "D:\Out\". A mapped drive letter is then turned into its UNC
                             ' form.
-                            If uname.EndsWith("\") = False And uname.Length > 0 Then uname &= "\"
+                            If sOutputPath.EndsWith("\") = False And sOutputPath.Length > 0 Then sOutputPath &= "\"
 
-                            uname = oUnc.GetUncFullPathFromMappedDrive(uname)
+                            sOutputPath = oUnc.GetUncFullPathFromMappedDrive(sOutputPath)
 
                             'build the directory first if we need to
-                            bResult = oParse._ParseDirectory(uname)
+                            bResult = oParse._ParseDirectory(sOutputPath)
 
                             'now copy the files
                             Try
                                 If Me.HTMLPath.Length = 0 Then
                                     ' Copies overwrite files of the same name already at the target.
-                                    File.Copy(strFiles, uname & sFile, True)
+                                    File.Copy(strFiles, sOutputPath & sFile, True)
                                 Else
 
                                     For Each s As String In Directory.GetFiles(Me.HTMLPath)
                                         sFile = ExtractFileName(s)
-                                        File.Copy(s, uname & sFile, True)
+                                        File.Copy(s, sOutputPath & sFile, True)
                                     Next
                                 End If
                             Finally
                                 Try
                                     ' A failure while hanging up the dial-up connection is ignored, so
                                     ' the copy still counts as done.
-                                    If UNC = True Then oDial._Disconnect()
+                                    If bUseDUN = True Then oDial._Disconnect()
                                 Catch
                                 End Try
                             End Try
@@ -483,13 +483,13 @@ Partial Public Class clsMarsReport
 
                             ' Housekeeping runs on the target folder for this destination and
                             ' output name after each copy.
-                            oHouse._HouseKeeping(DestinationID, uname, CustomName)
+                            oHouse._HouseKeeping(DestinationID, sOutputPath, CustomName)
 
                         Case "ftp"
                             Me.oUI._BusyProgress(75, "Uploading report...", False)
 
 
-                            If sFormat = "Single" Then
+                            If sSendType = "Single" Then
                                 ' The row's server, user name, password and remote path are passed
                                 ' exactly as stored, without going through the parser.
                                 bResult = oMsg.FTPReport(rs("FTPServer").Value, rs("FTPUsername").Value, rs("FTPPassword").Value, strFiles, rs("FTPPath").Value, _
@@ -524,7 +524,7 @@ Partial Public Class clsMarsReport
 
             ' The after-delivery hook fires once for the whole run. It needs every delivery to
             ' have succeeded and no row to have been deferred.
-            If bResult = True And DefferDelivery = False Then
+            If bResult = True And bDeferred = False Then
                 TaskManager.TaskPreProcessor(nTaskID, clsMarsTask.enRunTime.AFTERDEL)
             End If
 
