@@ -152,7 +152,7 @@ ErrHandler:
             Dim SQL As String
             Dim slaveid As String
             Dim index, counter, index2, newindex As Integer
-            Dim Recind, slave(), slavepath(), Pid As String
+            Dim sReportID, slave(), slavepath(), sPackID As String
 
             Dim s As String
 
@@ -195,15 +195,15 @@ ErrHandler:
                     slaveid = oRs("pcname").Value
 
                     Try
-                        Recind = oRs("reportid").Value
+                        sReportID = oRs("reportid").Value
                     Catch
-                        Recind = 0
+                        sReportID = 0
                     End Try
 
                     Try
-                        Pid = oRs("packid").Value
+                        sPackID = oRs("packid").Value
                     Catch
-                        Pid = 0
+                        sPackID = 0
                     End Try
 
                     'lets find out if a slave is the current one!
@@ -231,14 +231,14 @@ ErrHandler:
 
                     ' Rows with a positive ReportID are matched by ReportID; PackID is used only
                     ' when ReportID is missing or zero, and rows with neither are left unchanged.
-                    If Recind > 0 Then
+                    If sReportID > 0 Then
                         oData._WriteData("UPDATE TaskManager SET EntryDate = '" & ConDateTime(Date.Now) & "'," & _
                         "PCName = '" & SQLPrepare(slave(newindex)) & "'" & _
-                        " WHERE ReportID = " & Recind, True, False)
-                    ElseIf Pid > 0 Then
+                        " WHERE ReportID = " & sReportID, True, False)
+                    ElseIf sPackID > 0 Then
                         oData._WriteData("UPDATE TaskManager SET EntryDate = '" & ConDateTime(Date.Now) & "'," & _
                         "PCName = '" & SQLPrepare(slave(newindex)) & "'" & _
-                        " WHERE PackID = " & Pid, True, False)
+                        " WHERE PackID = " & sPackID, True, False)
                     End If
 
 

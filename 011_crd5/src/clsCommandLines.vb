@@ -37,7 +37,7 @@ Public Class clsCommandLines
         Dim oRs As ADODB.Recordset
         Dim SQL As String
         Dim sReportName As String
-        Dim bExit As Boolean
+        Dim bSuccess As Boolean
         Dim sSendTo As String = ""
         Dim sValues As String() '= ReportName,senttoavlue;repeat,value;files,value;databases,value
         Dim sString As String
@@ -120,9 +120,9 @@ Public Class clsCommandLines
 
         Try
             If oRs.EOF = False Then
-                ' bExit stays False when no schedule matches. The error path below then reports
+                ' bSuccess stays False when no schedule matches. The error path below then reports
                 ' whatever the global error fields hold.
-                bExit = oReport._RunSingleSchedule(oRs("reportid").Value, False, False, "", sSendTo)
+                bSuccess = oReport._RunSingleSchedule(oRs("reportid").Value, False, False, "", sSendTo)
             End If
 
             oRs.Close()
@@ -137,14 +137,14 @@ Public Class clsCommandLines
         ' The value is compared exactly, so "Yes" or "YES" counts as no. Failure is reported
         ' through _ErrorHandle either way, and success only shows a box when showmsg is yes.
         If sShowMsg = "yes" Then
-            If bExit = True Then
+            If bSuccess = True Then
                 MessageBox.Show("Report execution succeeded", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 gVisible = True
                 _ErrorHandle(gErrorDesc, gErrorNumber, gErrorSource, gErrorLine, "", False)
             End If
         Else
-            If bExit = False Then
+            If bSuccess = False Then
                 _ErrorHandle(gErrorDesc, gErrorNumber, gErrorSource, gErrorLine, "", False)
             End If
         End If
@@ -217,7 +217,7 @@ Public Class clsCommandLines
 
         SQL = "SELECT * FROM PackageAttr WHERE PackageName LIKE '" & SQLPrepare(sPacName) & "'"
 
-        Dim bExit As Boolean
+        Dim bSuccess As Boolean
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
@@ -225,7 +225,7 @@ Public Class clsCommandLines
             If oRs.EOF = False Then
                 ' The package ID is read from the packid column of the first matching row. The
                 ' last argument passed is 0.
-                bExit = oReport._RunPackageSchedule(oRs("packid").Value, False, sendTo, 0)
+                bSuccess = oReport._RunPackageSchedule(oRs("packid").Value, False, sendTo, 0)
 
             End If
 
@@ -246,13 +246,13 @@ Public Class clsCommandLines
         ' on failure.
         If sShowMsg = "yes" Then
             gVisible = True
-            If bExit = True Then
+            If bSuccess = True Then
                 MessageBox.Show("Package executed successfully", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 _ErrorHandle(gErrorDesc, gErrorNumber, gErrorSource, gErrorLine, "", False)
             End If
         Else
-            If bExit = False Then
+            If bSuccess = False Then
                 _ErrorHandle(gErrorDesc, gErrorNumber, gErrorSource, gErrorLine, "", False)
             End If
         End If

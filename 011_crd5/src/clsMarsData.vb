@@ -813,10 +813,10 @@ Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", 
             End Try
         Else
             Try
-                Dim oRs As ADODB.Connection
+                Dim oCon As ADODB.Connection
 
-                oRs = New ADODB.Connection
-                oRs.Open(sLoc)
+                oCon = New ADODB.Connection
+                oCon.Open(sLoc)
 
                 If IO.File.Exists(sAppPath & "crdupgrade.dll") = True Then
                     sIn = ReadTextFromFile(sAppPath & "crdupgrade.dll")
@@ -826,14 +826,14 @@ Reflection.MethodInfo.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", 
                     For Each ssql1 In sSQL
                         If ssql1.Length > 0 Then
                             Try
-                                oRs.Execute(ssql1)
+                                oCon.Execute(ssql1)
                             Catch
                             End Try
                         End If
                     Next
                 End If
 
-                oRs.Close()
+                oCon.Close()
             Catch
             End Try
         End If

@@ -23,7 +23,7 @@ Public Class clsMarsEvent
         Dim oRs As ADODB.Recordset
         Dim sEventName As String
         Dim sEventType As String
-        Dim sResume As String
+        Dim sNewName As String
         Dim oProp As frmEventProp
 
         ' Name and type of the source event: the name seeds the default copy name and locates
@@ -42,14 +42,14 @@ Public Class clsMarsEvent
 
 ' Retry after a duplicate name jumps back here to prompt again.
 Label1:
-        sResume = InputBox("Please enter the new event-based schedule name", Application.ProductName, _
+        sNewName = InputBox("Please enter the new event-based schedule name", Application.ProductName, _
         "Copy of " & sEventName)
 
         ' InputBox returns an empty string on Cancel as well as on a blank entry, so both end
         ' the copy with nothing written.
-        If sResume.Length = 0 Then
+        If sNewName.Length = 0 Then
 
-        ElseIf oData._IsDuplicate("EventAttr", "EventName", sResume) = True Then
+        ElseIf oData._IsDuplicate("EventAttr", "EventName", sNewName) = True Then
             If MessageBox.Show("An event-based schedule with this name already exists.", Application.ProductName, _
             MessageBoxButtons.RetryCancel) = Windows.Forms.DialogResult.Retry Then
                 GoTo Label1
@@ -63,7 +63,7 @@ Label1:
             sCols = "EventID,EventName,Parent,EventType,FireWhen,FilePath,ModDateTime,Search1," & _
             "Search2,PopServer,PopUserID,PopPassword,Status,Owner,PopRemove"
 
-            Dim vals As String = nNewID & ",'" & SQLPrepare(sResume) & "',Parent,EventType,FireWhen,FilePath,ModDateTime,Search1," & _
+            Dim vals As String = nNewID & ",'" & SQLPrepare(sNewName) & "',Parent,EventType,FireWhen,FilePath,ModDateTime,Search1," & _
                         "Search2,PopServer,PopUserID,PopPassword,Status,'" & SQLPrepare(gUser) & "',PopRemove"
 
             ' INSERT ... SELECT against the source row copies it in one statement, so stored
@@ -88,7 +88,7 @@ Label1:
                 ' first check would find no cache and return False.
                 If sEventType.ToLower = "database record has changed" Then
                     If Directory.Exists(sAppPath & "Cached Data\" & sEventName) = True Then
-                        Dim sDest As String = sAppPath & "Cached Data\" & sResume
+                        Dim sDest As String = sAppPath & "Cached Data\" & sNewName
 
                         Try
                             Directory.CreateDirectory(sDest)
@@ -104,7 +104,7 @@ Label1:
             ' hidden.
             oProp = New frmEventProp
 
-            oProp.txtName.Text = sResume
+            oProp.txtName.Text = sNewName
 
             oProp.cmdCancel.Visible = False
 
@@ -121,7 +121,7 @@ Label1:
     Public Function RunEvents(Optional ByVal EventID As Integer = 0) As Object
         Dim oParse As New clsMarsParser
         Dim oRs, oReport, oTest As ADODB.Recordset
-        Dim bNoTrim As Boolean
+        Dim bSuccess As Boolean
         Dim sEventType, sMailBox, dStartText As String
         Dim sSearch1, sSearch2, sSearch3, sFile, sName As String
         Dim bFireWhen As Boolean
@@ -383,19 +383,19 @@ Label1:
                     ' For a modified file, the freshly read write time is stored again after
                     ' the run, so the next pass starts from it.
                     If sEventType = "file has been modified" Then
-                        bNoTrim = ExecuteSchedule(gScheduleName, EventID)
+                        bSuccess = ExecuteSchedule(gScheduleName, EventID)
                         oData._WriteData("UPDATE EventAttr SET ModDateTime = '" & nTime & _
                                          "' WHERE EventID =" & EventID)
 
                     Else
-                        bNoTrim = ExecuteSchedule(gScheduleName, EventID)
+                        bSuccess = ExecuteSchedule(gScheduleName, EventID)
                     End If
 
                     ' Takes the success path when the schedules returned True or when either
                     ' error global is empty or zero: after-delivery tasks run and a success
                     ' row is saved. Otherwise the error text and number go into the history
                     ' row.
-                    If bNoTrim = True Or gErrorDesc.Length = 0 Or gErrorNumber = 0 Then
+                    If bSuccess = True Or gErrorDesc.Length = 0 Or gErrorNumber = 0 Then
                         'process any after tasks
                         Dim oTask As New clsMarsTask
 
@@ -403,9 +403,9 @@ Label1:
                         ' per firing, not once per linked schedule.
                         oTask.ProcessTasks(EventID, "AFTER", clsMarsTask.enAfterType.DELIVERY)
 
-                        SaveEventHistory(EventID, bNoTrim)
+                        SaveEventHistory(EventID, bSuccess)
                     Else
-                        SaveEventHistory(EventID, bNoTrim, gErrorDesc & " [" & gErrorNumber & "]")
+                        SaveEventHistory(EventID, bSuccess, gErrorDesc & " [" & gErrorNumber & "]")
                     End If
 
                 End If
@@ -432,8 +432,7 @@ Label1:
         Dim nScheduleID As Integer
         Dim oSchedule As New clsMarsReport
         Dim sScheduleType As String
-        Dim bNoTrim As Boolean
-        Dim nContass As Integer
+        Dim bSuccess As Boolean
         Dim oAuto As New clsMarsAutoSchedule
         Dim SQL As String
         Dim _Scheduler As New clsMarsScheduler
@@ -446,7 +445,7 @@ Label1:
 
         Try
 
-            ' Schedules run in the order the rows come back, and bNoTrim is overwritten by
+            ' Schedules run in the order the rows come back, and bSuccess is overwritten by
             ' each one.
             While oRs.EOF = False
                 sScheduleType = oRs("scheduletype").Value
@@ -466,12 +465,12 @@ Label1:
                         ' dynamic one. A missing ReportAttr row makes this read throw, ending
                         ' the loop.
                         If oRes(0).Value = 0 Then
-                            bNoTrim = oSchedule._RunSingleSchedule(nScheduleID)
+                            bSuccess = oSchedule._RunSingleSchedule(nScheduleID)
                         Else
-                            bNoTrim = oSchedule._RunDynamicSchedule(nScheduleID)
+                            bSuccess = oSchedule._RunDynamicSchedule(nScheduleID)
                         End If
 
-                        If bNoTrim = True Then
+                        If bSuccess = True Then
                             ' The schedule ID is passed in a different argument position per
                             ' kind: third for reports, fourth for packages, fifth for
                             ' automation.
@@ -488,9 +487,9 @@ Label1:
                     Case "package"
                         ScheduleStart = Now
 
-                        bNoTrim = oSchedule._RunPackageSchedule(nScheduleID)
+                        bSuccess = oSchedule._RunPackageSchedule(nScheduleID)
 
-                        If bNoTrim = True Then
+                        If bSuccess = True Then
                             _Scheduler._SetScheduleHistory(True, "Schedule fired by Event-Based Schedule: " & _
                             sEvent, , nScheduleID)
                         Else
@@ -501,12 +500,12 @@ Label1:
                     Case "automation"
                         ' Automation runs are always counted as successful here; the result of
                         ' ExecuteAutomationSchedule is not read.
-                        bNoTrim = True
+                        bSuccess = True
 
                         oAuto.ExecuteAutomationSchedule(nScheduleID)
                         optimizeReport = _Scheduler.GetScheduleID(0, 0, nScheduleID)
 
-                        If bNoTrim = True Then
+                        If bSuccess = True Then
                             _Scheduler._SetScheduleHistory(True, _
                                        "Schedule fired by Event-Based Schedule: " & sEvent, , , nScheduleID)
                         Else
@@ -519,7 +518,7 @@ Label1:
                 oRs.MoveNext()
             End While
 
-            Return bNoTrim
+            Return bSuccess
         Catch ex As Exception
             gErrorDesc = ex.Message
             gErrorNumber = Err.Number

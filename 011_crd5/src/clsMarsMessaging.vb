@@ -681,7 +681,7 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, errDesc, "TEXT", True, "Default
         Dim sServerPassword As String
         ' Holds the timeout in seconds read from SMTPTimeout or the smtptimeout column; it is
         ' later put into oTo.Timeout.
-        Dim sServerPort As Integer
+        Dim nServerTimeout As Integer
         Dim sServerSend As String
         Dim sServerReply As String
         Dim sAttach As String = ""
@@ -749,10 +749,10 @@ normal:
             Try
                 a = 180
                 ' A non-numeric timeout falls back to 30 seconds.
-                sServerPort = oUI._ReadRegistry(Registry.LocalMachine, sKey, "SMTPTimeout", "30")
+                nServerTimeout = oUI._ReadRegistry(Registry.LocalMachine, sKey, "SMTPTimeout", "30")
             Catch
                 a = 190
-                sServerPort = 30
+                nServerTimeout = 30
             End Try
 
             ' The default settings are complete, so the SMTPServers lookup is skipped.
@@ -790,7 +790,7 @@ nextstep:
                     a = 300
                     sServerReply = oRs("smtpsenderaddress").Value
                     a = 310
-                    sServerPort = oRs("smtptimeout").Value
+                    nServerTimeout = oRs("smtptimeout").Value
                 Else
                     ' No row for the name: the recordset is closed and the registry settings are
                     ' used.
@@ -834,7 +834,7 @@ step2:
                 sServerSend = oUI._ReadRegistry(Registry.LocalMachine, sKey, "CRDSender", oDefault)
             End If
             a = 450
-            sServerPort = 120
+            nServerTimeout = 120
         End If
 
         Try
@@ -961,9 +961,9 @@ step2:
 
                 a = 850
                 ' A zero or negative timeout falls back to 30 seconds.
-                If sServerPort > 0 Then
+                If nServerTimeout > 0 Then
                     a = 860
-                    oTo.Timeout = sServerPort
+                    oTo.Timeout = nServerTimeout
                     a = 870
                 Else
                     a = 890
@@ -1502,7 +1502,7 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message, MailFormat, Include
          Numattach & _
          ",'" & SQLPrepare(Extras) & "','" & SQLPrepare(SendCC) & _
          "','" & SQLPrepare(SendBCC) & "','" & SQLPrepare(sName) & "','" & _
-         CBool(InBody) & "','" & SQLPrepare(sFormat) & "','" & SQLPrepare(sFileList) & _
+         InBody & "','" & SQLPrepare(sFormat) & "','" & SQLPrepare(sFileList) & _
          "','" & SQLPrepare(sError) & "','" & ConDateTime(Date.Now) & _
          "','" & SQLPrepare(MailFormat) & "'," & Convert.ToInt32(IncludeAttach) & _
          ",'" & SQLPrepare(SMTPName) & "'"
@@ -1678,7 +1678,7 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message, MailFormat, Include
         Dim delimAddress() As String
         Dim sTmp As String
         Dim sFinal As String
-        Dim sqlFinal As String
+        Dim sEntry As String
 
         ' Empty input returns an empty string without touching the database.
         If sIn.Length = 0 Then Return String.Empty
@@ -1716,19 +1716,19 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message, MailFormat, Include
                             tempArr(I) = String.Empty
                         Else
                             Do While oRs.EOF = False
-                                sqlFinal = oRs("emailaddress").Value & ";"
+                                sEntry = oRs("emailaddress").Value & ";"
 
                                 ' A value without "@" is taken as another contact name and
                                 ' resolved with a nested "<[a]" lookup, unless that group is being
                                 ' expanded already. The nested result already ends in ";".
-                                If sqlFinal.IndexOf("@") < 0 Then
-                                    sqlFinal = sqlFinal.Replace(";", String.Empty)
-                                    If resolvingGroups.Contains(sqlFinal.ToLower) Then sqlFinal = String.Empty Else sqlFinal = ResolveEmailAddress("<[a]" & sqlFinal & ">;")
+                                If sEntry.IndexOf("@") < 0 Then
+                                    sEntry = sEntry.Replace(";", String.Empty)
+                                    If resolvingGroups.Contains(sEntry.ToLower) Then sEntry = String.Empty Else sEntry = ResolveEmailAddress("<[a]" & sEntry & ">;")
                                 End If
 
                                 oRs.MoveNext()
 
-                                tempArr(I) &= sqlFinal
+                                tempArr(I) &= sEntry
                             Loop
                         End If
 
@@ -1761,10 +1761,10 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message, MailFormat, Include
                             tempArr(I) = String.Empty
                         Else
                             Do While oRs.EOF = False
-                                sqlFinal = oRs("faxnumber").Value & ";"
+                                sEntry = oRs("faxnumber").Value & ";"
                                 oRs.MoveNext()
 
-                                tempArr(I) &= sqlFinal
+                                tempArr(I) &= sEntry
                             Loop
                         End If
 
@@ -1787,10 +1787,10 @@ Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message, MailFormat, Include
                             tempArr(I) = String.Empty
                         Else
                             Do While oRs.EOF = False
-                                sqlFinal = oRs("phonenumber").Value & ";"
+                                sEntry = oRs("phonenumber").Value & ";"
                                 oRs.MoveNext()
 
-                                tempArr(I) &= sqlFinal
+                                tempArr(I) &= sEntry
                             Loop
                         End If
 

@@ -157,12 +157,12 @@ Public Class clsMarsParser
             Case "Monday Last Week"
                 Dim dt As Date = Date.Now.AddDays(-7)
 
-                If dt.DayOfWeek > 1 Then
-                    Do Until dt.DayOfWeek = 1
+                If dt.DayOfWeek > DayOfWeek.Monday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Monday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 1
+                    Do Until dt.DayOfWeek = DayOfWeek.Monday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -171,12 +171,12 @@ Public Class clsMarsParser
             Case "Tuesday Last Week"
                 Dim dt As Date = Date.Now.AddDays(-7)
 
-                If dt.DayOfWeek > 2 Then
-                    Do Until dt.DayOfWeek = 2
+                If dt.DayOfWeek > DayOfWeek.Tuesday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Tuesday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 2
+                    Do Until dt.DayOfWeek = DayOfWeek.Tuesday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -185,12 +185,12 @@ Public Class clsMarsParser
             Case "Wednesday Last Week"
                 Dim dt As Date = Date.Now.AddDays(-7)
 
-                If dt.DayOfWeek > 3 Then
-                    Do Until dt.DayOfWeek = 3
+                If dt.DayOfWeek > DayOfWeek.Wednesday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Wednesday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 3
+                    Do Until dt.DayOfWeek = DayOfWeek.Wednesday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -199,12 +199,12 @@ Public Class clsMarsParser
             Case "Thursday Last Week"
                 Dim dt As Date = Date.Now.AddDays(-7)
 
-                If dt.DayOfWeek > 4 Then
-                    Do Until dt.DayOfWeek = 4
+                If dt.DayOfWeek > DayOfWeek.Thursday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Thursday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 4
+                    Do Until dt.DayOfWeek = DayOfWeek.Thursday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -213,12 +213,12 @@ Public Class clsMarsParser
             Case "Friday Last Week"
                 Dim dt As Date = Date.Now.AddDays(-7)
 
-                If dt.DayOfWeek > 5 Then
-                    Do Until dt.DayOfWeek = 5
+                If dt.DayOfWeek > DayOfWeek.Friday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Friday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 5
+                    Do Until dt.DayOfWeek = DayOfWeek.Friday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -229,12 +229,12 @@ Public Class clsMarsParser
 
                 ' DayOfWeek never exceeds 6, so the Saturday cases always take the forward loop,
                 ' which stops at once when the start day is already Saturday.
-                If dt.DayOfWeek > 6 Then
-                    Do Until dt.DayOfWeek = 6
+                If dt.DayOfWeek > DayOfWeek.Saturday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Saturday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 6
+                    Do Until dt.DayOfWeek = DayOfWeek.Saturday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -244,12 +244,12 @@ Public Class clsMarsParser
                 Dim dt As Date = Date.Now.AddDays(-7)
 
                 ' Any start day other than Sunday steps back to the Sunday before it.
-                If dt.DayOfWeek > 0 Then
-                    Do Until dt.DayOfWeek = 0
+                If dt.DayOfWeek > DayOfWeek.Sunday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Sunday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 0
+                    Do Until dt.DayOfWeek = DayOfWeek.Sunday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -260,12 +260,12 @@ Public Class clsMarsParser
             Case "Monday This Week"
                 Dim dt As Date = Date.Now
 
-                If dt.DayOfWeek > 1 Then
-                    Do Until dt.DayOfWeek = 1
+                If dt.DayOfWeek > DayOfWeek.Monday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Monday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 1
+                    Do Until dt.DayOfWeek = DayOfWeek.Monday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -274,12 +274,12 @@ Public Class clsMarsParser
             Case "Tuesday This Week"
                 Dim dt As Date = Date.Now
 
-                If dt.DayOfWeek > 2 Then
-                    Do Until dt.DayOfWeek = 2
+                If dt.DayOfWeek > DayOfWeek.Tuesday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Tuesday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 2
+                    Do Until dt.DayOfWeek = DayOfWeek.Tuesday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -288,12 +288,12 @@ Public Class clsMarsParser
             Case "Wednesday This Week"
                 Dim dt As Date = Date.Now
 
-                If dt.DayOfWeek > 3 Then
-                    Do Until dt.DayOfWeek = 3
+                If dt.DayOfWeek > DayOfWeek.Wednesday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Wednesday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 3
+                    Do Until dt.DayOfWeek = DayOfWeek.Wednesday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -302,12 +302,12 @@ Public Class clsMarsParser
             Case "Thursday This Week"
                 Dim dt As Date = Date.Now
 
-                If dt.DayOfWeek > 4 Then
-                    Do Until dt.DayOfWeek = 4
+                If dt.DayOfWeek > DayOfWeek.Thursday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Thursday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 4
+                    Do Until dt.DayOfWeek = DayOfWeek.Thursday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -316,12 +316,12 @@ Public Class clsMarsParser
             Case "Friday This Week"
                 Dim dt As Date = Date.Now
 
-                If dt.DayOfWeek > 5 Then
-                    Do Until dt.DayOfWeek = 5
+                If dt.DayOfWeek > DayOfWeek.Friday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Friday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 5
+                    Do Until dt.DayOfWeek = DayOfWeek.Friday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -330,12 +330,12 @@ Public Class clsMarsParser
             Case "Saturday This Week"
                 Dim dt As Date = Date.Now
 
-                If dt.DayOfWeek > 6 Then
-                    Do Until dt.DayOfWeek = 6
+                If dt.DayOfWeek > DayOfWeek.Saturday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Saturday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 6
+                    Do Until dt.DayOfWeek = DayOfWeek.Saturday
                         dt = dt.AddDays(1)
                     Loop
                 End If
@@ -344,12 +344,12 @@ Public Class clsMarsParser
             Case "Sunday This Week"
                 Dim dt As Date = Date.Now
 
-                If dt.DayOfWeek > 0 Then
-                    Do Until dt.DayOfWeek = 0
+                If dt.DayOfWeek > DayOfWeek.Sunday Then
+                    Do Until dt.DayOfWeek = DayOfWeek.Sunday
                         dt = dt.AddDays(-1)
                     Loop
                 Else
-                    Do Until dt.DayOfWeek = 0
+                    Do Until dt.DayOfWeek = DayOfWeek.Sunday
                         dt = dt.AddDays(1)
                     Loop
                 End If

@@ -62,8 +62,8 @@ Partial Public Class clsMarsReport
                 ' Values starting with the data-item marker are resolved through frmDataItems
                 ' before parsing.
                 If ParValue.StartsWith("<[d]") = True Then
-                    Dim olds As New frmDataItems
-                    ParValue = olds._GetDataItemValue(ParValue)
+                    Dim oDataItems As New frmDataItems
+                    ParValue = oDataItems._GetDataItemValue(ParValue)
                 End If
 
                 ' Parsing runs after the data-item lookup and before the dynamic check, so a
@@ -123,7 +123,7 @@ Partial Public Class clsMarsReport
                                 ' skipped.
                                 For Each s As String In arr(1).Split("|"c)
                                     If s.Length > 0 Then
-                                        oRpt.ParameterFields.Item(I).AddCurrentValue(Convert.ToString(s))
+                                        oRpt.ParameterFields.Item(I).AddCurrentValue(s)
                                     End If
                                 Next
                             End If

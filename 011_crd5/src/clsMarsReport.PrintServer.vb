@@ -17,12 +17,12 @@ Partial Public Class clsMarsReport
         Try
             Dim SQL As String
             Dim oReport As CRAXDRT.Report
-            Dim gPrinterName As String
-            Dim gCollate As Boolean
+            Dim sPrinterName As String
+            Dim bCollate As Boolean
             Dim sFile As String
             Dim nCopies As Integer
             Dim nPageDelay As Integer
-            Dim Process As Process
+            Dim oProcess As Process
             Dim sFile2 As String
             Dim nTry As Integer
 
@@ -167,18 +167,18 @@ Partial Public Class clsMarsReport
                         ' Any failure reading or converting Collate, such as a null field, falls
                         ' back to uncollated copies rather than stopping the job.
                         Try
-                            gCollate = oRs("Collate").Value
+                            bCollate = oRs("Collate").Value
                         Catch
-                            gCollate = False
+                            bCollate = False
                         End Try
 
                         ' PageFrom and PageTo both 0 means print all pages; any other pair is
                         ' passed as the page range. The first False argument prints without
                         ' showing a print dialog.
                         If (oRs("PageFrom").Value = 0 And oRs("PageTo").Value = 0) Then
-                            oReport.PrintOut(False, CInt(oRs("Copies").Value), gCollate)
+                            oReport.PrintOut(False, CInt(oRs("Copies").Value), bCollate)
                         Else
-                            oReport.PrintOut(False, CInt(oRs("Copies").Value), gCollate, _
+                            oReport.PrintOut(False, CInt(oRs("Copies").Value), bCollate, _
                             CInt(oRs("PageFrom").Value), CInt(oRs("PageTo").Value))
                         End If
 
@@ -186,14 +186,14 @@ Partial Public Class clsMarsReport
                 Else
                     'use adobe acrobat settings
                     cPrinter = New clsPrinters
-                    ' One Process object is reused to start every print request on this path.
-                    Process = New Process
+                    ' One oProcess object is reused to start every print request on this path.
+                    oProcess = New Process
 
                     ' Keeps the current default printer so it can be put back after the PDFs are
                     ' sent, since the shell print below always goes to the default printer.
                     sDefaultPrinter = cPrinter.GetDefaultPrinter
                     nCopies = oRs("copies").Value
-                    gPrinterName = oRs("printername").Value
+                    sPrinterName = oRs("printername").Value
                     nPageDelay = oRs("pagesperreport").Value 'the page count that dictates how long the report will take to print
 
                     For Each sFile In sFiles
@@ -215,7 +215,7 @@ Partial Public Class clsMarsReport
                             .Export(False)
 
                             'select the printer as the default printer
-                            cPrinter.SetDefaultPrinter(gPrinterName)
+                            cPrinter.SetDefaultPrinter(sPrinterName)
                             bPrinterSwitched = True
 
                             ' Pauses after the default printer changes, before the printer is
@@ -226,8 +226,8 @@ Partial Public Class clsMarsReport
                             ' passed to InitPrinter. A failure raises an error, which the outer
                             ' Catch turns into a False result with gErrorNumber set to the raised
                             ' number.
-                            If cPrinter.InitPrinter(GetDelimitedWord(gPrinterName, 1, ",")) = False Then
-                                Err.Raise(-2147072600, , "Could initialise the selected printer (" & gPrinterName & ")")
+                            If cPrinter.InitPrinter(GetDelimitedWord(sPrinterName, 1, ",")) = False Then
+                                Err.Raise(-2147072600, , "Could initialise the selected printer (" & sPrinterName & ")")
                                 Exit Function
                             End If
 
@@ -236,11 +236,11 @@ Partial Public Class clsMarsReport
                                 ' The "print" verb asks the PDF reader to print the file to the
                                 ' default printer. Each copy starts a separate print request, so 3
                                 ' copies print the file three times.
-                                Process.StartInfo.FileName = sFile2
-                                Process.StartInfo.Verb = "print"
-                                Process.StartInfo.CreateNoWindow = True
-                                Process.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-                                Process.Start()
+                                oProcess.StartInfo.FileName = sFile2
+                                oProcess.StartInfo.Verb = "print"
+                                oProcess.StartInfo.CreateNoWindow = True
+                                oProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                                oProcess.Start()
                             Next
 
                             'wait for the report to print (based on an assumed 12ppm printer speed)
@@ -261,15 +261,15 @@ Partial Public Class clsMarsReport
                             cPrinter.SetDefaultPrinter(sDefaultPrinter.Split(","c)(0))
                             bPrinterSwitched = False
 
-                            ' The Process variable is reused as the loop variable. Every acrord32
+                            ' The oProcess variable is reused as the loop variable. Every acrord32
                             ' process on the machine is first asked to close its window, and any
                             ' that remain are killed in the next loop.
-                            For Each Process In Process.GetProcessesByName("acrord32")
-                                Process.CloseMainWindow()
+                            For Each oProcess In Process.GetProcessesByName("acrord32")
+                                oProcess.CloseMainWindow()
                             Next
 
-                            For Each Process In Process.GetProcessesByName("acrord32")
-                                Process.Kill()
+                            For Each oProcess In Process.GetProcessesByName("acrord32")
+                                oProcess.Kill()
                             Next
                         End With
                     Next

@@ -31,7 +31,7 @@ Partial Public Class clsMarsReport
         ' Set before any work, so the recorded start time also covers query and open failures.
         ScheduleStart = Now
 
-10:     Dim sVersion As String = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "SystemEnvironment", "")
+10:     Dim sCluster As String = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "SystemEnvironment", "")
 
 20:     SQL = "SELECT * FROM ReportAttr r INNER JOIN PackagedReportAttr p ON r.ReportID = p.ReportID " & _
         "WHERE p.ReportID = " & nReportID & " AND p.PackID =" & nPackID
@@ -62,7 +62,7 @@ Partial Public Class clsMarsReport
 180:            Dim customext As String = IsNull(oRsReport("customext").Value, "")
 190:            customext = oParse._ParseString(customext)
 
-200:            If sVersion = "" Then
+200:            If sCluster = "" Then
 210:                oRpt = oApp.OpenReport(reportpath)
                 Else
 230:                reportpath = sAppPath & "\Cache\" & ExtractFileName(reportpath)
@@ -91,16 +91,16 @@ Partial Public Class clsMarsReport
                 ' convert. A package date-stamp format replaces the report's own
                 ' AppendDateTime/DateTimeFormat setting. Any failure while reading those fields
                 ' gives an empty stamp rather than aborting the export.
-                Dim data As Boolean
+                Dim bSavedData As Boolean
 
 4101:           Try
-4201:               data = oRsReport("usesaveddata").Value
+4201:               bSavedData = oRsReport("usesaveddata").Value
                 Catch ex As Exception
-440:                data = False
+440:                bSavedData = False
                 End Try
 
                 ' The stored parameter values are set on the report before it is exported.
-450:            If data = False Then
+450:            If bSavedData = False Then
                     ClearPar(oRpt)
 460:                If _SetReportParameters(oRpt, nReportID) = False Then Return "{error}"
                 End If
@@ -139,7 +139,7 @@ Partial Public Class clsMarsReport
                 datestamp, nReportID, _
                 sTempPath & sCustom, sCustom, sPackageName, 0, customext, _
                 sWhere, _
-                data, False, _
+                bSavedData, False, _
                 MergePDF, _
                 nPackID)
 

@@ -28,7 +28,7 @@ Partial Public Class clsMarsReport
         ' Only tested for emptiness. An empty SystemEnvironment registry value opens the report at
         ' its stored cachepath; any other value opens the same file name from the application's
         ' Cache folder.
-        Dim TempPath As String
+        Dim sCluster As String
         ' The Crystal field name that each group condition wraps in braces, e.g. "Orders.Region"
         ' becomes {Orders.Region}.
         Dim BurstColumn As String
@@ -54,10 +54,10 @@ Partial Public Class clsMarsReport
         Dim oRpt As CRAXDRT.Report = Nothing
         ' Set only when a destination is deferred. It then stops the AFTERDEL hook even if the
         ' last delivery succeeded.
-        Dim rptLogFail As Boolean
+        Dim bDeferred As Boolean
         ' Holds the disk destination's output folder. When non-empty it always ends in a
         ' backslash, so a bare file name can be appended to it directly.
-        Dim sPrinter As String
+        Dim sOutputPath As String
         Dim oRs As ADODB.Recordset
         Dim sReportName As String
         ' Taken from CustomName, with <[x] placeholders filled for dynamic reports, or else from
@@ -77,13 +77,13 @@ Partial Public Class clsMarsReport
         Dim sNewpath As String = ""
         ' Holds the values returned by the dynamic query. For dynamic email they are addresses;
         ' for dynamic disk destinations they are directories.
-        Dim sDummy() As String
+        Dim sDynamicValues() As String
 
         'variables for the dynamic/placeholder stuff
         Dim sFormat As String
         Dim sMailFormat As String
         ' The parsed extras column, handed unchanged to SendMAPI and SendSMTP.
-        Dim sAttach As String
+        Dim sExtras As String
         ' bStaticDest makes a dynamic report use its stored recipients or output path instead of
         ' the dynamic query. If the staticdest column cannot be converted it falls back to False.
         Dim useDUN As Boolean, bStaticDest As Boolean = False
@@ -110,7 +110,7 @@ Partial Public Class clsMarsReport
             'REFRESH SCHEDULE JUST TO MAKE SURE THE NEXT RUN TIME IS UPDATED
 10:         _AutoRefreshSchedule(nReportID)
 
-20:         TempPath = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, MarsGlobal.sKey, "SystemEnvironment", "")
+20:         sCluster = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, MarsGlobal.sKey, "SystemEnvironment", "")
 
 30:         nScheduleID = oSchedule.GetScheduleID(nReportID, 0, 0)
 
@@ -155,7 +155,7 @@ Partial Public Class clsMarsReport
                 Catch
 210:                bStaticDest = False
                 End Try
-220:            If TempPath = "" Then
+220:            If sCluster = "" Then
                     'open the report
                     Do
                         ' Opening is retried when the message mentions too many open files or a
@@ -268,7 +268,7 @@ Partial Public Class clsMarsReport
 680:                    sCustomName = oParse._ParseString(oRs("customname").Value)
 
 690:                    If sCustomName.IndexOf("<[x]") > -1 Then
-700:                        sCustomName = oDynamcData._CreateDynamicString(sCustomName, nReportID, sKeyParameter, sKeyValue)
+700:                        sCustomName = oDynamicData._CreateDynamicString(sCustomName, nReportID, sKeyParameter, sKeyValue)
                         End If
 
                         'remove :,\,/,|,?,",< as these chars are denied as filenames
@@ -307,9 +307,9 @@ Partial Public Class clsMarsReport
                 sSendTo = ""
 
                 Dim oDyn As New clsMarsDynamic
-                Dim sPackID As String
+                Dim sSendType As String
                 ' Identifies this run as a single schedule to _ZipFiles and the mail senders.
-                sPackID = "Single"
+                sSendType = "Single"
 
                 ' Names the worksheet in each burst file after its group value and sets the
                 ' workbook password for protected Excel output. A numeric value is wrapped in
@@ -536,7 +536,7 @@ Partial Public Class clsMarsReport
 
 1510:           gExportedFileName = ExtractFileName(sOut)
 
-1520:           sAttach = oParse._ParseString(IsNull(oRs("extras").Value, ""))
+1520:           sExtras = oParse._ParseString(IsNull(oRs("extras").Value, ""))
 
                 'encrypt if turned on
 1521:           Dim oEncrypt As New ucPGP
@@ -567,7 +567,7 @@ Partial Public Class clsMarsReport
                             zipEncrypt = False
                         End Try
 
-1570:                   sOut = _ZipFiles(sPackID, sTempPath, sOut, zipEncrypt, zipCode)
+1570:                   sOut = _ZipFiles(sSendType, sTempPath, sOut, zipEncrypt, zipCode)
 
 1580:                   HTMLPath = ""
 
@@ -592,7 +592,7 @@ Partial Public Class clsMarsReport
 1690:               deferBy = oRs("deferby").Value
 
 1700:               Success = _DeferDelivery(oRs("destinationid").Value, sOut, deferBy, sCustomName)
-1710:               rptLogFail = True
+1710:               bDeferred = True
                 Else
 1730:               Select Case oRs("DestinationType").Value.Tolower
 
@@ -627,13 +627,13 @@ Partial Public Class clsMarsReport
                                 End If
 
                             Else
-1830:                           sDummy = oDynamcData._GetDynamicData(nReportID, sKeyParameter, sKeyValue)
+1830:                           sDynamicValues = oDynamicData._GetDynamicData(nReportID, sKeyParameter, sKeyValue)
 
-1831:                           If sDummy Is Nothing Then
+1831:                           If sDynamicValues Is Nothing Then
 1832:                               Return False
                                 End If
 
-1840:                           For Each s As String In sDummy
+1840:                           For Each s As String In sDynamicValues
 1850:                               If s.Length > 0 Then
 1860:                                   sSendTo &= s & ";"
                                     End If
@@ -655,7 +655,7 @@ Partial Public Class clsMarsReport
 1980:                       sSubject = oParse._ParseString(oRs("subject").Value)
 
 1990:                       If bDynamic = True And sSubject.IndexOf("<[x]") > -1 Then
-2000:                           sSubject = oDynamcData._CreateDynamicString(sSubject, nReportID, sKeyParameter, sKeyValue)
+2000:                           sSubject = oDynamicData._CreateDynamicString(sSubject, nReportID, sKeyParameter, sKeyValue)
 
 2001:                           If sSubject Is Nothing Then
 2002:                               Return False
@@ -669,7 +669,7 @@ Partial Public Class clsMarsReport
 2040:                       sMsg = oParse._ParseString(oRs("message").Value)
 
 2050:                       If bDynamic = True And sMsg.IndexOf("<[x]") > -1 Then
-2060:                           sMsg = oDynamcData._CreateDynamicString(sMsg, nReportID, sKeyParameter, sKeyValue)
+2060:                           sMsg = oDynamicData._CreateDynamicString(sMsg, nReportID, sKeyParameter, sKeyValue)
 
                                 ' As with the subject, a Nothing from placeholder substitution
                                 ' ends the run with False.
@@ -732,9 +732,9 @@ Partial Public Class clsMarsReport
                             'static and local smtp mail
 
 2280:                       If MarsGlobal.MailType = MarsGlobal.gMailType.MAPI Then
-2290:                           Success = oMsg.SendMAPI(sSendTo, sSubject, sMsg, sPackID, sOut, 1, sAttach, sCC, sBCC, bEmbed, "", sCustomName, True, EmbedPath)
+2290:                           Success = oMsg.SendMAPI(sSendTo, sSubject, sMsg, sSendType, sOut, 1, sExtras, sCC, sBCC, bEmbed, "", sCustomName, True, EmbedPath)
                             ElseIf MarsGlobal.MailType = MarsGlobal.gMailType.SMTP Or MarsGlobal.MailType = MarsGlobal.gMailType.CRDMAIL Then
-2310:                           Success = oMsg.SendSMTP(sSendTo, sSubject, sMsg, sPackID, sOut, 1, sAttach, sCC, sBCC, sCustomName, bEmbed, "", True, binaryFlag, sMailFormat, sMailSmtp, EmbedPath)
+2310:                           Success = oMsg.SendSMTP(sSendTo, sSubject, sMsg, sSendType, sOut, 1, sExtras, sCC, sBCC, sCustomName, bEmbed, "", True, binaryFlag, sMailFormat, sMailSmtp, EmbedPath)
                             Else
                                 ' Any other mail type fails the whole run through the Catch with
                                 ' this message.
@@ -765,49 +765,49 @@ Partial Public Class clsMarsReport
 
 2352:                       oUI._BusyProgress(75, "Copying reports...", False)
 
-                            ' jnk is the bare file name used as the target in each folder. Dynamic
+                            ' sFileName is the bare file name used as the target in each folder. Dynamic
                             ' directories combine with the stored path: a value containing ":"
                             ' goes in front, e.g. "E:" and "Reports\" give "E:\Reports\". Any
                             ' other value is appended as a subfolder, e.g. "D:\Out\" and "East"
                             ' give "D:\Out\East\". Empty values are skipped, but an empty first
                             ' value fails the run.
-                            Dim jnk As String
+                            Dim sFileName As String
 
-2360:                       jnk = ExtractFileName(sOut)
+2360:                       sFileName = ExtractFileName(sOut)
 
-2370:                       sPrinter = oParse._ParseString(oRs("outputpath").Value)
+2370:                       sOutputPath = oParse._ParseString(oRs("outputpath").Value)
 
-2380:                       If sPrinter.EndsWith("\") = False And sPrinter.Length > 0 Then
+2380:                       If sOutputPath.EndsWith("\") = False And sOutputPath.Length > 0 Then
                                 ' E.g. "D:\Out" becomes "D:\Out\", so appending "Sales.pdf" gives
                                 ' "D:\Out\Sales.pdf".
-                                sPrinter &= "\"
+                                sOutputPath &= "\"
                             End If
 
-2390:                       If bDynamic = True And sPrinter.IndexOf("<[x]") > -1 Then
+2390:                       If bDynamic = True And sOutputPath.IndexOf("<[x]") > -1 Then
                                 ' A Nothing from placeholder substitution ends the run with False;
                                 ' otherwise the filled path replaces the stored folder.
                                 Dim sTemp As String
 
-2400:                           sTemp = oDynamcData._CreateDynamicString(sPrinter, nReportID, sKeyParameter, sKeyValue)
+2400:                           sTemp = oDynamicData._CreateDynamicString(sOutputPath, nReportID, sKeyParameter, sKeyValue)
 
 2401:                           If sTemp Is Nothing Then
 2402:                               Return False
                                 Else
-2404:                               sPrinter = sTemp
+2404:                               sOutputPath = sTemp
                                 End If
                             End If
 
 2420:                       If bDynamic = True And bStaticDest = False Then
-2430:                           sDummy = oDynamcData._GetDynamicData(nReportID, sKeyParameter, sKeyValue)
+2430:                           sDynamicValues = oDynamicData._GetDynamicData(nReportID, sKeyParameter, sKeyValue)
 
-2432:                           If sDummy Is Nothing Then
+2432:                           If sDynamicValues Is Nothing Then
 2433:                               Return False
                                 End If
-2440:                           If sDummy(0) = String.Empty Then Throw New Exception("The dynamic query did not return any valid directory values")
+2440:                           If sDynamicValues(0) = String.Empty Then Throw New Exception("The dynamic query did not return any valid directory values")
 
-2450:                           For Each sTemp As String In sDummy
+2450:                           For Each sTemp As String In sDynamicValues
 2460:                               If sTemp.Length > 0 Then
-2470:                                   sNewpath = sPrinter
+2470:                                   sNewpath = sOutputPath
 
 2480:                                   If sTemp.EndsWith("\") = False Then
 2481:                                       If sTemp.IndexOf(":") > -1 Then
@@ -830,44 +830,44 @@ Partial Public Class clsMarsReport
 2590:                                   Success = oParse._ParseDirectory(sNewpath)
 
 2600:                                   If Me.HTMLPath.Length = 0 Then
-2610:                                       System.IO.File.Copy(sOut, sNewpath & jnk, True)
+2610:                                       System.IO.File.Copy(sOut, sNewpath & sFileName, True)
                                         Else
 2630:                                       For Each s As String In System.IO.Directory.GetFiles(Me.HTMLPath)
-2640:                                           jnk = ExtractFileName(s)
+2640:                                           sFileName = ExtractFileName(s)
 
-2650:                                           System.IO.File.Copy(s, sNewpath & jnk, True)
+2650:                                           System.IO.File.Copy(s, sNewpath & sFileName, True)
                                             Next
                                         End If
 
                                     End If
                                 Next
                             Else
-2710:                           sPrinter = gUNC.GetUncFullPathFromMappedDrive(sPrinter)
+2710:                           sOutputPath = gUNC.GetUncFullPathFromMappedDrive(sOutputPath)
 
-2720:                           Success = oParse._ParseDirectory(sPrinter)
+2720:                           Success = oParse._ParseDirectory(sOutputPath)
 
 2740:                           If Me.HTMLPath.Length = 0 Then
                                     ' For the stored folder, a copy failure with Err.Number 57
                                     ' kills every process named excel and retries the copy once.
                                     ' Any other copy failure is rethrown.
                                     Try
-2750:                                   System.IO.File.Copy(sOut, sPrinter & jnk, True)
+2750:                                   System.IO.File.Copy(sOut, sOutputPath & sFileName, True)
                                     Catch ex As System.Exception
 2752:                                   If Err.Number = 57 Then
 2753:                                       For Each p As Process In Process.GetProcessesByName("excel")
 2754:                                           p.Kill()
                                             Next
 
-2756:                                       System.IO.File.Copy(sOut, sPrinter & jnk, True)
+2756:                                       System.IO.File.Copy(sOut, sOutputPath & sFileName, True)
                                         Else
                                             Throw
                                         End If
                                     End Try
                                 Else
 2770:                               For Each file As String In System.IO.Directory.GetFiles(Me.HTMLPath)
-2780:                                   jnk = ExtractFileName(file)
+2780:                                   sFileName = ExtractFileName(file)
 
-2790:                                   System.IO.File.Copy(file, sPrinter & jnk, True)
+2790:                                   System.IO.File.Copy(file, sOutputPath & sFileName, True)
                                     Next
                                 End If
 
@@ -883,7 +883,7 @@ Partial Public Class clsMarsReport
                             Catch
                             End Try
 
-2840:                       oHouse._HouseKeeping(i, sPrinter, sCustomName)
+2840:                       oHouse._HouseKeeping(i, sOutputPath, sCustomName)
 
                         Case "ftp"
 
@@ -930,7 +930,7 @@ Partial Public Class clsMarsReport
 
 3010:       oRs.Close()
 
-3020:       If Success = True And rptLogFail = False Then
+3020:       If Success = True And bDeferred = False Then
                 ' Runs only when the last destination succeeded and no destination was deferred.
                 oTask.TaskPreProcessor(nScheduleID, clsMarsTask.enRunTime.AFTERDEL)
             End If

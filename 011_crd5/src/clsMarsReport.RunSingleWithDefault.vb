@@ -241,7 +241,7 @@ Partial Public Class clsMarsReport
                         ' Dynamic placeholders in the subject are resolved only when both the
                         ' dynamic flag and the "<[x]" marker are present.
                         If bDynamic = True And sSubject.IndexOf("<[x]") > -1 Then
-                            sSubject = oDynamcData._CreateDynamicString(sSubject, nReportID, sKeyParameter, sKeyValue)
+                            sSubject = oDynamicData._CreateDynamicString(sSubject, nReportID, sKeyParameter, sKeyValue)
                         End If
 
                         sSendTo = oResults("sendto").Value

@@ -20,7 +20,7 @@ Partial Public Class clsMarsReport
     Private sKeyParameter As String = ""
     Public sKeyValue As String = ""
     Private sKeyPrinter() As String
-    Private oDynamcData As New clsMarsDynamic
+    Private oDynamicData As New clsMarsDynamic
     ''' <summary>
     ''' When non-empty this is read as a directory of HTML output: _ZipFiles then zips every file in
     ''' it and names the archive after the first file. _RunPackageWithDefault reassigns it after
