@@ -108,7 +108,7 @@ Public Class clsSubReports
         Dim sReportName As String
         Dim i As Integer, j As Integer, n As Integer
         Dim lValueCount As Integer = 0
-        Dim clsMarsData As New clsMarsData
+        Dim oData As New clsMarsData
         Dim sSQL As String
         Dim oRs As ADODB.Recordset
 
@@ -160,7 +160,7 @@ Public Class clsSubReports
                             SQLPrepare(sReportName) & "' AND ReportID =" & nReportID & _
                             " ORDER BY  SubParID"
 
-                            oRs = clsMarsData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
+                            oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
                             ' No stored rows: seed the dialog from the subreport's own parameter
                             ' definitions, with every type slot set to 0.
@@ -271,7 +271,7 @@ Public Class clsSubReports
             Dim sReportName As String
             Dim i As Integer, j As Integer, n As Integer
             Dim lValueCount As Integer
-            Dim clsMarsData As clsMarsData
+            Dim oData As clsMarsData
             Dim sSQL As String
             Dim sParvalue(2) As String
             Dim sParValueType As CRAXDRT.CRFieldValueType
@@ -284,8 +284,8 @@ Public Class clsSubReports
             ' closed on both outcomes, and the real per-subreport query follows.
             sSQL = "SELECT * FROM SubReportParameters WHERE Reportid = " & ReportID
 
-            clsMarsData = New clsMarsData
-            oRs = clsMarsData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
+            oData = New clsMarsData
+            oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
             If oRs.EOF = True Then
                 oRs.Close()
@@ -314,7 +314,7 @@ Public Class clsSubReports
                         " ORDER BY SubParID"
 
 
-                        oRs = clsMarsData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
+                        oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
                         Dim kk As Integer = 0
 
@@ -379,10 +379,10 @@ Public Class clsSubReports
                                             oSubRpt.ParameterFields.Item(kk).AddCurrentRange(sParvalue(1), sParvalue(2), CRAXDRT.CRRangeInfo.crRangeIncludeUpperValue Or CRAXDRT.CRRangeInfo.crRangeNoLowerBound)
                                         End If
                                     End If
-                                ' The value 16 is handled alongside crDateField, so both go
+                                ' crDateTimeField is handled alongside crDateField, so both go
                                 ' through CDate. A stored string that CDate cannot read throws and
                                 ' ends the whole method through the Catch.
-                                Case CRAXDRT.CRFieldValueType.crDateField, 16
+                                Case CRAXDRT.CRFieldValueType.crDateField, CRAXDRT.CRFieldValueType.crDateTimeField
                                     If oSubRpt.ParameterFields.Item(kk).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                                         If oSubRpt.ParameterFields.Item(kk).EnableMultipleValues = False Then
                                             oSubRpt.ParameterFields.Item(kk).AddCurrentValue(CDate(sParvalue(1)))
@@ -451,9 +451,9 @@ Public Class clsSubReports
                                             oSubRpt.ParameterFields.Item(kk).AddCurrentRange(CBool(sParvalue(1)), CBool(sParvalue(2)), CRAXDRT.CRRangeInfo.crRangeIncludeUpperValue Or CRAXDRT.CRRangeInfo.crRangeNoLowerBound)
                                         End If
                                     End If
-                                ' The value 22 follows the same path as the string case, passing
+                                ' crUnknownField follows the same path as the string case, passing
                                 ' the stored text through without conversion.
-                                Case 22
+                                Case CRAXDRT.CRFieldValueType.crUnknownField
                                     If oSubRpt.ParameterFields.Item(kk).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                                         If oSubRpt.ParameterFields.Item(kk).EnableMultipleValues = False Then
                                             oSubRpt.ParameterFields.Item(kk).AddCurrentValue(sParvalue(1))
@@ -533,7 +533,7 @@ Public Class clsSubReports
         Dim oSubRpt As CRAXDRT.Report
         Dim sReportName As String
         Dim i As Integer, j As Integer, n As Integer
-        Dim clsMarsData As New clsMarsData
+        Dim oData As New clsMarsData
         Dim sSQL, sUser, sPassword, sServer, sDatabase As String
         Dim oRs As ADODB.Recordset
         Dim lCount As Integer
@@ -563,7 +563,7 @@ Public Class clsSubReports
 100:                    sSQL = "SELECT * FROM SubReportLogin WHERE ReportID =" & nReportID _
                         & " AND SubName = '" & SQLPrepare(sReportName) & "'"
 
-110:                    oRs = clsMarsData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
+110:                    oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 120:
                         ' With no login row, the tables keep their existing connection properties,
                         ' but the per-table pass below still runs.
@@ -637,7 +637,7 @@ Public Class clsSubReports
                         sSQL = "SELECT * FROM SubReportTable WHERE ReportID = " & nReportID & _
                         " AND SubReportName = '" & SQLPrepare(sReportName) & "'"
 
-392:                    oRs = clsMarsData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
+392:                    oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
 393:
                         ' Each row names one table and carries its own credentials. These are

@@ -52,7 +52,7 @@ Public Class frmAddContact
     ''' literal address. Text without "@" is treated as a contact name and is accepted only if the
     ''' address book has a detail row for that name.
     ''' </summary>
-    Private Sub cmdAddFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddEmail.Click
+    Private Sub cmdAddEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddEmail.Click
         Dim odata As New clsMarsData
         Dim ocon As OleDbConnection
         Dim oRs As ADODB.Recordset
@@ -97,7 +97,7 @@ Public Class frmAddContact
     End Sub
 
     ''' <summary>
-    ''' Reverses cmdAddFiles_Click. A name entry (no "@") goes back into the combo's choices unless
+    ''' Reverses cmdAddEmail_Click. A name entry (no "@") goes back into the combo's choices unless
     ''' it is already there. A literal address is simply dropped.
     ''' </summary>
     Private Sub cmdRemoveEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemoveEmail.Click
@@ -159,7 +159,7 @@ Public Class frmAddContact
         oRs.Close()
 
         ' Offers every contact name as a possible member. Names already in the list stay in the
-        ' combo, but cmdAddFiles_Click refuses to add them twice.
+        ' combo, but cmdAddEmail_Click refuses to add them twice.
         oRs = oData._GetData("SELECT ContactName FROM ContactAttr WHERE ContactType = 'contact'", ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         If Not oRs Is Nothing Then
@@ -631,7 +631,7 @@ Public Class frmAddContact
     ''' Lets Enter in the combo act like the add button.
     ''' </summary>
     Private Sub cmbAddress_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbAddress.KeyUp
-        If e.KeyCode = Keys.Enter Then cmdAddFiles_Click(sender, e)
+        If e.KeyCode = Keys.Enter Then cmdAddEmail_Click(sender, e)
     End Sub
 
     Private Sub txtName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.TextChanged

@@ -402,8 +402,8 @@ Public Class frmAddressBook
         Dim oUI As clsMarsUI = New clsMarsUI
         Dim oData As clsMarsData = New clsMarsData
         Dim nID As Integer
-        Dim sFn As String
-        Dim sKey As String
+        Dim sText As String
+        Dim sCols As String
         Dim sVal As String
         Dim SQL As String
         Dim contactID As Integer
@@ -420,24 +420,24 @@ Public Class frmAddressBook
 
         If sFile.Length = 0 Then Return
 
-        sFn = ReadTextFromFile(sFile)
+        sText = ReadTextFromFile(sFile)
 
         ' The delimiter is appended once to the end of the whole text, not to each line.
-        If sFn.EndsWith(sDelimiter) = False Then
-            sFn &= sDelimiter
+        If sText.EndsWith(sDelimiter) = False Then
+            sText &= sDelimiter
         End If
 
         ' The line count is the number of newlines plus one: three lines with two separators gives
         ' 3. Text ending in a newline yields one more line, and that line is rejected by the test
         ' below.
-        nCount = FindOccurence(sFn, Environment.NewLine) + 1
+        nCount = FindOccurence(sText, Environment.NewLine) + 1
 
         For x As Integer = 1 To nCount
             Dim sWord As String
 
             oUI._BusyProgress((x / nCount) * 100, "Importing...", False)
 
-            sWord = GetDelimitedWord(sFn, x, Environment.NewLine)
+            sWord = GetDelimitedWord(sText, x, Environment.NewLine)
 
             sName = GetDelimitedWord(sWord, 1, sDelimiter).Trim
             sAddress = GetDelimitedWord(sWord, 2, sDelimiter).Trim
@@ -476,19 +476,19 @@ Retry:
                 ' The new ID is the value from _CreateDataID plus the line number x.
                 contactID = oData._CreateDataID + x
 
-                sKey = "ContactID, ContactName,ContactType"
+                sCols = "ContactID, ContactName,ContactType"
                 sVal = contactID & ",'" & SQLPrepare(sName) & "','contact'"
 
-                SQL = "INSERT INTO ContactAttr (" & sKey & ") VALUES(" & sVal & ")"
+                SQL = "INSERT INTO ContactAttr (" & sCols & ") VALUES(" & sVal & ")"
 
                 ' The detail row is inserted only when the ContactAttr insert reports success.
                 If oData._WriteData(SQL, True, False) = True Then
-                    sKey = "DetailID,ContactID,EmailAddress,PhoneNumber,FaxNumber"
+                    sCols = "DetailID,ContactID,EmailAddress,PhoneNumber,FaxNumber"
                     ' In VB, + binds tighter than &, so the sum is formed before the text is
                     ' joined. If _CreateDataID returns 1000 and x is 3, the value starts "1003,".
                     sVal = oData._CreateDataID + x & "," & contactID & ",'" & SQLPrepare(sAddress) & "','" & SQLPrepare(sPhone) & "','" & SQLPrepare(sFax) & "'"
 
-                    SQL = "INSERT INTO ContactDetail(" & sKey & ") VALUES (" & sVal & ")"
+                    SQL = "INSERT INTO ContactDetail(" & sCols & ") VALUES (" & sVal & ")"
 
                     oData._WriteData(SQL, True, False)
                 End If

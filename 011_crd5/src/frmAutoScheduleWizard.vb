@@ -46,14 +46,14 @@ Public Class frmAutoScheduleWizard
 
     Private Sub cmdLoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLoc.Click
         Dim oBrowse As New frmFolders
-        Dim isFolder(1) As String
+        Dim sFolder(1) As String
 
-        isFolder = oBrowse._GetFolder("Please select the folder")
+        sFolder = oBrowse._GetFolder("Please select the folder")
 
-        If isFolder(0) = "" Or isFolder(0) = "Desktop" Then Exit Sub
+        If sFolder(0) = "" Or sFolder(0) = "Desktop" Then Exit Sub
 
-        txtFolder.Text = isFolder(0)
-        txtFolder.Tag = isFolder(1)
+        txtFolder.Text = sFolder(0)
+        txtFolder.Tag = sFolder(1)
         ErrProv.SetError(cmdLoc, String.Empty)
     End Sub
 

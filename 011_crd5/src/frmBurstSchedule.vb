@@ -292,7 +292,7 @@ Public Class frmBurstSchedule
     ''' empty name instead of a selected one. cmdNext_Click also calls it when blank parameters are
     ''' found.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdParameters.Click
+    Private Sub cmdParameters_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdParameters.Click
         'SET THE PARAMETERS
         Dim n As Integer = 1
 
@@ -359,12 +359,12 @@ Public Class frmBurstSchedule
     End Sub
 
     Private Sub cmdSubreports_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSubreports.Click
-        Dim s As New clsSubReports
+        Dim oSub As New clsSubReports
 
         ' Only reports that have subreports open the subreport setup. It receives the report path
         ' and the key 99999, which cmdFinish_Click later replaces with the real report ID in
         ' SubReportParameters and SubReportLogin.
-        If s._HasSubReports(Me.oRpt) = True Then
+        If oSub._HasSubReports(Me.oRpt) = True Then
             Dim ofrm As New frmSubReports
 
             ofrm.oRpt = Me.oRpt
@@ -913,7 +913,7 @@ L0:
                             MessageBoxIcon.Question)
 
                             If oButton = DialogResult.Yes Then
-                                Me.Button1_Click(sender, e)
+                                Me.cmdParameters_Click(sender, e)
                                 Exit Sub
                             End If
 
@@ -924,7 +924,7 @@ L0:
                         MessageBoxIcon.Question)
 
                         If oButton = DialogResult.Yes Then
-                            Me.Button1_Click(sender, e)
+                            Me.cmdParameters_Click(sender, e)
                             Exit Sub
                         End If
                     End Try

@@ -205,7 +205,7 @@ Partial Public Class frmDestinationSelect
                 Convert.ToInt32(chkDefer.Checked) & ",'" & _
                 txtDefer.Value & "'," & _
                 Convert.ToInt32(chkZipSecurity.Checked) & "," & _
-                Convert.ToInt32(nEncryptLevel) & ",'" & _
+                nEncryptLevel & ",'" & _
                 SQLPrepare(Encrypt(txtZipCode.Text, "ENCRYPTION_KEY_PLACEHOLDER")) & "'," & _
                 Convert.ToInt32(chkDUN.Checked) & ",'" & _
                 SQLPrepare(cmbDUN.Text) & "'"
@@ -400,9 +400,9 @@ Partial Public Class frmDestinationSelect
 
         For Each o As ListViewItem In lsvPrinters.SelectedItems
             Dim SQL As String = "DELETE FROM PrinterAttr WHERE PrinterID =" & o.Tag
-            Dim sAns As Boolean = oData._WriteData(SQL, True, False)
+            Dim bDeleted As Boolean = oData._WriteData(SQL, True, False)
 
-            If sAns = True Then o.Remove()
+            If bDeleted = True Then o.Remove()
         Next
     End Sub
 

@@ -425,14 +425,14 @@ Partial Public Class frmDestinationSelect
     Private Sub mnuDatabase_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDatabase.Click
         On Error Resume Next
 
-        Dim oData As frmDataItems
+        Dim oDataItems As frmDataItems
 
         ' The data-item source depends on Dynamic. Non-Dynamic destinations use frmDataItems;
         ' Dynamic ones pick a field through frmInserter from the tables in gTables over the gsCon
         ' connection. Either way the result replaces the current selection in oField.
         If Me.Dynamic = False Then
-            oData = New frmDataItems
-            oField.SelectedText = oData._GetDataItem
+            oDataItems = New frmDataItems
+            oField.SelectedText = oDataItems._GetDataItem
         Else
             Dim oInsert As New frmInserter
 
@@ -478,7 +478,7 @@ Partial Public Class frmDestinationSelect
             End If
         End If
 
-        ' Splitting is available only for HTML output. chkMerge_CheckedChanged shows how ticking
+        ' Splitting is available only for HTML output. chkSplit_CheckedChanged shows how ticking
         ' it affects embedding.
         If cmbFormat.Text = "HTML (*.htm)" Then
             Me.chkSplit.Enabled = True
@@ -676,7 +676,7 @@ Partial Public Class frmDestinationSelect
     ''' Ticking split turns embedding off. Through chkEmbed_CheckedChanged, that hides the
     ''' include-attachments choice and forces it on.
     ''' </summary>
-    Private Sub chkMerge_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSplit.CheckedChanged
+    Private Sub chkSplit_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSplit.CheckedChanged
         If Me.chkSplit.Checked = True Then
             Me.chkEmbed.Checked = False
         End If

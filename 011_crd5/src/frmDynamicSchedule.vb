@@ -294,7 +294,7 @@ Public Class frmDynamicSchedule
 
                 I = 1
 
-                sVals = "ParId, ReportID, ParName,ParValue, ParType"
+                sCols = "ParId, ReportID, ParName,ParValue, ParType"
 
                 For Each oItem In lsvParameters.Items
                     If oRpt.ParameterFields.Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
@@ -303,11 +303,11 @@ Public Class frmDynamicSchedule
                         X = 111
                     End If
 
-                    sCols = oData._CreateDataID & "," & 99999 & ",'" & SQLPrepare(oItem.Text) & "','" & _
+                    sVals = oData._CreateDataID & "," & 99999 & ",'" & SQLPrepare(oItem.Text) & "','" & _
                     SQLPrepare(oItem.SubItems(1).Text) & "'," & X
 
 
-                    sTemp = "INSERT INTO ReportParameter (" & sVals & ") VALUES(" & sCols & ")"
+                    sTemp = "INSERT INTO ReportParameter (" & sCols & ") VALUES(" & sVals & ")"
 
                     oData._WriteData(sTemp, True, False)
 
@@ -539,7 +539,7 @@ Public Class frmDynamicSchedule
         nStep -= 1
     End Sub
 
-    Private Sub Step7_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Step8.Paint
+    Private Sub Step8_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Step8.Paint
 
     End Sub
 
@@ -574,7 +574,7 @@ Public Class frmDynamicSchedule
 
         ReportID = oData._CreateDataID
 
-        sVals = "ReportID,PackID,DatabasePath,ReportName,Parent,ReportTitle,Retry,AssumeFail," & _
+        sCols = "ReportID,PackID,DatabasePath,ReportName,Parent,ReportTitle,Retry,AssumeFail," & _
         "CheckBlank,SelectionFormula,Dynamic,Owner,RptUserID,RptPassword,RptServer,RptDatabase,UseLogin," & _
         "UseSavedData,CachePath, LastRefreshed,StaticDest"
 
@@ -588,7 +588,7 @@ Public Class frmDynamicSchedule
             "', '" & ConDateTime(Date.Now) & "'," & Convert.ToInt32(Me.chkStaticDest.Checked)
         End With
 
-        SQL = "INSERT INTO ReportAttr(" & sVals & ") VALUES (" & sVal & ")"
+        SQL = "INSERT INTO ReportAttr(" & sCols & ") VALUES (" & sVal & ")"
 
         If oData._WriteData(SQL, True, False) = False Then GoTo RollBack
 
@@ -745,7 +745,7 @@ RollBack:
     End Sub
 
     Private Sub HelpLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles HelpLink.LinkClicked
-        Dim KeyMsg As String = "Dim KeyMsg As String"
+        Dim KeyMsg As String
 
         KeyMsg = "In a Dynamic Schedule, you tell CRD to" & vbCrLf & _
         "- Reel through a list of possible values for a 'Key' parameter." & vbCrLf & _

@@ -65,25 +65,25 @@ Public Class frmFolders
     ''' SelectDeskTop before showing the form.
     ''' </summary>
     Private Sub tvFolders_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvFolders.AfterSelect
-        Dim nType As String
+        Dim sType As String
 
-        nType = GetDelimitedWord(tvFolders.SelectedNode.Tag, 1, ":")
+        sType = GetDelimitedWord(tvFolders.SelectedNode.Tag, 1, ":")
 
-        If nType = "Folder" Then
+        If sType = "Folder" Then
             cmdOK.Enabled = True
         ElseIf SelectDeskTop = True Then
-            If nType = "Desktop" Then cmdOK.Enabled = True Else cmdOK.Enabled = False
+            If sType = "Desktop" Then cmdOK.Enabled = True Else cmdOK.Enabled = False
         Else
             cmdOK.Enabled = False
         End If
     End Sub
 
     Private Sub tvFolders_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvFolders.Click
-        Dim nType As String
+        Dim sType As String
 
-        nType = GetDelimitedWord(tvFolders.SelectedNode.Tag, 1, ":")
+        sType = GetDelimitedWord(tvFolders.SelectedNode.Tag, 1, ":")
 
-        If nType = "Folder" Then
+        If sType = "Folder" Then
             cmdOK.Enabled = True
         Else
             cmdOK.Enabled = False

@@ -7,15 +7,15 @@ Public Class frmKeyParameter
     Dim UserCancel As Boolean = True
 
     ''' <summary>
-    ''' Returns the value chosen or typed for parameter sKey of oRpt, starting from sValue; an empty
+    ''' Returns the value chosen or typed for parameter sKeyParameter of oRpt, starting from sValue; an empty
     ''' string on cancel.
     ''' </summary>
-    Public Function _GetParameterValue(ByVal oRpt As CRAXDRT.Report, ByVal sKey As String, ByVal sValue As String) As String
-        Label1.Text = "Value of the key parameter '" & sKey & "'"
+    Public Function _GetParameterValue(ByVal oRpt As CRAXDRT.Report, ByVal sKeyParameter As String, ByVal sValue As String) As String
+        Label1.Text = "Value of the key parameter '" & sKeyParameter & "'"
 
         Try
             For Each oPar As CRAXDRT.ParameterFieldDefinition In oRpt.ParameterFields
-                If oPar.ParameterFieldName = sKey Then
+                If oPar.ParameterFieldName = sKeyParameter Then
                     For I As Integer = 1 To oPar.NumberOfDefaultValues
                         cmbValue.Items.Add(Convert.ToString(oPar.GetNthDefaultValue(I)))
                     Next

@@ -89,7 +89,7 @@ Partial Public Class frmMain
         Dim oItem As DevComponents.DotNetBar.LabelItem = CType(DotNetBarManager1.GetItem("item_925"), DevComponents.DotNetBar.LabelItem)
 
         ' The label takes today's date once at load and is not updated later.
-        oItem.Text = CDate(Now).Date
+        oItem.Text = Now.Date
 
         ' The shared oWindow array must have a slot at index nWindowCount before the new
         ' window is stored there; Preserve keeps any windows already in it.
