@@ -1018,7 +1018,7 @@ Module MarsGlobal
                 Case "email"
                     If DoNotEmail = True Then Exit Sub
 
-                    Dim s As New clsMarsMessaging
+                    Dim oMsg As New clsMarsMessaging
                     Dim oMail As String
 
                     oMail = curReg._ReadRegistry(Registry.LocalMachine, sKey, _
@@ -1027,13 +1027,13 @@ Module MarsGlobal
                     If oMail.Length = 0 Then
                         Exit Sub
                     Else
-                        oMail = s.ResolveEmailAddress(oMail)
+                        oMail = oMsg.ResolveEmailAddress(oMail)
                     End If
 
                     If MailType = MarsGlobal.gMailType.MAPI Then
-                        s.SendMAPI(oMail, "CRD Error Alert", sFinal)
+                        oMsg.SendMAPI(oMail, "CRD Error Alert", sFinal)
                     ElseIf MailType = MarsGlobal.gMailType.SMTP Or MailType = MarsGlobal.gMailType.CRDMAIL Then
-                        s.SendSMTP(oMail, "CRD Error Alert", sFinal)
+                        oMsg.SendSMTP(oMail, "CRD Error Alert", sFinal)
                     End If
                 Case "both"
                     iFinal = sAppPath & "crderror.log"
@@ -1041,7 +1041,7 @@ Module MarsGlobal
 
                     If DoNotEmail = True Then Exit Sub
 
-                    Dim s As New clsMarsMessaging
+                    Dim oMsg As New clsMarsMessaging
                     Dim oMail As String
 
                     oMail = curReg._ReadRegistry(Registry.LocalMachine, sKey, _
@@ -1050,14 +1050,14 @@ Module MarsGlobal
                     If oMail.Length = 0 Then
                         Exit Sub
                     Else
-                        oMail = s.ResolveEmailAddress(oMail)
+                        oMail = oMsg.ResolveEmailAddress(oMail)
                     End If
 
                     If MailType = MarsGlobal.gMailType.MAPI Then
-                        s.SendMAPI(oMail, "CRD Error Alert", sFinal)
+                        oMsg.SendMAPI(oMail, "CRD Error Alert", sFinal)
                     ElseIf MailType = MarsGlobal.gMailType.SMTP Or MailType = MarsGlobal.gMailType.CRDMAIL Then
                         'current smtp class causes general failures
-                        s.SendSMTP(oMail, "CRD Error Alert", sFinal)
+                        oMsg.SendSMTP(oMail, "CRD Error Alert", sFinal)
                     End If
 
             End Select
@@ -1089,7 +1089,7 @@ Module MarsGlobal
             If nErrorByMail = 1 Then
                 If DoNotEmail = True Then Exit Sub
 
-                Dim s As New clsMarsMessaging
+                Dim oMsg As New clsMarsMessaging
                 Dim oMail As String
 
                 oMail = curReg._ReadRegistry(Registry.LocalMachine, sKey, _
@@ -1098,20 +1098,20 @@ Module MarsGlobal
                 If oMail.Length = 0 Then
                     Exit Sub
                 Else
-                    oMail = s.ResolveEmailAddress(oMail)
+                    oMail = oMsg.ResolveEmailAddress(oMail)
                 End If
 
                 If oMail.Length > 0 Then
                     If MailType = MarsGlobal.gMailType.MAPI Then
-                        s.SendMAPI(oMail, "CRD Error Alert", sFinal)
+                        oMsg.SendMAPI(oMail, "CRD Error Alert", sFinal)
                     ElseIf MailType = MarsGlobal.gMailType.SMTP Or MailType = MarsGlobal.gMailType.CRDMAIL Then
-                        s.SendSMTP(oMail, "CRD Error Alert", sFinal)
+                        oMsg.SendSMTP(oMail, "CRD Error Alert", sFinal)
                     End If
 
                 End If
             End If
             If nErrorBySMS = 1 Then
-                Dim s As New clsMarsMessaging
+                Dim oMsg As New clsMarsMessaging
                 Dim oMail As String
 
                 oMail = curReg._ReadRegistry(Registry.LocalMachine, sKey, _
@@ -1120,11 +1120,11 @@ Module MarsGlobal
                 If oMail.Length = 0 Then
                     Exit Sub
                 Else
-                    oMail = s.ResolveEmailAddress(oMail)
+                    oMail = oMsg.ResolveEmailAddress(oMail)
                 End If
 
                 If oMail.Length > 0 Then
-                    s.SendSMS(oMail, sFinal)
+                    oMsg.SendSMS(oMail, sFinal)
                 End If
             End If
 

@@ -23,7 +23,7 @@ Public Class clsFolders
     Public Sub ExecuteFolder(ByVal nFolderID As Integer)
 
         Dim oData As New clsMarsData
-        Dim oRpt As New clsMarsReport
+        Dim oReport As New clsMarsReport
         Dim oRs As ADODB.Recordset
         Dim SQL As String
         Dim sCon As String
@@ -56,7 +56,7 @@ Public Class clsFolders
         oRs = oData._GetData("SELECT ReportID FROM ReportAttr WHERE Dynamic = 0 AND Parent =" & nFolderID, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         Do While oRs.EOF = False
-            oRpt._RunSingleSchedule(oRs(0).Value, False, False, "", "")
+            oReport._RunSingleSchedule(oRs(0).Value, False, False, "", "")
 
             oRs.MoveNext()
         Loop
@@ -68,7 +68,7 @@ Public Class clsFolders
         oRs = oData._GetData("SELECT ReportID FROM ReportAttr WHERE Dynamic = 1 AND Parent =" & nFolderID, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         Do While oRs.EOF = False
-            oRpt._RunDynamicSchedule(oRs(0).Value, False)
+            oReport._RunDynamicSchedule(oRs(0).Value, False)
             oRs.MoveNext()
         Loop
         oRs.Close()
@@ -79,7 +79,7 @@ Public Class clsFolders
         oRs = oData._GetData("SELECT PackID FROM PackageAttr" & sWhere, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         While oRs.EOF = False
-            oRpt._RunPackageSchedule(oRs(0).Value, False, "", 0)
+            oReport._RunPackageSchedule(oRs(0).Value, False, "", 0)
             oRs.MoveNext()
         End While
 

@@ -244,11 +244,11 @@ Partial Public Class frmDestinationSelect
     ''' Hands the current target box to clsMarsMessaging, which fills it from Outlook addresses.
     ''' </summary>
     Private Sub mnuMAPI_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuMAPI.Click
-        Dim clsMAPI As clsMarsMessaging
+        Dim oMsg As clsMarsMessaging
 
 
-        clsMAPI = New clsMarsMessaging
-        clsMAPI.OutlookAddresses(oField)
+        oMsg = New clsMarsMessaging
+        oMsg.OutlookAddresses(oField)
     End Sub
 
     Private Sub mnuMARS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuMARS.Click

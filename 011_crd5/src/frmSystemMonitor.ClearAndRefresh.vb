@@ -29,7 +29,7 @@ Partial Public Class frmSystemMonitor
     ''' <summary>
     ''' Redraws the single (REPORT) history tree in ascending or descending order from optSingleAsc.
     ''' As with the other refresh buttons, the filter flag is fixed at False, while
-    ''' chkSingleSort_CheckedChanged passes the checkbox state instead.
+    ''' chkSingleFilter_CheckedChanged passes the checkbox state instead.
     ''' </summary>
     Private Sub cmdSingleRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSingleRefresh.Click
         If optSingleAsc.Checked = True Then
@@ -48,7 +48,7 @@ Partial Public Class frmSystemMonitor
     ''' then all AUTOMATION history is deleted and the refresh handler is called directly, so the
     ''' tree is redrawn from the now empty history with the current sort direction.
     ''' </summary>
-    Private Sub cmdAutoClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAutoClear.Click
+    Private Sub mnuAutoClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAutoClear.Click
         Dim ans As DialogResult
 
         ans = MessageBox.Show("Delete all Automation Schedules' history?", Application.ProductName, _
@@ -142,8 +142,8 @@ Partial Public Class frmSystemMonitor
 
     ''' <summary>
     ''' Adds a refresh schedule for the selected tree node. The node's Tag must be "type:number";
-    ''' for example "report:42" gives sObjectType "report" and nEvery 42. Despite its name, nEvery
-    ''' ends up in the ObjectID column, while the repeat count comes from txtzRpt.
+    ''' for example "report:42" gives sObjectType "report" and nObjectID 42. nObjectID
+    ''' goes into the ObjectID column, while the repeat count comes from txtzRpt.
     ''' </summary>
     Private Sub cmdAddSchedule_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddSchedule.Click
         If tvObjects.SelectedNode Is Nothing Then Exit Sub
@@ -152,15 +152,15 @@ Partial Public Class frmSystemMonitor
         Dim sValues As String
         Dim sSQL As String
         Dim sCols As String
-        Dim nEvery As Integer
+        Dim nObjectID As Integer
         Dim sFrequency As String
         Dim oItem As ListViewItem
-        Dim sStartDate As DateTime
+        Dim dStartDate As DateTime
 
         Dim sObjectType As String
 
         sObjectType = tvObjects.SelectedNode.Tag.Split(":")(0)
-        nEvery = CType(tvObjects.SelectedNode.Tag.Split(":")(1), Integer)
+        nObjectID = CType(tvObjects.SelectedNode.Tag.Split(":")(1), Integer)
 
         ' The type match ignores case. Any type other than folder, desktop, report or package gets
         ' a warning and exits before anything is written.
@@ -180,7 +180,7 @@ Partial Public Class frmSystemMonitor
 
                 ' The start is today's date joined to the time of day from dtRunTime. That text is
                 ' converted implicitly when it is assigned to the DateTime variable.
-                sStartDate = ConDate(Now.Date) & " " & ConTime(Me.dtRunTime.Value)
+                dStartDate = ConDate(Now.Date) & " " & ConTime(Me.dtRunTime.Value)
             Case Else
                 MessageBox.Show("The selected object does not require refreshing. Please select a folder, report or package", _
                 Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -199,9 +199,9 @@ Partial Public Class frmSystemMonitor
         ' with Daily checked, this builds nID,'report','Daily','Sales',42, with the next run,
         ' repeat count and start time appended on the next line.
         sValues = nID & ",'" & sObjectType & "','" & sFrequency & "','" & SQLPrepare(Me.tvObjects.SelectedNode.Text) & "'," & _
-        nEvery
+        nObjectID
 
-        sValues = sValues & ",'" & ConDateTime(sStartDate) & "'," & txtzRpt.Value & ",'" & ConTime(dtRunTime.Value) & "'"
+        sValues = sValues & ",'" & ConDateTime(dStartDate) & "'," & txtzRpt.Value & ",'" & ConTime(dtRunTime.Value) & "'"
 
         sSQL = "INSERT INTO  RefresherAttr (" & sCols & ") VALUES (" & sValues & ")"
 
@@ -217,7 +217,7 @@ Partial Public Class frmSystemMonitor
                 .Add(tvObjects.SelectedNode.Text)
                 .Add(sFrequency)
                 .Add("")
-                .Add(sStartDate)
+                .Add(dStartDate)
                 .Add(txtzRpt.Value)
             End With
 
@@ -362,10 +362,9 @@ Partial Public Class frmSystemMonitor
     End Sub
 
     ''' <summary>
-    ''' Handles chkSingleFilter despite the method name. It redraws single history with the current
-    ''' direction and the checkbox state as the filter.
+    ''' Redraws single history with the current direction and the checkbox state as the filter.
     ''' </summary>
-    Private Sub chkSingleSort_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSingleFilter.CheckedChanged
+    Private Sub chkSingleFilter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSingleFilter.CheckedChanged
         If optSingleDesc.Checked = True Then
             oSchedule._DrawScheduleHistory(tvSingle, clsMarsScheduler.enScheduleType.REPORT, 0, " DESC ", Me.chkSingleFilter.Checked)
         Else
@@ -623,7 +622,7 @@ Partial Public Class frmSystemMonitor
     ''' loop is inside the Try, an exception stops the remaining items, and AppStatus(False) still
     ''' runs in Finally.
     ''' </summary>
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExecute.Click
+    Private Sub mnuExecute_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExecute.Click
         Dim SQL As String
         Dim sType As String
         Dim oRs As ADODB.Recordset

@@ -601,11 +601,11 @@ Partial Public Class frmSystemMonitor
 
     Private Sub lsvTaskManager_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lsvTaskManager.SelectedIndexChanged
         If Me.lsvTaskManager.SelectedItems.Count > 0 Then
-            ' oPersist keeps the text of the first selected row, and is empty when nothing is
+            ' sPersist keeps the text of the first selected row, and is empty when nothing is
             ' selected.
-            oPersist = Me.lsvTaskManager.SelectedItems(0).Text
+            sPersist = Me.lsvTaskManager.SelectedItems(0).Text
         Else
-            oPersist = String.Empty
+            sPersist = String.Empty
         End If
     End Sub
 #End Region
@@ -644,7 +644,7 @@ Partial Public Class frmSystemMonitor
     ''' Wired to the mnuPackageClear menu item. After confirmation, it clears all package history
     ''' through _DeleteAllHistory, then refreshes through cmdPackRefresh_Click.
     ''' </summary>
-    Private Sub cmdPackClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPackageClear.Click
+    Private Sub mnuPackageClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPackageClear.Click
         Dim oRes As DialogResult
 
         oRes = MessageBox.Show("Delete all Package history?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)

@@ -252,11 +252,11 @@ Partial Public Class frmSystemMonitor
             Next
 
             Try
-                ' Selects the first row whose text equals oPersist. If oPersist is Nothing,
+                ' Selects the first row whose text equals sPersist. If sPersist is Nothing,
                 ' .Length throws and the Catch skips the reselection.
-                If oPersist.Length > 0 Then
+                If sPersist.Length > 0 Then
                     For Each oItem In lsvTaskManager.Items
-                        If oItem.Text = oPersist Then
+                        If oItem.Text = sPersist Then
                             oItem.Selected = True
                             Exit For
                         End If

@@ -113,7 +113,7 @@ Partial Public Class frmSystemMonitor
     ''' A String field starts as Nothing, so calling its members before it is assigned throws a
     ''' NullReferenceException.
     ''' </summary>
-    Dim oPersist As String
+    Dim sPersist As String
     Dim oSchedule As New clsMarsScheduler
     ''' <summary>
     ''' Starts False on every new instance, and nothing in the constructor sets it.

@@ -18,7 +18,7 @@ Partial Public Class frmWindow
 		Dim oPoint As Point
 		Dim nSourceID As Integer
 		Dim oSourceNode As TreeNode
-		Dim nParentType As Integer
+		Dim nParentID As Integer
 		Dim sParentType As String
 		Dim sSourceType As String
 		Dim sSQL As String
@@ -47,12 +47,12 @@ Partial Public Class frmWindow
 
 				sParentType = oNode.Tag.split(":")(0)
 
-				' nParentType gets the numeric part of the target's tag, which is the ID written
+				' nParentID gets the numeric part of the target's tag, which is the ID written
 				' as the new Parent.
-				nParentType = oNode.Tag.split(":")(1)
+				nParentID = oNode.Tag.split(":")(1)
 
 				'see if this is allowed within the sys
-				If oUI._IsNotChild(nSourceID, nParentType) = False Then
+				If oUI._IsNotChild(nSourceID, nParentID) = False Then
 					' When _IsNotChild returns False, the move is dropped and the view is rebuilt.
 					Me.ResetTreeviewNodeColor()
 					oUI._RefreshView(Me)
@@ -73,14 +73,14 @@ Partial Public Class frmWindow
 					Case "folder"
 						' A folder may land only on a folder or the desktop; one dropped on a node
 						' with its own ID is ignored rather than made its own parent.
-						If nSourceID = nParentType OrElse (sParentType.ToLower <> "folder" And sParentType.ToLower <> "desktop") Then
+						If nSourceID = nParentID OrElse (sParentType.ToLower <> "folder" And sParentType.ToLower <> "desktop") Then
 							ResetTreeviewNodeColor(oNode)
 							oUI._RefreshView(Me)
 							Exit Sub
 						End If
 						' For example, folder 7 dropped on "folder:3" gives "UPDATE Folders SET
 						' Parent =3 WHERE FolderID =7".
-						sSQL = "UPDATE Folders SET Parent =" & nParentType _
+						sSQL = "UPDATE Folders SET Parent =" & nParentID _
 						& " WHERE FolderID =" & nSourceID
 					Case "package"
 						' A package may land only on a folder, which also refuses a drop on itself.
@@ -90,7 +90,7 @@ Partial Public Class frmWindow
 							Exit Sub
 						End If
 
-						sSQL = "UPDATE PackageAttr SET Parent =" & nParentType _
+						sSQL = "UPDATE PackageAttr SET Parent =" & nParentID _
 						& " WHERE PackID =" & nSourceID
 					' Tree nodes of any other type cannot be moved by dragging in the tree.
 					Case Else
@@ -135,13 +135,13 @@ Partial Public Class frmWindow
 
 				sParentType = oNode.Tag.Split(":")(0)
 
-				nParentType = oNode.Tag.Split(":")(1)
+				nParentID = oNode.Tag.Split(":")(1)
 
 				sSourceType = lsv.Tag.Split(":")(0)
 				nSourceID = lsv.Tag.Split(":")(1)
 
 				'see if this is allowed within the sys
-				If oUI._IsNotChild(nSourceID, nParentType) = False Then
+				If oUI._IsNotChild(nSourceID, nParentID) = False Then
 					Me.ResetTreeviewNodeColor()
 					oUI._RefreshView(Me)
 					Exit Sub
@@ -162,24 +162,24 @@ Partial Public Class frmWindow
 
 				Select Case sSourceType.ToLower
 					Case "folder"
-						If nSourceID = nParentType Then
+						If nSourceID = nParentID Then
 							Me.ResetTreeviewNodeColor()
 							oUI._RefreshView(Me)
 							Exit Sub
 						End If
-						sSQL = "UPDATE Folders SET Parent =" & nParentType _
+						sSQL = "UPDATE Folders SET Parent =" & nParentID _
 						& " WHERE FolderID =" & nSourceID
 					Case "report"
-						sSQL = "UPDATE ReportAttr SET Parent =" & nParentType _
+						sSQL = "UPDATE ReportAttr SET Parent =" & nParentID _
 						& " WHERE ReportID =" & nSourceID
 					Case "package"
-						sSQL = "UPDATE PackageAttr SET Parent =" & nParentType _
+						sSQL = "UPDATE PackageAttr SET Parent =" & nParentID _
 					& " WHERE PackID =" & nSourceID
 					Case "event"
-						sSQL = "UPDATE EventAttr SET Parent =" & nParentType _
+						sSQL = "UPDATE EventAttr SET Parent =" & nParentID _
 						& " WHERE EventID =" & nSourceID
 					Case "automation"
-						sSQL = "UPDATE AutomationAttr SET Parent =" & nParentType _
+						sSQL = "UPDATE AutomationAttr SET Parent =" & nParentID _
 						& " WHERE AutoID =" & nSourceID
 					' Exit Sub skips the cleanup after the Try block, so the colour reset happens
 					' here.

@@ -277,36 +277,36 @@ Partial Public Class frmWindow
 
         Dim oPack As New clsMarsReport
         Dim nNewID As Integer
-        Dim nNewPackID As Integer
+        Dim nParent As Integer
 
         ' If the folder tree's selected node is a folder, its ID is used; any other node makes the
         ' user pick a folder, and element 1 of the returned array is taken as the ID.
         Select Case tvFolders.SelectedNode.Tag.SPlit(":")(0).ToString.ToLower
             Case "folder"
-                nNewPackID = GetDelimitedWord(tvFolders.SelectedNode.Tag, 2, ":")
+                nParent = GetDelimitedWord(tvFolders.SelectedNode.Tag, 2, ":")
             Case Else
                 Dim oFolder As New frmFolders
                 Dim sFolder() As String
 
                 sFolder = oFolder._GetFolder("Please select the folder")
 
-                nNewPackID = sFolder(1)
+                nParent = sFolder(1)
         End Select
 
         ' _CopyPackage returns the new package's ID; only a positive value is treated as success
         ' and opens the copy for editing.
-        nNewID = oPack._CopyPackage(gClipboard(1), nNewPackID)
+        nNewID = oPack._CopyPackage(gClipboard(1), nParent)
 
         '//select the new package
 
 
         If nNewID > 0 Then
-            Dim ep As New frmPackageProp
+            Dim oPackProp As New frmPackageProp
 
-            ep.grpReports.BringToFront()
-            ep.Label1.Text = "Reports"
+            oPackProp.grpReports.BringToFront()
+            oPackProp.Label1.Text = "Reports"
 
-            ep.EditPackage(nNewID)
+            oPackProp.EditPackage(nNewID)
 
             oUI._RefreshView(Me)
         End If

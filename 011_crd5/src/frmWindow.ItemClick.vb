@@ -242,11 +242,11 @@ Partial Public Class frmWindow
                     Call mnuTestSchedule_Click(sender, e)
                 Case "mpackageadhoc"
                     Dim sends As New frmAdhocSend
-                    Dim nReportID As Integer
+                    Dim nPackID As Integer
 
-                    nReportID = lsvWindow.SelectedItems(0).Tag.Split(":")(1)
+                    nPackID = lsvWindow.SelectedItems(0).Tag.Split(":")(1)
 
-                    sends.AdHocSend(0, nReportID)
+                    sends.AdHocSend(0, nPackID)
                 Case "mpackaddreport"
                     Call mnuPackageAdd_Click(sender, e)
                 Case "mpackstatus"

@@ -237,15 +237,15 @@ Partial Public Class frmWindow
     ''' </summary>
     Private Sub mnuSingleRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSingleRefresh.Click
         Dim nReportID As Integer
-        Dim oRpt As clsMarsReport
+        Dim oReport As clsMarsReport
 
         If lsvWindow.SelectedItems.Count = 0 Then Return
 
         nReportID = lsvWindow.SelectedItems(0).Tag.Split(":")(1)
 
-        oRpt = New clsMarsReport
+        oReport = New clsMarsReport
 
-        If oRpt._RefreshReport(nReportID, "") = True Then
+        If oReport._RefreshReport(nReportID, "") = True Then
             MessageBox.Show("Report refreshed successfully")
         Else
             _ErrorHandle(gErrorDesc, gErrorNumber, gErrorSource, gErrorLine, "Please reselect the source reports and then try refreshing the schedule again.", False)
@@ -262,12 +262,12 @@ Partial Public Class frmWindow
         If lsvWindow.SelectedItems.Count = 0 Then Return
 
         Dim oData As New clsMarsData
-        Dim oRpt As New clsMarsReport
+        Dim oReport As New clsMarsReport
         Dim ReportCount As Integer = 1
 
         nPackID = lsvWindow.SelectedItems(0).Tag.Split(":")(1)
 
-        If oRpt._RefreshPackage(nPackID) = True Then
+        If oReport._RefreshPackage(nPackID) = True Then
             MessageBox.Show("All reports in the package have been refreshed successfully", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             oUI._BusyProgress(0, "Ready", True)
         Else

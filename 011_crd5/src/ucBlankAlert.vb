@@ -81,8 +81,8 @@ Public Class ucBlankAlert
     End Sub
 
     Private Sub mnuMAPI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMAPI.Click
-        Dim ThisAddress As New clsMarsMessaging
-        ThisAddress.OutlookAddresses(txtAlertTo)
+        Dim oMsg As New clsMarsMessaging
+        oMsg.OutlookAddresses(txtAlertTo)
     End Sub
 
     ''' <summary>
@@ -155,9 +155,9 @@ Public Class ucBlankAlert
 
     Private Sub mnuDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDatabase.Click
         On Error Resume Next
-        Dim oData As New frmDataItems
+        Dim oDataItems As New frmDataItems
 
-        oField.SelectedText = oData._GetDataItem
+        oField.SelectedText = oDataItems._GetDataItem
 
     End Sub
 

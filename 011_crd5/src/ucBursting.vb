@@ -112,13 +112,13 @@ Public Class ucBursting
         Dim SQL As String
         Dim oRs As ADODB.Recordset
         Dim oItem As ListViewItem
-        Dim clsMarsData As New clsMarsData
+        Dim oData As New clsMarsData
 
         SQL = "SELECT * FROM BurstAttr INNER JOIN DestinationAttr " & _
         "ON BurstAttr.DestinationID = DestinationAttr.DestinationID " & _
         "WHERE BurstAttr.ReportID = " & nReportID
 
-        oRs = clsMarsData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
+        oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         lsvBursting.Items.Clear()
 
@@ -166,7 +166,7 @@ Public Class ucBursting
     ''' </summary>
     Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
         Dim nDestinationID As Integer
-        Dim clsMarsData As clsMarsData
+        Dim oData As clsMarsData
         Dim SQL As String
         Dim Values As String
         Dim nBurstID As Integer
@@ -199,9 +199,9 @@ Public Class ucBursting
         ' A result of 0 stops here, before any BurstAttr row is written.
         If nDestinationID = 0 Then Exit Sub
 
-        clsMarsData = New clsMarsData
+        oData = New clsMarsData
 
-        nBurstID = clsMarsData._CreateDataID
+        nBurstID = oData._CreateDataID
 
         SQL = "BurstID,ReportID,DestinationID,GroupValue,GroupColumn"
 
@@ -211,7 +211,7 @@ Public Class ucBursting
         "'" & SQLPrepare(Me.cmbGroups.Text) & "'," & _
         "'" & SQLPrepare(Me.txtColumn.Text) & "'"
 
-        clsMarsData._InsertData("BurstAttr", SQL, Values, True)
+        oData._InsertData("BurstAttr", SQL, Values, True)
 
         ' Reloading picks up the new row's destination name and icon from the join.
         LoadAll()
@@ -220,12 +220,12 @@ Public Class ucBursting
     Private Sub cmdRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemove.Click
         If lsvBursting.SelectedItems.Count = 0 Then Exit Sub
 
-        Dim clsMarsData As New clsMarsData
+        Dim oData As New clsMarsData
 
         ' The destination is deleted first, and the burst row and list item are removed only when
         ' that write returns True. If it does not, everything stays as it was.
-        If clsMarsData._WriteData("DELETE FROM DestinationAttr WHERE DestinationID =" & Me.lsvBursting.SelectedItems(0).Tag.Split(":")(1), True, False) = True Then
-            clsMarsData._WriteData("DELETE FROM BurstAttr WHERE BurstID =" & Me.lsvBursting.SelectedItems(0).Tag.Split(":")(0), True, False)
+        If oData._WriteData("DELETE FROM DestinationAttr WHERE DestinationID =" & Me.lsvBursting.SelectedItems(0).Tag.Split(":")(1), True, False) = True Then
+            oData._WriteData("DELETE FROM BurstAttr WHERE BurstID =" & Me.lsvBursting.SelectedItems(0).Tag.Split(":")(0), True, False)
 
             Me.lsvBursting.SelectedItems(0).Remove()
 
@@ -267,14 +267,14 @@ Public Class ucBursting
     Private Sub lsvBursting_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lsvBursting.SelectedIndexChanged
         If Me.lsvBursting.SelectedItems.Count = 0 Then Return
 
-        Dim clsMarsData As New clsMarsData
+        Dim oData As New clsMarsData
         Dim nBurstID As Integer = Me.lsvBursting.SelectedItems(0).Tag.Split(":")(0)
         Dim SQL As String
         Dim oRs As ADODB.Recordset
 
         SQL = "SELECT GroupColumn FROM BurstAttr WHERE BurstID =" & nBurstID
 
-        oRs = clsMarsData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
+        oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         Try
             If oRs.EOF = False Then
@@ -321,7 +321,7 @@ Public Class ucBursting
 
         Dim Values As String
 
-        Dim ReportID As Integer = 0
+        Dim nPackID As Integer = 0
 
         ' 0 means no source destination was picked, and nothing is written.
         If SourceDestID = 0 Then Exit Sub
@@ -342,7 +342,7 @@ Public Class ucBursting
         Dim sVals As String = DestID & ",DestinationType," & _
         "SendTo,CC,BCC,Subject,Message,Extras,OutputPath,PrinterName,PrinterDriver," & _
         "PrinterPort,Orientation,PageFrom,PageTo,Copies,[Collate]," & _
-        Me.nReportID & "," & ReportID & _
+        Me.nReportID & "," & nPackID & _
         ",FTPServer,FTPUserName,FTPPassword,FTPPath,DestinationName,OutputFormat,CustomExt," & _
         "AppendDateTime,DateTimeFormat,CustomName,IncludeAttach,Compress,Embed,MailFormat,HTMLSplit," & _
         "DeferDelivery,DeferBy"

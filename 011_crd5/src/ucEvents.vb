@@ -17,27 +17,27 @@ Partial Public Class ucEvents
     ''' groups sit at the same location (8,56), so exactly one set of details shows at a time.
     ''' </summary>
     Private Sub cmbcondition_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbcondition.SelectedIndexChanged
-        Dim gName As String
+        Dim sGroupName As String
         Dim ctl As GroupBox
 
         ' The texts compared here are the lowercase forms of the cmbcondition items. Likewise,
-        ' gName must be the lowercase Name of a group. If either side is renamed, nothing matches
+        ' sGroupName must be the lowercase Name of a group. If either side is renamed, nothing matches
         ' and every group stays hidden.
         Select Case cmbcondition.Text.ToLower
             Case "file exists"
-                gName = "grpfile"
+                sGroupName = "grpfile"
             Case "database record exists"
-                gName = "grpdatabase"
+                sGroupName = "grpdatabase"
             Case "file has been modified"
-                gName = "grpfilemod"
+                sGroupName = "grpfilemod"
             Case "window is present"
-                gName = "grpwindow"
+                sGroupName = "grpwindow"
             Case "process exists"
-                gName = "grpprocess"
+                sGroupName = "grpprocess"
             Case "unread email is present"
-                gName = "grpemail"
+                sGroupName = "grpemail"
             Case "database record has changed"
-                gName = "grpdbchange"
+                sGroupName = "grpdbchange"
         End Select
 
         Try
@@ -47,7 +47,7 @@ Partial Public Class ucEvents
             ' added to grpMain.Controls before those controls, so the loop visits every group
             ' first.
             For Each ctl In grpMain.Controls
-                If ctl.Name.ToLower = gName Then
+                If ctl.Name.ToLower = sGroupName Then
                     ctl.Visible = True
                 Else
                     ctl.Visible = False
@@ -340,10 +340,10 @@ Partial Public Class ucEvents
     ''' is read.
     ''' </summary>
     Private Sub mnuDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDatabase.Click
-        Dim oData As New frmDataItems
+        Dim oDataItems As New frmDataItems
         Dim sVal As String
 
-        sVal = oData._GetDataItem
+        sVal = oDataItems._GetDataItem
 
         If sVal.Length > 0 Then
             txtPath.SelectedText = sVal

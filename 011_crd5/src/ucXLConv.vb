@@ -54,10 +54,10 @@ Public Class ucXLConv
         Return True
     End Function
 
-    Private Sub _CopySheet(ByVal sFile As String, ByVal sSheetName As String, ByVal sOuputFile As String)
+    Private Sub _CopySheet(ByVal sFile As String, ByVal sSheetName As String, ByVal sOutputFile As String)
         XLConv.Key = "XLSCONVERTERX-LICENSE-KEY"
         ' The copied sheet keeps its source name; the returned value is unused.
-        Dim lFile As Long = XLConv.CopySheet(sFile, sSheetName, sOuputFile, sSheetName, "", "lastlast", 0)
+        Dim lFile As Long = XLConv.CopySheet(sFile, sSheetName, sOutputFile, sSheetName, "", "lastlast", 0)
     End Sub
     Private Sub ucXLConv_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         XLConv.Key = "XLSCONVERTERX-LICENSE-KEY"
