@@ -6,7 +6,7 @@ Imports System.Diagnostics
 Imports System.Threading
 ''' <summary>
 ''' Keeps crd5.exe running as a hidden child process, started with -hide from the same folder as
-''' this executable, and keeps a handle to it in sProc. Load starts the child and turns on Timer1.
+''' this executable, and keeps a handle to it in oCRDProc. Load starts the child and turns on Timer1.
 ''' Each tick of Timer1 restarts the child if it has exited, and first runs a database compaction
 ''' when the registry asks for one. Settings are read from and written to the key in gsKey under
 ''' HKEY_LOCAL_MACHINE through ReadRegistry and SaveRegistry. tmKiller replaces this instance with a
@@ -15,7 +15,7 @@ Imports System.Threading
 ''' </summary>
 Public Class frmMain
     Dim gsKey As String = "Software\SelreTor\CRD"
-    Dim sProc As Process
+    Dim oCRDProc As Process
 
 	Public Sub New()
 		MyBase.New()
@@ -32,7 +32,7 @@ Public Class frmMain
 		' count below normally sees only one copy.
 		Thread.Sleep(5000)
 		If (Process.GetProcessesByName(Diagnostics.Process.GetCurrentProcess.ProcessName).Length > 1) Then End
-		Me.sProc = New Process
+		Me.oCRDProc = New Process
 		Me.ShowInTaskbar = False
 		Me.Visible = False
         Dim sPath As String = Application.ExecutablePath
@@ -41,7 +41,7 @@ Public Class frmMain
         sPath = Replace(sPath, "crd5app.exe", "crd5.exe")
 		Dim sParams As String = "-hide"
 		Try
-			With sProc
+			With oCRDProc
 				.EnableRaisingEvents = True
 				.StartInfo.FileName = sPath
 				.StartInfo.Arguments = sParams
@@ -69,14 +69,14 @@ Public Class frmMain
 			bCompactDB = Convert.ToBoolean(ReadRegistry(Registry.LocalMachine, Me.gsKey, "AutoCompact", 0))
 			If bCompactDB = True Then
 				Dim dLastCompact As Date
-				Dim sLastCompact As String
+				Dim sNextCompact As String
 				' CompactDue is converted to a Date implicitly, which Option Strict Off allows.
 				dLastCompact = ReadRegistry(Registry.LocalMachine, Me.gsKey, "CompactDue", "")
 				If (dLastCompact <= Date.Now) Then
 					'Compact the database
 					Dim prcChck As Process
 					Dim prc As Process()
-					' Every crd5 process is killed, not only sProc, before the database files are
+					' Every crd5 process is killed, not only oCRDProc, before the database files are
 					' copied and replaced.
 					prc = Process.GetProcessesByName("crd5")
 					For Each prcChck In prc
@@ -84,33 +84,33 @@ Public Class frmMain
 						prcChck.WaitForExit()
 					Next
 					' Under Mono the name lookup does not find crd5.exe, which runs as mono-sgen.
-					If Not sProc.HasExited Then sProc.Kill() : sProc.WaitForExit()
+					If Not oCRDProc.HasExited Then oCRDProc.Kill() : oCRDProc.WaitForExit()
 					_CompactSystem()
 					' The next due time is the first time after now that is a whole number of days
 					' after the old due time, and keeps its time of day: 03:15 becomes 03:15 on a
 					' later day.
 					Dim tNextCompact As Date = dLastCompact.AddDays(System.Math.Floor((Date.Now - dLastCompact).TotalDays) + 1)
-					sLastCompact = tNextCompact.ToString("yyyy-MM-dd") & " " & dLastCompact.ToString("HH:mm")
-					SaveRegistry(Registry.LocalMachine, Me.gsKey, "CompactDue", sLastCompact)
+					sNextCompact = tNextCompact.ToString("yyyy-MM-dd") & " " & dLastCompact.ToString("HH:mm")
+					SaveRegistry(Registry.LocalMachine, Me.gsKey, "CompactDue", sNextCompact)
 				End If
 			End If
 		Catch
 		End Try
 
 		Try
-			' sProc was killed during compaction, so it is restarted here in the same tick.
-			If (sProc.HasExited) Then sProc.Start()
+			' oCRDProc was killed during compaction, so it is restarted here in the same tick.
+			If (oCRDProc.HasExited) Then oCRDProc.Start()
 		Catch ex As Exception
 			' If HasExited or Start throws, a new Process with the same file and the -hide
-			' argument replaces sProc.
-			sProc = Nothing
-			sProc = New Process
+			' argument replaces oCRDProc.
+			oCRDProc = Nothing
+			oCRDProc = New Process
 			Me.ShowInTaskbar = False
 			Me.Visible = False
 			Dim sPath As String = Application.ExecutablePath
 			sPath = Replace(sPath, "crd5app.exe", "crd5.exe")
 			Dim sParams As String = "-hide"
-			With sProc
+			With oCRDProc
 				.EnableRaisingEvents = True
 				.StartInfo.FileName = sPath
 				.StartInfo.Arguments = sParams
@@ -129,7 +129,7 @@ Public Class frmMain
 		Dim sPath As String = Application.ExecutablePath
 		sPath = Replace(sPath, "crd5app.exe", "crd5.exe")
 		Try
-			' This copy gets no -hide argument and is not kept in sProc, so the timer never
+			' This copy gets no -hide argument and is not kept in oCRDProc, so the timer never
 			' restarts it.
 			Process.Start(sPath)
 		Catch ex As Exception
@@ -165,7 +165,6 @@ Public Class frmMain
 		' Nothing is stored as an empty string. The key is created when it is missing, and any
 		' failure returns False.
 		If Value Is Nothing Then Value = ""
-		Dim _Value As Object = Value
 		Try
 			Dim rk As RegistryKey
 			rk = ParentKey.OpenSubKey(SubKey, True)
@@ -173,7 +172,7 @@ Public Class frmMain
 				rk = ParentKey
 				rk = rk.CreateSubKey(SubKey)
 			End If
-			rk.SetValue(ValueName, _Value)
+			rk.SetValue(ValueName, Value)
 			rk.Close()
 			Return True
 		Catch ex As Exception
@@ -207,25 +206,25 @@ Public Class frmMain
 	''' </summary>
 	Private Sub tmKiller_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmKiller.Elapsed
 		On Error Resume Next
-		If (sProc.HasExited = False) Then
-			sProc.Kill()
+		If (oCRDProc.HasExited = False) Then
+			oCRDProc.Kill()
 		End If
 		Dim sAppName As String = Application.ExecutablePath
-		Dim sExeName As New Process
-		sExeName.StartInfo.FileName = sAppName
+		Dim oNewProc As New Process
+		oNewProc.StartInfo.FileName = sAppName
 		Me.systray.Visible = False
-		sExeName.Start()
+		oNewProc.Start()
 		End
 	End Sub
 
     Public Sub _CompactSystem()
-        Dim strSourceFile As String
+        Dim sAppPath As String
         Dim ObjJetEngine As JRO.JetEngine
         Dim strConnectionInfo As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
         Dim sKey As String = "Software\SelreTor\CRD"
-        strSourceFile = Application.StartupPath
-        If Not strSourceFile.EndsWith("\") Then
-            strSourceFile = strSourceFile & "\"
+        sAppPath = Application.StartupPath
+        If Not sAppPath.EndsWith("\") Then
+            sAppPath = sAppPath & "\"
         End If
         Dim sCompact As String = Me.ReadRegistry(Registry.LocalMachine, sKey, "CRDService", "NONE")
         Try
@@ -233,27 +232,27 @@ Public Class frmMain
 
             ' Files left by an earlier run are removed, because File.Copy throws when the target
             ' file exists.
-            If System.IO.File.Exists(strSourceFile & "crdlive.bak") Then
-                System.IO.File.Delete(strSourceFile & "crdlive.bak")
+            If System.IO.File.Exists(sAppPath & "crdlive.bak") Then
+                System.IO.File.Delete(sAppPath & "crdlive.bak")
             End If
-            If System.IO.File.Exists(strSourceFile & "temp.tmp") Then
-                System.IO.File.Delete(strSourceFile & "temp.tmp")
+            If System.IO.File.Exists(sAppPath & "temp.tmp") Then
+                System.IO.File.Delete(sAppPath & "temp.tmp")
             End If
-            If System.IO.File.Exists(strSourceFile & "temp1.tmp") Then
-                System.IO.File.Delete(strSourceFile & "temp1.tmp")
+            If System.IO.File.Exists(sAppPath & "temp1.tmp") Then
+                System.IO.File.Delete(sAppPath & "temp1.tmp")
             End If
             ' crdlive.bak keeps the copy taken before compacting. Jet compacts temp.tmp into
             ' temp1.tmp, which then replaces crdlive.dat. On failure crdlive.bak is put back when
             ' crdlive.dat is gone.
-            System.IO.File.Copy(strSourceFile & "crdlive.dat", strSourceFile & "crdlive.bak")
-            System.IO.File.Copy(strSourceFile & "crdlive.dat", strSourceFile & "temp.tmp")
-            ObjJetEngine.CompactDatabase(strConnectionInfo & strSourceFile & "temp.tmp", strConnectionInfo & strSourceFile & "temp1.tmp")
-            System.IO.File.Delete(strSourceFile & "temp.tmp")
-            System.IO.File.Delete(strSourceFile & "crdlive.dat")
-            System.IO.File.Move(strSourceFile & "temp1.tmp", strSourceFile & "crdlive.dat")
+            System.IO.File.Copy(sAppPath & "crdlive.dat", sAppPath & "crdlive.bak")
+            System.IO.File.Copy(sAppPath & "crdlive.dat", sAppPath & "temp.tmp")
+            ObjJetEngine.CompactDatabase(strConnectionInfo & sAppPath & "temp.tmp", strConnectionInfo & sAppPath & "temp1.tmp")
+            System.IO.File.Delete(sAppPath & "temp.tmp")
+            System.IO.File.Delete(sAppPath & "crdlive.dat")
+            System.IO.File.Move(sAppPath & "temp1.tmp", sAppPath & "crdlive.dat")
         Catch exp As Exception
-            If Not System.IO.File.Exists(strSourceFile & "crdlive.dat") AndAlso System.IO.File.Exists(strSourceFile & "crdlive.bak") Then
-                System.IO.File.Copy(strSourceFile & "crdlive.bak", strSourceFile & "crdlive.dat")
+            If Not System.IO.File.Exists(sAppPath & "crdlive.dat") AndAlso System.IO.File.Exists(sAppPath & "crdlive.bak") Then
+                System.IO.File.Copy(sAppPath & "crdlive.bak", sAppPath & "crdlive.dat")
             End If
         End Try
     End Sub

@@ -13,17 +13,17 @@ Partial Public Class clsMarsData
     ''' a Return, so the caller gets Nothing. Callers such as _CopyRow and _UpdatePackOrder test for
     ''' that.
     ''' </summary>
-    Function _GetData(ByVal sQuery As String, Optional ByVal oLock As ADODB.CursorTypeEnum = CursorTypeEnum.adOpenForwardOnly) As ADODB.Recordset
+    Function _GetData(ByVal sQuery As String, Optional ByVal oCursorType As ADODB.CursorTypeEnum = CursorTypeEnum.adOpenForwardOnly) As ADODB.Recordset
         Dim oRs As New ADODB.Recordset
 
         Try
             If gConType <> "DAT" And RunEditor = True Then _TestConnection()
             ' For every connection type other than DAT, the cursor is forced to static whatever
-            ' oLock the caller passed. The forward-only default therefore applies only to the DAT
+            ' oCursorType the caller passed. The forward-only default therefore applies only to the DAT
             ' file.
-            If gConType <> "DAT" Then oLock = ADODB.CursorTypeEnum.adOpenStatic
+            If gConType <> "DAT" Then oCursorType = ADODB.CursorTypeEnum.adOpenStatic
 
-            oRs.Open(sQuery, gCon, oLock, LockTypeEnum.adLockReadOnly)
+            oRs.Open(sQuery, gCon, oCursorType, LockTypeEnum.adLockReadOnly)
 
             Return oRs
         Catch ex As Exception

@@ -29,13 +29,13 @@ L0:
     End Function
 
     Public Function GetDirectory(ByVal sIn As String) As String
-        Dim sPath As String
+        Dim sFileName As String
 
         On Error Resume Next
 
-        sPath = ExtractFileName(sIn)
+        sFileName = ExtractFileName(sIn)
 
-        Return sIn.Substring(0, sIn.Length - sPath.Length)
+        Return sIn.Substring(0, sIn.Length - sFileName.Length)
     End Function
 
     Public Function RemoveNull(ByVal sIn As Object) As Object

@@ -15,7 +15,7 @@ Public Class clsMarsData
     ''' The connection stays open because the returned recordset still reads through it. Any failure
     ''' in opening or querying yields Nothing, so callers must test for Nothing first.
     ''' </summary>
-    Public Function _GetData(ByVal sQuery As String, Optional ByVal oLock As CursorTypeEnum = CursorTypeEnum.adOpenForwardOnly) As Recordset
+    Public Function _GetData(ByVal sQuery As String, Optional ByVal oCursorType As CursorTypeEnum = CursorTypeEnum.adOpenForwardOnly) As Recordset
         Dim oData As Recordset = New ADODB.Recordset
 
         oCon = New ADODB.Connection
@@ -28,7 +28,7 @@ Public Class clsMarsData
 
 
             With oData
-                .Open(sQuery, oCon, oLock, _
+                .Open(sQuery, oCon, oCursorType, _
                 LockTypeEnum.adLockReadOnly)
             End With
 

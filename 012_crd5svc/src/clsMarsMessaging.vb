@@ -54,18 +54,18 @@ Public Class clsMarsMessaging
         Dim oRecips As MAPI.Recipients
         Dim NumAdd As Integer
         Dim x As Integer
-        Dim gSession As MAPI.Session
+        Dim oSession As MAPI.Session
         Dim sType As String
         Dim sProfile As String
         Dim sPassword As String
         Dim sAttach As String
         Dim rEmail() As String
-        Dim smtp As Boolean
+        Dim bRetry As Boolean
         Dim exchangeMessage As SafeMailItem
         Dim sAlias As String
         Dim sFrom As Object
         Dim sServer As String
-        Dim sUsername As String
+        Dim sService As String
         Dim oUt As MAPIUtils
 
         ' Any failure at logon, addressing, attaching or sending lands in the handler and makes
@@ -73,7 +73,7 @@ Public Class clsMarsMessaging
         ' failing step.
         Try
 
-10:         sUsername = oUI._ReadRegistry(Registry.LocalMachine, sKey, "CRDService", "")
+10:         sService = oUI._ReadRegistry(Registry.LocalMachine, sKey, "CRDService", "")
 
 20:         sProfile = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIProfile", "")
 
@@ -89,22 +89,22 @@ Public Class clsMarsMessaging
             ' value falls back to False.
             Try
 
-70:             smtp = Convert.ToBoolean(Convert.ToInt32(oUI._ReadRegistry(Registry.LocalMachine, sKey, "EmailRetry", 0)))
+70:             bRetry = Convert.ToBoolean(Convert.ToInt32(oUI._ReadRegistry(Registry.LocalMachine, sKey, "EmailRetry", 0)))
             Catch
-                smtp = False
+                bRetry = False
             End Try
 
-80:         gSession = New MAPI.Session
+80:         oSession = New MAPI.Session
 
 90:         If sType = "Single" Then
-100:            gSession.Logon(sProfile, sPassword, False, True)
+100:            oSession.Logon(sProfile, sPassword, False, True)
 110:
             Else
-120:            gSession.Logon(, , , True, , True, sServer & vbLf & sAlias)
+120:            oSession.Logon(, , , True, , True, sServer & vbLf & sAlias)
 130:
             End If
 
-140:        oSend = gSession.Outbox.Messages.Add
+140:        oSend = oSession.Outbox.Messages.Add
 
 150:        oRecips = oSend.Recipients
 
@@ -112,7 +112,7 @@ Public Class clsMarsMessaging
 
 170:        With exchangeMessage
 
-180:            sFrom = gSession.GetDefaultFolder(3).ID
+180:            sFrom = oSession.GetDefaultFolder(3).ID
 
 190:            .Fields(&HE01000B) = True
 200:            .Item = oSend
@@ -194,7 +194,7 @@ Public Class clsMarsMessaging
                 ' sending. DeliverNow then pushes outgoing mail at once, and Cleanup releases
                 ' Redemption's MAPI resources.
                 oUt = New MAPIUtils
-590:            oUt.HrSetOneProp(oSend, &HE0A0102, oUt.HrGetOneProp(gSession.GetDefaultFolder(3), &HFFF0102))
+590:            oUt.HrSetOneProp(oSend, &HE0A0102, oUt.HrGetOneProp(oSession.GetDefaultFolder(3), &HFFF0102))
 600:            .Send()
 610:            oUt.DeliverNow()
 620:            oUt.Cleanup()
@@ -213,7 +213,7 @@ Public Class clsMarsMessaging
             End Try
         Finally
             Try
-                If gSession IsNot Nothing Then gSession.Logoff()
+                If oSession IsNot Nothing Then oSession.Logoff()
             Catch
             End Try
         End Try
@@ -324,14 +324,14 @@ Public Class clsMarsMessaging
             Dim bInBody As Boolean
             Dim Success As Boolean
 
-            Dim oClean As Boolean
+            Dim bRetry As Boolean
 
             Dim nCount As Integer = 0
 
             Try
-                oClean = Convert.ToBoolean(Convert.ToInt32(oUI._ReadRegistry(Registry.LocalMachine, sKey, "EmailRetry", 0)))
+                bRetry = Convert.ToBoolean(Convert.ToInt32(oUI._ReadRegistry(Registry.LocalMachine, sKey, "EmailRetry", 0)))
             Catch
-                oClean = False
+                bRetry = False
             End Try
 
             SQL = "SELECT * FROM SendWait"
@@ -394,7 +394,7 @@ Public Class clsMarsMessaging
 
                     ' With retry on, a failed row stays queued for the next pass. With retry off,
                     ' the row is removed whatever the result.
-                    If oClean = True Then
+                    If bRetry = True Then
                         If Success = True Then
                             oData._WriteData("DELETE FROM SendWait WHERE QueueNumber =" & nID)
                         End If
@@ -422,11 +422,10 @@ Public Class clsMarsMessaging
 
         If sIn.Length = 0 Then Return String.Empty
 
-        Dim temp As String = sIn
         Dim arrValues() As String
 
         'loop through each TO value
-        For Each s As String In temp.Split(";")
+        For Each s As String In sIn.Split(";")
             If s.Length > 0 Then
                 Dim sToken As String
 
@@ -479,9 +478,9 @@ Public Class clsMarsMessaging
                         End If
 
                     Case "<[d]"
-                        Dim o As New frmDataItems
+                        Dim oItems As New frmDataItems
                         ' The whole entry, marker included, is passed to _GetDataItemValue.
-                        arrValues(intDelim) = o._GetDataItemValue(s) & ";"
+                        arrValues(intDelim) = oItems._GetDataItemValue(s) & ";"
                     Case Else
                         arrValues(intDelim) = s
                 End Select

@@ -58,9 +58,9 @@ Public Class clsMarsParser
             If nEnd = 0 Then Exit While
 
             sTemp = sIn.Substring(nStart, nEnd - nStart)
-            Dim dItems As New frmDataItems
+            Dim oItems As New frmDataItems
 
-            sValue = dItems._GetDataItemValue(sTemp)
+            sValue = oItems._GetDataItemValue(sTemp)
 
             sIn = sIn.Replace(sTemp, sValue)
         End While

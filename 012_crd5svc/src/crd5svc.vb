@@ -74,7 +74,7 @@ Public Class crd5svc
 
 #End Region
 
-    Private sProc As System.Diagnostics.Process
+    Private oCRDProc As System.Diagnostics.Process
     Private FirstRun As Boolean
     Private WorkInProgress As Boolean = False
     Public sKey As String = "Software\SelreTor\CRD"
@@ -113,7 +113,7 @@ Public Class crd5svc
         On Error Resume Next
 
         Timer.Enabled = False
-        sProc.Kill()
+        oCRDProc.Kill()
 
     End Sub
 
@@ -124,10 +124,10 @@ Public Class crd5svc
 
         Dim sArgs As String = "-hide"
 
-        sProc = New System.Diagnostics.Process
+        oCRDProc = New System.Diagnostics.Process
 
         Try
-            With sProc
+            With oCRDProc
                 .EnableRaisingEvents = True
                 .StartInfo.FileName = sPath
                 .StartInfo.Arguments = sArgs
@@ -152,12 +152,12 @@ Public Class crd5svc
             Dim doCompact As Boolean = Convert.ToBoolean(oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "AutoCompact", 0))
 
             If doCompact = True Then
-                Dim sCompactDue As Date = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CompactDue", "")
-                Dim sNextDate As String = sCompactDue.AddDays(1).ToString("yyyy-MM-dd") & " " & sCompactDue.ToString("HH:mm")
+                Dim dCompactDue As Date = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CompactDue", "")
+                Dim sNextDate As String = dCompactDue.AddDays(1).ToString("yyyy-MM-dd") & " " & dCompactDue.ToString("HH:mm")
 
                 ' Compacts only once the next due time is saved, so an account that can read the
                 ' key but not write it does not compact on every tick.
-                If sCompactDue <= Now AndAlso oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CompactDue", sNextDate) Then
+                If dCompactDue <= Now AndAlso oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CompactDue", sNextDate) Then
                     tmMailer.Stop()
                     Dim oProcess As System.Diagnostics.Process
 
@@ -165,7 +165,7 @@ Public Class crd5svc
                         oProcess.Kill()
                     Next
                     ' Under Mono the name lookup does not find crd5.exe, which runs as mono-sgen.
-                    If Not sProc.HasExited Then sProc.Kill()
+                    If Not oCRDProc.HasExited Then oCRDProc.Kill()
 
                     oUI._CompactSystem()
 
@@ -176,8 +176,8 @@ Public Class crd5svc
             tmMailer.Enabled = True
         End Try
 
-        If sProc.HasExited = True Then
-            sProc.Start()
+        If oCRDProc.HasExited = True Then
+            oCRDProc.Start()
         End If
 
         Kill_Bill()
