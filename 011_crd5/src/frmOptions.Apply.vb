@@ -235,7 +235,7 @@ Partial Public Class frmOptions
             ._SaveRegistry(oReg, sKey, "SMSSender", Me.txtSMSSender.Text)
             ' UseUnicode is stored as a Boolean rather than 1 or 0, unlike the other check
             ' boxes.
-            ._SaveRegistry(oReg, sKey, "UseUnicode", Convert.ToBoolean(Me.chkUnicode.Checked))
+            ._SaveRegistry(oReg, sKey, "UseUnicode", Me.chkUnicode.Checked)
 
             ._SaveRegistry(oReg, sKey, "CheckScheduler", Convert.ToInt32(Me.chkCheckService.Checked))
 

@@ -230,7 +230,7 @@ Partial Public Class frmOptions
                             ' the server's default timeout is used.
                             If txtSMTPUserID.Text.Length > 0 Then
                                 With oSMTPServer
-                                    .AuthMode = 1
+                                    .AuthMode = Quiksoft.EasyMail.SMTP.SMTPAuthMode.AuthLogin
                                     .Account = txtSMTPUserID.Text
                                     .Password = txtSMTPPassword.Text
                                     .Timeout = cmbSMTPTimeout.Text

@@ -329,13 +329,11 @@ Public Class frmPackWizard
         Dim SQL As String
         Dim sSpecial As String = ""
         Dim nStart As Int32 = 1
-        ' This local shadows the form's page counter and holds the new package ID used throughout
-        ' this method.
-        Dim nStep As Int32
+        Dim nPackID As Int32
 
         Dim oData As New clsMarsData
-        Dim lsv As TreeView
-        Dim ID As Long
+        Dim oTree As TreeView
+        Dim nScheduleID As Long
 
         oErr._BusyProgress(10, "Saving package data...", False)
         ' Disabling Finish stops a second click from inserting a duplicate package while saving
@@ -343,12 +341,12 @@ Public Class frmPackWizard
         Me.cmdFinish.Enabled = False
 
         '1. Create a record in the PackageAttr table
-        nStep = oData._CreateDataID()
+        nPackID = oData._CreateDataID()
 
         'here we save the Package Attributes
         SQL = "INSERT INTO PackageAttr(PackID,PackageName,Parent,Retry,AssumeFail,CheckBlank,Owner,FailOnOne,MergePDF,MergeXL," & _
         "MergePDFName,MergeXLName,DateTimeStamp,StampFormat) VALUES(" & _
-        nStep & ",'" & SQLPrepare(Me.txtName.Text) & "'," & txtFolder.Tag & "," & Me.cmbRetry.Value & _
+        nPackID & ",'" & SQLPrepare(Me.txtName.Text) & "'," & txtFolder.Tag & "," & Me.cmbRetry.Value & _
         "," & Me.cmbAssumeFail.Value & "," & Convert.ToInt32(Me.UcBlank.chkBlankReport.Checked) & _
         ",'" & SQLPrepare(gUser) & "'," & Convert.ToInt32(Me.chkFailPackage.Checked) & "," & _
         Convert.ToInt32(Me.chkMergePDF.Checked) & "," & Convert.ToInt32(Me.chkMergeXL.Checked) & ",'" & _
@@ -366,42 +364,42 @@ Public Class frmPackWizard
         oErr._BusyProgress(30, "Saving schedule data...", False)
 
         '2. Write the schedule attributes
-        ID = oData._CreateDataID()
+        nScheduleID = oData._CreateDataID()
 
         With Me.ucSet
             ' NextRun joins the start date with the RunAt time. A start date at midnight with
             ' RunAt 09:30 gives a first run on that date at 09:30.
             SQL = "INSERT INTO ScheduleAttr(ScheduleID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval," & _
-            "RepeatUntil,Status,PackID,Description,KeyWord,CalendarName) VALUES(" & ID & ",'" & _
+            "RepeatUntil,Status,PackID,Description,KeyWord,CalendarName) VALUES(" & nScheduleID & ",'" & _
             .sFrequency & "','" & ConDateTime(.StartDate.Value) & "','" & ConDateTime(.EndDate.Value) & _
             "','" & ConDate(.StartDate.Value) & " " & ConTime(.RunAt.Value) & "','" & _
             .RunAt.Value.ToShortTimeString & "'," & _
             Convert.ToInt32(.chkRepeat.Checked) & ",'" & _
             SQLPrepare(.cmbRpt.Text) & "','" & .RepeatUntil.Value.ToShortTimeString & "'," & _
-            Convert.ToInt32(.chkStatus.Checked) & "," & nStep & ",'" & _
+            Convert.ToInt32(.chkStatus.Checked) & "," & nPackID & ",'" & _
             SQLPrepare(Me.txtDesc.Text) & "','" & SQLPrepare(Me.txtKeyWord.Text) & "','" & SQLPrepare(.cmbCustom.Text) & "')"
 
             If oData._WriteData(SQL, True, False) = False Then
-                oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nStep, True, False)
+                oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nPackID, True, False)
                 oErr._BusyProgress(0, "Ready", True)
                 Me.cmdFinish.Enabled = True
                 Exit Sub
             End If
 
             ' Schedule options written under 99999 now belong to the new schedule ID.
-            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & ID & " WHERE ScheduleID = 99999", True, False)
+            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & nScheduleID & " WHERE ScheduleID = 99999", True, False)
         End With
 
         oErr._BusyProgress(50, "Saving destination data...", False)
 
         '3. Write the destions data
-        SQL = "UPDATE DestinationAttr SET ReportID =0, PackID = " & nStep & " WHERE PackID = 99999"
+        SQL = "UPDATE DestinationAttr SET ReportID =0, PackID = " & nPackID & " WHERE PackID = 99999"
 
         If oData._WriteData(SQL, True, False) = False Then
             'clear out the schedule, package and destinations record
-            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nStep, True, False)
-            oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nStep, True, False)
-            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = 99999 WHERE ScheduleID = " & ID, True, False)
+            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nPackID, True, False)
+            oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nPackID, True, False)
+            oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = 99999 WHERE ScheduleID = " & nScheduleID, True, False)
             oErr._BusyProgress(0, "Ready", True)
             Me.cmdFinish.Enabled = True
             Exit Sub
@@ -409,12 +407,12 @@ Public Class frmPackWizard
 
         ' These rows come from the PDF/Excel merge option dialogs opened by the merge checkboxes
         ' under pack ID 99999.
-        oData._WriteData("UPDATE PackageOptions SET PackID =" & nStep & " WHERE PackID = 99999", True, False)
+        oData._WriteData("UPDATE PackageOptions SET PackID =" & nPackID & " WHERE PackID = 99999", True, False)
 
         oErr._BusyProgress(50, "Saving printers...", False)
 
         ' Custom tasks are keyed by schedule ID, not package ID.
-        SQL = "UPDATE Tasks SET ScheduleID = " & ID & " WHERE ScheduleID = 99999"
+        SQL = "UPDATE Tasks SET ScheduleID = " & nScheduleID & " WHERE ScheduleID = 99999"
 
         oData._WriteData(SQL, True, False)
 
@@ -432,7 +430,7 @@ Public Class frmPackWizard
             oErr._BusyProgress(70, "Saving error handling data...", False)
             SQL = "INSERT INTO BlankReportAlert(BlankID,[Type],[To],Msg,PackID,Subject) VALUES (" & _
             oData._CreateDataID() & ",'" & sType & "','" & SQLPrepare(Me.UcBlank.txtAlertTo.Text) & _
-            "','" & SQLPrepare(Me.UcBlank.txtBlankMsg.Text) & "'," & nStep & ",'" & SQLPrepare(UcBlank.txtSubject.Text) & "')"
+            "','" & SQLPrepare(Me.UcBlank.txtBlankMsg.Text) & "'," & nPackID & ",'" & SQLPrepare(UcBlank.txtSubject.Text) & "')"
 
             oData._WriteData(SQL, True, False)
         End If
@@ -441,23 +439,23 @@ Public Class frmPackWizard
         oErr._BusyProgress(90, "Saving reports data...", False)
 
         ' Report rows added in step 4 still carry PackID 99999 until this update.
-        SQL = "UPDATE ReportAttr SET PackID = " & nStep & " WHERE PackID = 99999"
+        SQL = "UPDATE ReportAttr SET PackID = " & nPackID & " WHERE PackID = 99999"
 
         ' On failure, the package, schedule, destination and blank-alert rows for this package are
         ' deleted. Finish is re-enabled so the user can try again.
         If oData._WriteData(SQL, True, False) = False Then
             oErr._BusyProgress(0, "Ready", True)
             'clear out the schedule, package and destinations record
-            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nStep, True, False)
-            oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nStep, True, False)
-            oData._WriteData("DELETE FROM DestinationAttr WHERE PackID = " & nStep, True, False)
-            oData._WriteData("DELETE FROM BlankReportAlert WHERE PackID =" & nStep, True, False)
+            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nPackID, True, False)
+            oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nPackID, True, False)
+            oData._WriteData("DELETE FROM DestinationAttr WHERE PackID = " & nPackID, True, False)
+            oData._WriteData("DELETE FROM BlankReportAlert WHERE PackID =" & nPackID, True, False)
             Me.cmdFinish.Enabled = True
             Exit Sub
         End If
 
 
-        SQL = "UPDATE PackagedReportAttr SET PackID = " & nStep & " WHERE PackID = 99999"
+        SQL = "UPDATE PackagedReportAttr SET PackID = " & nPackID & " WHERE PackID = 99999"
 
         oData._WriteData(SQL, True, False)
         ' Report options written under destination 99999 are reset to destination 0.
@@ -467,7 +465,7 @@ Public Class frmPackWizard
         ' them.
         If gRole.ToLower <> "administrator" Then
             Dim oUser As New clsMarsUsers
-            oUser._AssignView(nStep, gUser, clsMarsUsers.enViewType.ViewPackage)
+            oUser._AssignView(nPackID, gUser, clsMarsUsers.enViewType.ViewPackage)
         End If
 
         oErr._BusyProgress(0, "Ready", True)
@@ -479,11 +477,11 @@ Public Class frmPackWizard
         On Error Resume Next
         Dim lastFolder As Integer = txtFolder.Text.Split("\").GetUpperBound(0)
 
-        lsv = oWindow(nWindowCurrent).tvFolders
+        oTree = oWindow(nWindowCurrent).tvFolders
 
         ' Selects the folder node for the stored folder ID in the current window's tree, using the
         ' "Folder:" key prefix.
-        oErr._FindNode("Folder:" & txtFolder.Tag, lsv, lsv.Nodes(0))
+        oErr._FindNode("Folder:" & txtFolder.Tag, oTree, oTree.Nodes(0))
 
         Me.Close()
 

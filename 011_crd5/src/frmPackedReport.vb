@@ -50,7 +50,7 @@ Public Class frmPackedReport
         Dim SQL As String
         Dim Rs As ADODB.Recordset
         Dim sCriteria As String
-        Dim sCount As Integer
+        Dim nCount As Integer
         Dim reportPath As String
         Dim r() As String
         Dim i As Integer
@@ -74,10 +74,10 @@ Public Class frmPackedReport
 
         Try
             If Rs.EOF = False Then
-                ' ReportTitle is stored as "count:name". For "3:Sales", word 1 gives sCount = 3
-                ' and word 2 gives "Sales" as the editable name. sCount is written back unchanged,
+                ' ReportTitle is stored as "count:name". For "3:Sales", word 1 gives nCount = 3
+                ' and word 2 gives "Sales" as the editable name. nCount is written back unchanged,
                 ' so the prefix survives a rename.
-                sCount = MarsCommon.GetDelimitedWord(Rs("reporttitle").Value, 1, ":")
+                nCount = MarsCommon.GetDelimitedWord(Rs("reporttitle").Value, 1, ":")
                 Me.txtReportName.Text = MarsCommon.GetDelimitedWord(Rs("reporttitle").Value, 2, ":")
                 Me.txtDBLocation.Text = Rs("databasepath").Value
                 Me.txtFormula.Text = MarsCommon.IsNull(Rs("selectionformula").Value, "")
@@ -269,7 +269,7 @@ Public Class frmPackedReport
             SQL = "UPDATE ReportAttr SET DatabasePath = '" & _
                     SQLPrepare(txtDBLocation.Text) & "'," & _
                     "ReportName = '" & SQLPrepare(txtReportName.Text) & "',ReportTitle = '" & _
-                    sCount & ":" & SQLPrepare(Me.txtReportName.Text) & _
+                    nCount & ":" & SQLPrepare(Me.txtReportName.Text) & _
                     "',SelectionFormula = '" & SQLPrepare(Me.txtFormula.Text) & "', UseSavedData = " & _
                     Convert.ToInt32(chkSavedData.Checked) & "," & _
                     "RptUserID = '" & SQLPrepare(.txtUserID.Text) & "'," & _
@@ -323,7 +323,7 @@ Public Class frmPackedReport
         End If
 
         ' Same shape the caller received when the report was first added, minus the ID.
-        r(0) = sCount & ":" & Me.txtReportName.Text
+        r(0) = nCount & ":" & Me.txtReportName.Text
         r(1) = Me.cmbFormat.Text
 
         Return r
@@ -337,7 +337,7 @@ Public Class frmPackedReport
     Public Function _AddReport(ByVal nCount As Integer, ByVal sFile As String, Optional ByVal nPackID As Integer = 99999) As String()
         Dim i As Integer
         Dim ReportPath As String
-        Dim Report As clsMarsReport = New clsMarsReport
+        Dim oReport As clsMarsReport = New clsMarsReport
         Dim SQL As String
         Dim sVals As String
         Dim rs As ADODB.Recordset
@@ -384,9 +384,9 @@ Public Class frmPackedReport
                     ' New rows carry the field's DiscreteOrRangeKind in Tag but no value column.
                     ' cmdOK_Click's access to the second column then throws, and it treats the
                     ' parameter as blank.
-                    For Each rpt As CRAXDRT.ParameterFieldDefinition In oRpt.ParameterFields
-                        lsvItem = Me.lsvParameters.Items.Add(rpt.ParameterFieldName)
-                        lsvItem.Tag = rpt.DiscreteOrRangeKind
+                    For Each oParField As CRAXDRT.ParameterFieldDefinition In oRpt.ParameterFields
+                        lsvItem = Me.lsvParameters.Items.Add(oParField.ParameterFieldName)
+                        lsvItem.Tag = oParField.DiscreteOrRangeKind
                     Next
                 End If
             Catch
@@ -440,7 +440,7 @@ Public Class frmPackedReport
                 SQLPrepare(_EncryptDBValue(.txtPassword.Text)) & "','" & _
                 SQLPrepare(.txtServer.Text) & "','" & SQLPrepare(.txtDatabase.Text) & "'," & _
                 Convert.ToInt32(.chkLogin.Checked) & "," & Convert.ToInt32(chkSavedData.Checked) & ",'" & _
-                SQLPrepare(Report._CacheReport(Me.txtDBLocation.Text)) & "'," & Convert.ToInt32(chkAutorefresh.Checked) & "," & nCount
+                SQLPrepare(oReport._CacheReport(Me.txtDBLocation.Text)) & "'," & Convert.ToInt32(chkAutorefresh.Checked) & "," & nCount
 
         End With
 
@@ -883,9 +883,9 @@ Public Class frmPackedReport
     ''' </summary>
     Private Sub mnuDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDatabase.Click
         On Error Resume Next
-        Dim oItem As New frmDataItems
+        Dim oDataItems As New frmDataItems
 
-        oField.SelectedText = oItem._GetDataItem
+        oField.SelectedText = oDataItems._GetDataItem
     End Sub
 
     ''' <summary>
@@ -953,12 +953,12 @@ Public Class frmPackedReport
     ''' </summary>
     Private Sub cmdSubReports_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSubReports.Click
         Dim oSub As clsSubReports = New clsSubReports
-        Dim oItem As frmSubReports
+        Dim oSubForm As frmSubReports
 
         If oSub._HasSubReports(Me.oRpt) = True Then
-            oItem = New frmSubReports
-            oItem.oRpt = Me.oRpt
-            oItem._SetUpSubReports(Me.txtDBLocation.Text, Me.ReportID)
+            oSubForm = New frmSubReports
+            oSubForm.oRpt = Me.oRpt
+            oSubForm._SetUpSubReports(Me.txtDBLocation.Text, Me.ReportID)
         Else
             MessageBox.Show("This report does not contain any subreports", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If

@@ -123,7 +123,7 @@ Public Class frmParameters
                         Case CRAXDRT.CRFieldValueType.crStringField
                             If .Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                                 If .Item(I).EnableMultipleValues = False Then
-                                    .Item(I).AddCurrentValue(Convert.ToString(oPar._ParseString(sParValue(I - 1))))
+                                    .Item(I).AddCurrentValue(oPar._ParseString(sParValue(I - 1)))
                                 Else
                                     ' Multi-value entries are pipe-joined with a trailing pipe.
                                     ' For example, "A|B|" splits into "A", "B" and "". The empty
@@ -132,7 +132,7 @@ Public Class frmParameters
 
                                     For Each sVal As String In sVals
                                         If sVal.Length > 0 Then
-                                            .Item(I).AddCurrentValue(Convert.ToString(oPar._ParseString(sVal)))
+                                            .Item(I).AddCurrentValue(oPar._ParseString(sVal))
                                         End If
                                     Next
                                 End If
@@ -144,19 +144,19 @@ Public Class frmParameters
                                 If chkLBoundInc.Checked = True And chkUBoundInc.Checked = True Then
                                     'both bounds inlcuded
                                     J = 111
-                                    .Item(I).AddCurrentRange(Convert.ToString(oPar._ParseString(sParValue(I - 1))), Convert.ToString(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = False Then
                                     'no bounds included
                                     J = 100
-                                    .Item(I).AddCurrentRange(Convert.ToString(oPar._ParseString(sParValue(I - 1))), Convert.ToString(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
+                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
                                 ElseIf chkLBoundInc.Checked = True And chkUBoundInc.Checked = False Then
                                     'Lower bound only is incldued
                                     J = 110
-                                    .Item(I).AddCurrentRange(Convert.ToString(oPar._ParseString(sParValue(I - 1))), Convert.ToString(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
+                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = True Then
                                     'upper bound only is included
                                     J = 101
-                                    .Item(I).AddCurrentRange(Convert.ToString(oPar._ParseString(sParValue(I - 1))), Convert.ToString(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 End If
                             End If
                         Case CRAXDRT.CRFieldValueType.crDateTimeField, CRAXDRT.CRFieldValueType.crTimeField
@@ -574,7 +574,7 @@ Public Class frmParameters
                     Next
 
                     ' Clearing the entry box does not wipe the list string, because
-                    ' txtValue_TextChanged1 never writes sParValue for multi-value discrete
+                    ' txtValue_TextChanged never writes sParValue for multi-value discrete
                     ' parameters.
                     Me.txtValue.Text = ""
 
@@ -630,10 +630,10 @@ Public Class frmParameters
                 txtValue.Text = sTemp
             End If
         Else
-            Dim oData As New frmDataItems
+            Dim oDataItems As New frmDataItems
             Dim sTemp As String
 
-            sTemp = oData._GetDataItem
+            sTemp = oDataItems._GetDataItem
             If sTemp.Length > 0 Then
                 txtValue.Text = sTemp
             End If
@@ -698,9 +698,9 @@ Public Class frmParameters
     Private Sub mnuDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDatabase.Click
         On Error Resume Next
         If Me.isDynamic = False Then
-            Dim oData As New frmDataItems
+            Dim oDataItems As New frmDataItems
 
-            Me.txtValue.SelectedText = oData._GetDataItem
+            Me.txtValue.SelectedText = oDataItems._GetDataItem
         Else
             Dim oInsert As New frmInserter
 
@@ -793,7 +793,7 @@ Public Class frmParameters
     ''' and cmdRem maintain. A bracketed value then locks the box and insert button and shows a
     ''' tooltip. Errors, such as a text change with no parameter selected, only beep.
     ''' </summary>
-    Private Sub txtValue_TextChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtValue.TextChanged
+    Private Sub txtValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtValue.TextChanged
         Try
             Dim index As Integer = lsvParameters.SelectedItems(0).Index
 

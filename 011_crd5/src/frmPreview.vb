@@ -13,7 +13,7 @@ Public Class frmPreview
     ''' Set by _PreviewReport before the form is shown, because the Load handler reads it to choose
     ''' between modal and MDI-child display.
     ''' </summary>
-    Dim oDialog As Boolean = False
+    Dim bShowDialog As Boolean = False
     Dim oCrystal As CRAXDRT.Report
 
 
@@ -22,10 +22,10 @@ Public Class frmPreview
     ''' reads them; with MeShowDialog True this call blocks until the window closes.
     ''' </summary>
     Public Function _PreviewReport(ByVal oRpt As CRAXDRT.Report, Optional ByVal MeShowDialog As Boolean = False)
-        oDialog = MeShowDialog
+        bShowDialog = MeShowDialog
         oCrystal = oRpt
 
-        If oDialog = False Then
+        If bShowDialog = False Then
             Me.Show()
         Else
             Me.ShowDialog()
@@ -38,7 +38,7 @@ Public Class frmPreview
 
         ' Only the modeless case is attached to oMain as an MDI child, because a form shown with
         ' ShowDialog cannot be an MDI child.
-        If oDialog = False Then
+        If bShowDialog = False Then
             Me.MdiParent = oMain
         End If
 

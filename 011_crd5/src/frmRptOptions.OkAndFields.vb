@@ -198,8 +198,8 @@ Partial Public Class frmRptOptions
         ' data-items picker. When it is True, the inserter lists fields from gTables over the
         ' gsCon connection.
         If Dynamic = False Then
-            Dim oData As New frmDataItems
-            oField.SelectedText = oData._GetDataItem
+            Dim oDataItems As New frmDataItems
+            oField.SelectedText = oDataItems._GetDataItem
         Else
             Dim oInsert As New frmInserter
             oField.SelectedText = oInsert.GetDatabaseField(gTables, gsCon)

@@ -20,19 +20,19 @@ Partial Public Class frmRptOptions
         Dim oRs As ADODB.Recordset
         Dim sCols As String
         Dim sVals As String
-        Dim sCr As String
+        Dim sSQL As String
 
         ' The key that is not used is forced to 0, so the saved row carries 0 in that column. For
         ' example, a "Single" call with destination 15 stores DestinationID 15 and ReportID 0.
         If ReportType = "Single" Then
-            sCr = "SELECT * FROM ReportOptions WHERE DestinationID = " & nDestinationID
+            sSQL = "SELECT * FROM ReportOptions WHERE DestinationID = " & nDestinationID
             nReportID = 0
         Else
-            sCr = "SELECT * FROM ReportOptions WHERE ReportID =" & nReportID
+            sSQL = "SELECT * FROM ReportOptions WHERE ReportID =" & nReportID
             nDestinationID = 0
         End If
 
-        oRs = oData._GetData(sCr, ADODB.CursorTypeEnum.adOpenForwardOnly)
+        oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         ' Any failure in the load (a missing column, a bad value or a null) jumps to the empty
         ' Catch below. The fields not yet assigned keep their designer defaults, and the dialog
@@ -235,12 +235,12 @@ Partial Public Class frmRptOptions
         ' destination instead of adding a new one on every save.
         If ReportType = "Single" Then
 
-            sCr = "DELETE FROM ReportOptions WHERE DestinationID =" & nDestinationID
+            sSQL = "DELETE FROM ReportOptions WHERE DestinationID =" & nDestinationID
         Else
-            sCr = "DELETE FROM ReportOptions WHERE ReportID =" & nReportID
+            sSQL = "DELETE FROM ReportOptions WHERE ReportID =" & nReportID
         End If
 
-        oData._WriteData(sCr, True, False)
+        oData._WriteData(sSQL, True, False)
 
         ' The columns here and the values in sVals must stay in the same order (41 of each). A new
         ' column needs its value inserted at the matching position.
@@ -286,10 +286,10 @@ Partial Public Class frmRptOptions
 
         ' The insert runs after the delete on the same key, so a failed insert leaves no row for
         ' it. The next load then falls back to the no-row defaults.
-        sCr = "INSERT INTO ReportOptions (" & sCols & ") VALUES (" & _
+        sSQL = "INSERT INTO ReportOptions (" & sCols & ") VALUES (" & _
         sVals & ")"
 
-        oData._WriteData(sCr, True, False)
+        oData._WriteData(sSQL, True, False)
 
     End Sub
 

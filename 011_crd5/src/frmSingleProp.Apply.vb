@@ -103,8 +103,8 @@ Partial Public Class frmSingleProp
         Try
             Dim sFreq As String
             Dim nInterval As Double
-            Dim SQL As String
-            Dim sVals As String
+            Dim sWhere As String
+            Dim sSQL As String
             Dim oRs As ADODB.Recordset
             Dim sBlank As String
             Dim oControl As Control
@@ -198,9 +198,9 @@ Partial Public Class frmSingleProp
                         Return
                     End If
 
-            SQL = " WHERE PackID = 0 and ReportID = " & txtID.Text
+            sWhere = " WHERE PackID = 0 and ReportID = " & txtID.Text
 
-            sVals = "UPDATE ReportAttr SET DatabasePath = '" & _
+            sSQL = "UPDATE ReportAttr SET DatabasePath = '" & _
             txtDBLoc.Text.Replace("'", "''") & "', ReportName = '" & txtName.Text.Replace("'", "''") & _
             "', Parent = " & txtFolder.Tag & ", ReportTitle = '" & txtName.Text.Replace("'", "''") & "', retry = " & cmbRetry.Value & _
             ",AssumeFail = " & cmbAssumeFail.Value & ",CheckBlank = " & Convert.ToInt32(UcBlank.chkBlankReport.Checked) & _
@@ -210,9 +210,9 @@ Partial Public Class frmSingleProp
             ",UseSavedData = " & Convert.ToInt32(chkSavedData.Checked) & ", AutoRefresh = " & Convert.ToInt32(chkAutorefresh.Checked) & _
             ",StaticDest = " & Convert.ToInt32(chkStaticDest.Checked)
 
-            sVals &= SQL
+            sSQL &= sWhere
 
-            oData._WriteData(sVals, True, False)
+            oData._WriteData(sSQL, True, False)
 
             If ucUpdate.chkRepeat.Checked = False Then
                 nInterval = 0
@@ -228,7 +228,7 @@ Partial Public Class frmSingleProp
                     .EndDate.Value = dDate
                 End If
 
-                sVals = "UPDATE ScheduleAttr SET Frequency = '" & .sFrequency & "', EndDate = '" & ConDateTime(.EndDate.Value) & _
+                sSQL = "UPDATE ScheduleAttr SET Frequency = '" & .sFrequency & "', EndDate = '" & ConDateTime(.EndDate.Value) & _
                 "', StartDate = '" & ConDateTime(.StartDate.Value) & "',NextRun = '" & _
                 ConDate(.NextRun.Value) & " " & ConTime(.RunAt.Value) & "', StartTime = '" & _
                 ConTime(.RunAt.Value) & "', Repeat = " & Convert.ToInt32(.chkRepeat.Checked) & _
@@ -241,9 +241,9 @@ Partial Public Class frmSingleProp
             End With
 
 
-            sVals = sVals & SQL
+            sSQL = sSQL & sWhere
 
-            oData._WriteData(sVals, True, False)
+            oData._WriteData(sSQL, True, False)
 
 
             oData._WriteData("DELETE FROM BlankReportAlert WHERE ReportID = " & txtID.Text, True, False)
@@ -260,12 +260,12 @@ Partial Public Class frmSingleProp
                     sType = "Ignore"
                 End If
 
-                sVals = "INSERT INTO BlankReportAlert(BlankID,[Type],[To],Msg,ReportID,Subject) VALUES (" & _
+                sSQL = "INSERT INTO BlankReportAlert(BlankID,[Type],[To],Msg,ReportID,Subject) VALUES (" & _
                 oData._CreateDataID() & ",'" & sType & "','" & UcBlank.txtAlertTo.Text.Replace("'", "''") & _
                 "','" & UcBlank.txtBlankMsg.Text.Replace("'", "''") & "'," & Me.txtID.Text & "" & ",'" & _
                 SQLPrepare(UcBlank.txtSubject.Text) & "')"
 
-                oData._WriteData(sVals, True, False)
+                oData._WriteData(sSQL, True, False)
             End If
 
             '//snapshots
@@ -273,11 +273,11 @@ Partial Public Class frmSingleProp
             If chkSnapshots.Checked = True Then
                 oData._WriteData("DELETE FROM ReportSnapshots WHERE ReportID =" & txtID.Text, True, False)
 
-                sVals = "INSERT INTO ReportSnapshots (SnapID,ReportID,KeepSnap) "
+                sSQL = "INSERT INTO ReportSnapshots (SnapID,ReportID,KeepSnap) "
 
-                sVals &= "VALUES (" & oData._CreateDataID() & "," & txtID.Text & "," & txtSnapshots.Value & ")"
+                sSQL &= "VALUES (" & oData._CreateDataID() & "," & txtID.Text & "," & txtSnapshots.Value & ")"
 
-                oData._WriteData(sVals, True, False)
+                oData._WriteData(sSQL, True, False)
             Else
                 oData._WriteData("DELETE FROM ReportSnapshots WHERE ReportID =" & txtID.Text, True, False)
 
@@ -309,20 +309,20 @@ Partial Public Class frmSingleProp
                 sVal = cmbTable.Text & "." & cmbValue.Text
             End If
 
-            sVals = "UPDATE DynamicAttr SET KeyParameter ='" & SQLPrepare(cmbKey.Text) & "' WHERE ReportID =" & txtID.Text
+            sSQL = "UPDATE DynamicAttr SET KeyParameter ='" & SQLPrepare(cmbKey.Text) & "' WHERE ReportID =" & txtID.Text
 
-            oData._WriteData(sVals, True, False)
+            oData._WriteData(sSQL, True, False)
 
             If sVal <> "<Advanced>" Then
-                SQL = "SELECT DISTINCT " & cmbTable.Text & "." & cmbValue.Text & " FROM " & cmbTable.Text
+                Dim sLinkSQL As String = "SELECT DISTINCT " & cmbTable.Text & "." & cmbValue.Text & " FROM " & cmbTable.Text
 
-                sVals = "UPDATE DynamicLink SET KeyColumn ='" & SQLPrepare(cmbTable.Text & "." & cmbColumn.Text) & _
-                "',KeyParameter ='" & SQLPrepare(cmbKey.Text) & "',LinkSQL ='" & SQLPrepare(SQL) & _
+                sSQL = "UPDATE DynamicLink SET KeyColumn ='" & SQLPrepare(cmbTable.Text & "." & cmbColumn.Text) & _
+                "',KeyParameter ='" & SQLPrepare(cmbKey.Text) & "',LinkSQL ='" & SQLPrepare(sLinkSQL) & _
                 "',ConString ='" & SQLPrepare(UcDSN.cmbDSN.Text & "|" & UcDSN.txtUserID.Text & "|" & _
                 UcDSN.txtPassword.Text & "|") & "',ValueColumn ='" & SQLPrepare(sVal) & "' " & _
                 "WHERE ReportID =" & txtID.Text
 
-                oData._WriteData(sVals, True, False)
+                oData._WriteData(sSQL, True, False)
             End If
 
 
@@ -334,14 +334,12 @@ Partial Public Class frmSingleProp
 
             If chkBursting.Checked = True Then
                 For I As Integer = 0 To lsvSections.Items.Count - 1
-                    Dim v As Boolean = Not lsvSections.Items(I).Checked
+                    Dim bSuppress As Boolean = Not lsvSections.Items(I).Checked
 
-                    Dim sValue As Integer = Convert.ToInt32(v)
+                    sSQL = "INSERT INTO CustomSections (ReportID,SectionNo,Suppress) VALUES (" & txtID.Text & "," & _
+                    (I + 1) & "," & Convert.ToInt32(bSuppress) & ")"
 
-                    sVals = "INSERT INTO CustomSections (ReportID,SectionNo,Suppress) VALUES (" & txtID.Text & "," & _
-                    (I + 1) & "," & sValue & ")"
-
-                    oData._WriteData(sVals, True, False)
+                    oData._WriteData(sSQL, True, False)
 
                 Next
             End If

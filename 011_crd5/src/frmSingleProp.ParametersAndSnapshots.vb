@@ -119,7 +119,7 @@ Partial Public Class frmSingleProp
     Private Sub cmbRetry_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbRetry.Validating
         Try
             Integer.Parse(cmbRetry.Value)
-        Catch Err As Exception
+        Catch ex As Exception
             cmbRetry.Value = 0
         End Try
     End Sub
@@ -134,7 +134,7 @@ Partial Public Class frmSingleProp
     Private Sub cmbAssumeFail_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbAssumeFail.Validating
         Try
             Integer.Parse(cmbAssumeFail.Value)
-        Catch Err As Exception
+        Catch ex As Exception
             cmbAssumeFail.Value = 0
         End Try
     End Sub
@@ -152,11 +152,11 @@ Partial Public Class frmSingleProp
         'when we auto set the parameter value, we update the parameter value from the key parameter on THIS form
         'and we insert or update a DynamicAttr table with a fixed Query as '_'
 
-        Dim sKey As String
+        Dim sKeyValue As String
         Dim SQL As String
         Dim sCols As String
         Dim sVals As String
-        Dim sTemp As String = ""
+        Dim sCurrentValue As String = ""
 
         ' A key parameter must be chosen first; the error provider marks the combo box and nothing
         ' is written.
@@ -172,7 +172,7 @@ Partial Public Class frmSingleProp
         For Each item As ListViewItem In lsvParameters.Items
             If item.Text = cmbKey.Text Then
                 Try
-                    sTemp = item.SubItems(1).Text
+                    sCurrentValue = item.SubItems(1).Text
                 Catch
 
                 End Try
@@ -180,21 +180,21 @@ Partial Public Class frmSingleProp
                 Exit For
             End If
         Next
-        sKey = oPar._GetParameterValue(Me.oRpt, cmbKey.Text, sTemp)
+        sKeyValue = oPar._GetParameterValue(Me.oRpt, cmbKey.Text, sCurrentValue)
 
         ' An empty value from the dialog cancels the whole change, so neither table is touched.
-        If sKey.Length = 0 Then Return
+        If sKeyValue.Length = 0 Then Return
 
         For Each item As ListViewItem In lsvParameters.Items
             If item.Text = cmbKey.Text Then
                 ' The parameter row is matched by report ID and by name through LIKE.
                 oData._WriteData("UPDATE ReportParameter SET ParValue = '" & _
-                SQLPrepare(sKey) & "' WHERE ReportID = " & Val(txtID.Text) & _
+                SQLPrepare(sKeyValue) & "' WHERE ReportID = " & Val(txtID.Text) & _
                 " AND ParName LIKE  '" & SQLPrepare(cmbKey.Text) & "'", True, False)
 
                 Try
-                    item.SubItems(1).Text = sKey
-                Catch : item.SubItems.Add(sKey)
+                    item.SubItems(1).Text = sKeyValue
+                Catch : item.SubItems.Add(sKeyValue)
                 End Try
 
                 Exit For
@@ -215,7 +215,7 @@ Partial Public Class frmSingleProp
         ' DynamicID comes from _CreateDataID, KeyColumn holds the chosen value, and ConString and
         ' Query are both "_", which marks the entry as static.
         sVals = oData._CreateDataID & ",'" & SQLPrepare(cmbKey.Text) & "','" & _
-        SQLPrepare(sKey) & "','" & _
+        SQLPrepare(sKeyValue) & "','" & _
         "_','_'," & _
          Val(txtID.Text)
 
