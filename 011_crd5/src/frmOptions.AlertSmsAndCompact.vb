@@ -10,9 +10,9 @@ Partial Public Class frmOptions
 
         ' When PickContact returns Nothing, the handler leaves txtAlertSMS untouched; otherwise
         ' only the first returned entry is appended.
-        Dim sTmp() As String = oPick.PickContact("to")
+        Dim sContacts() As String = oPick.PickContact("to")
 
-        If sTmp Is Nothing Then Return
+        If sContacts Is Nothing Then Return
 
         ' Entries are kept separated by ';': text "a" plus a picked "b" gives "a;b". Empty text
         ' gets no leading ';', and text that already ends in ';' gets no second one.
@@ -20,10 +20,10 @@ Partial Public Class frmOptions
             txtAlertSMS.Text &= ";"
         End If
 
-        ' An empty array makes sTmp(0) throw, and the empty Catch swallows it, so any ';' just
+        ' An empty array makes sContacts(0) throw, and the empty Catch swallows it, so any ';' just
         ' added stays.
         Try
-            txtAlertSMS.Text &= sTmp(0)
+            txtAlertSMS.Text &= sContacts(0)
 
         Catch : End Try
 

@@ -33,15 +33,15 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
             ' be written in lowercase. A caption that matches no label does nothing.
             Select Case Me.lsvComponents.SelectedItems(0).Text.ToLower
                 Case "collaboration data objects"
-                    Dim mapi As MAPI.Session
+                    Dim oSession As MAPI.Session
                     Dim sVer As String
                     ' The first entry is only tested, not registered. Reading the session's
                     ' Version proves the COM library can be created and called, and a failure
                     ' shows how to install it instead.
-                    mapi = New MAPI.Session
+                    oSession = New MAPI.Session
 
                     Try
-                        sVer = mapi.Version
+                        sVer = oSession.Version
 
                         MessageBox.Show("Collaboration Data Objects Test successful." & Environment.NewLine & _
                         "Installed version is cdo " & sVer, Application.ProductName, _
@@ -227,7 +227,7 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
 
     Private Sub cmdClearSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClearSettings.Click
         Dim res As DialogResult
-        Dim [Type] As String
+        Dim sMailType As String
 
         res = MessageBox.Show("Clear the select mail settings? This cannot be undone", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
@@ -236,9 +236,9 @@ Private Sub cmdRegister_Click(ByVal sender As Object, ByVal e As System.EventArg
 
         ' Which group of settings is wiped depends on the mail type chosen in the combo,
         ' lowercased. A type not listed below clears nothing.
-        [Type] = Me.cmbMailType.Text.ToLower
+        sMailType = Me.cmbMailType.Text.ToLower
 
-        Select Case [Type]
+        Select Case sMailType
             Case "mapi"
                 With oUI
                     ' Each stored value is overwritten with an empty value rather than deleted,

@@ -22,7 +22,7 @@ Partial Public Class frmOptions
         Dim I As Int32 = 0
         ' Decrypts every stored password read below (service login, SMTP, MAPI, SMS and default
         ' login), each of which is kept as a byte array.
-        Dim o As New clsMarsSecurity
+        Dim oSec As New clsMarsSecurity
 
         FormatForWinXP(Me)
 
@@ -160,7 +160,7 @@ Partial Public Class frmOptions
                     ' The service account is read from HKEY_LOCAL_MACHINE rather than oReg, so it
                     ' is shared by every user of the machine.
                     txtWinUser.Text = ._ReadRegistry(Registry.LocalMachine, sKey, "NTLoginName", "")
-                    txtWinPassword.Text = o._Decrypt(CType(._ReadRegistry(Registry.LocalMachine, sKey, "NTLoginPassword", ""), Byte()))
+                    txtWinPassword.Text = oSec._Decrypt(CType(._ReadRegistry(Registry.LocalMachine, sKey, "NTLoginPassword", ""), Byte()))
                     txtWinDomain.Text = ._ReadRegistry(Registry.LocalMachine, sKey, "NTDomain", "")
                 End With
         End Select
@@ -194,7 +194,7 @@ Partial Public Class frmOptions
         txtSMTPUserID.Text = oUI._ReadRegistry(oReg, sKey, "SMTPUserID", "")
         ' Stored encrypted; the byte array is decrypted before it is shown. An empty stored value
         ' goes through the same cast and decrypt.
-        txtSMTPPassword.Text = o._Decrypt(CType(oUI._ReadRegistry(oReg, sKey, "SMTPPassword", ""), Byte()))
+        txtSMTPPassword.Text = oSec._Decrypt(CType(oUI._ReadRegistry(oReg, sKey, "SMTPPassword", ""), Byte()))
         txtSMTPServer.Text = oUI._ReadRegistry(oReg, sKey, "SMTPServer", "")
         txtSMTPSenderAddress.Text = oUI._ReadRegistry(oReg, sKey, "SMTPSenderAddress", "")
         txtSMTPSenderName.Text = oUI._ReadRegistry(oReg, sKey, "SMTPSenderName", "")
@@ -204,7 +204,7 @@ Partial Public Class frmOptions
         'retrieve MAPI Profile
 
         cmbMAPIProfile.Text = oUI._ReadRegistry(oReg, sKey, "MAPIProfile", "")
-        txtMAPIPassword.Text = o._Decrypt(CType(oUI._ReadRegistry(oReg, sKey, "MAPIPassword", ""), Byte()))
+        txtMAPIPassword.Text = oSec._Decrypt(CType(oUI._ReadRegistry(oReg, sKey, "MAPIPassword", ""), Byte()))
 
         txtCRDSender.Text = oUI._ReadRegistry(oReg, sKey, "CRDSender", "")
         txtCRDAddress.Text = oUI._ReadRegistry(oReg, sKey, "CRDAddress", "")
@@ -225,7 +225,7 @@ Partial Public Class frmOptions
 
             txtSMSNumber.Text = ._ReadRegistry(oReg, sKey, "SMSCNumber", "")
             cmbSMSProtocol.Text = ._ReadRegistry(oReg, sKey, "SMSCProtocol", "")
-            txtSMSPassword.Text = o._Decrypt(CType(._ReadRegistry(oReg, sKey, "SMSCPassword", ""), Byte()))
+            txtSMSPassword.Text = oSec._Decrypt(CType(._ReadRegistry(oReg, sKey, "SMSCPassword", ""), Byte()))
 
             txtSMSSender.Text = ._ReadRegistry(oReg, sKey, "SMSSender", "")
             chkUnicode.Checked = CType(._ReadRegistry(oReg, sKey, "UseUnicode", 0), Boolean)
@@ -298,7 +298,7 @@ Partial Public Class frmOptions
         UcDest.LoadAll()
 
         ' The default database login password is stored encrypted, like the other passwords.
-        UcLogin.txtPassword.Text = o._Decrypt(CType(oUI._ReadRegistry(oReg, sKey, "DefPassword", ""), Byte()))
+        UcLogin.txtPassword.Text = oSec._Decrypt(CType(oUI._ReadRegistry(oReg, sKey, "DefPassword", ""), Byte()))
 
         txtReportLoc.Text = oUI._ReadRegistry(oReg, sKey, "ReportsLoc", "")
 

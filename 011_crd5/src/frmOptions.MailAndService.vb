@@ -631,7 +631,7 @@ Partial Public Class frmOptions
     ''' </summary>
     Private Sub mnuMARS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuMARS.Click
         Dim ofPicker As New frmPickContact
-        Dim oRes(2) As String
+        Dim sContacts(2) As String
 
         With ofPicker
             .cmdBcc.Enabled = False
@@ -639,9 +639,9 @@ Partial Public Class frmOptions
             .txtBcc.Enabled = False
             .txtCc.Enabled = False
 
-            oRes = .PickContact("to")
+            sContacts = .PickContact("to")
 
-            If oRes Is Nothing Then Return
+            If sContacts Is Nothing Then Return
         End With
 
         ' A separator is added only when there is existing text that does not already end with
@@ -650,10 +650,10 @@ Partial Public Class frmOptions
             Me.txtErrorAlertWho.Text = Me.txtErrorAlertWho.Text & ";"
         End If
 
-        ' If oRes has no first element, the indexing error is ignored and the box keeps its text,
+        ' If sContacts has no first element, the indexing error is ignored and the box keeps its text,
         ' including any separator just added.
         Try
-            Me.txtErrorAlertWho.Text = Me.txtErrorAlertWho.Text & oRes(0)
+            Me.txtErrorAlertWho.Text = Me.txtErrorAlertWho.Text & sContacts(0)
         Catch : End Try
     End Sub
 

@@ -273,9 +273,9 @@ Public Class frmPackageProp
                 ' writes 3010, and this test reads that back as no end. A date that cannot be
                 ' converted is ignored.
                 Try
-                    Dim sDate As Date = ConDate(oRs("enddate").Value)
+                    Dim dEndDate As Date = ConDate(oRs("enddate").Value)
 
-                    If sDate.Year >= 3004 Then
+                    If dEndDate.Year >= 3004 Then
                         Me.ucUpdate.EndDate.Enabled = False
                         Me.ucUpdate.chkNoEnd.Checked = True
                     End If
@@ -922,10 +922,10 @@ Public Class frmPackageProp
         If Me.lsvReports.SelectedItems.Count = 0 Then Exit Sub
 
         Dim sName As String
-        Dim oNext, oCurrent As ListViewItem
+        Dim oPrev, oCurrent As ListViewItem
         Dim oTag As Object
         Dim oData As clsMarsData
-        Dim nextOrderID As Integer
+        Dim prevOrderID As Integer
         Dim currentOrderID As Integer
         Dim oRec As ADODB.Recordset
         Dim SQL As String
@@ -936,30 +936,30 @@ Public Class frmPackageProp
 
         If oCurrent.Index = 0 Then Return
 
-        oNext = Me.lsvReports.Items(oCurrent.Index - 1)
+        oPrev = Me.lsvReports.Items(oCurrent.Index - 1)
 
-        nextOrderID = oNext.Text.Split(":")(0)
+        prevOrderID = oPrev.Text.Split(":")(0)
         currentOrderID = oCurrent.Text.Split(":")(0)
 
         oData = New clsMarsData
 
-        sName = nextOrderID & ":" & oCurrent.Text.Split(New Char() {":"c}, 2)(1)
+        sName = prevOrderID & ":" & oCurrent.Text.Split(New Char() {":"c}, 2)(1)
 
         ' Both rows are written before the list is rebuilt, so the ORDER BY PackOrderID query sees
         ' the swapped values.
-        SQL = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sName) & "',PackOrderID = " & nextOrderID & " WHERE ReportID =" & oCurrent.Tag
+        SQL = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sName) & "',PackOrderID = " & prevOrderID & " WHERE ReportID =" & oCurrent.Tag
 
         oData._WriteData(SQL, True, False)
 
         oCurrent.Text = sName
 
-        sName = currentOrderID & ":" & oNext.Text.Split(New Char() {":"c}, 2)(1)
+        sName = currentOrderID & ":" & oPrev.Text.Split(New Char() {":"c}, 2)(1)
 
-        SQL = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sName) & "', PackOrderID = " & currentOrderID & " WHERE ReportID =" & oNext.Tag
+        SQL = "UPDATE ReportAttr SET ReportTitle ='" & SQLPrepare(sName) & "', PackOrderID = " & currentOrderID & " WHERE ReportID =" & oPrev.Tag
 
         oData._WriteData(SQL, True, False)
 
-        oNext.Text = sName
+        oPrev.Text = sName
 
         SQL = "SELECT * FROM ReportAttr " & _
         "INNER JOIN PackagedReportAttr ON ReportAttr.ReportID = PackagedReportAttr.ReportID " & _

@@ -305,9 +305,9 @@ Partial Public Class frmRemoteAdmin
         ' All open desktop windows are closed and disposed, and the count is reset before the data
         ' connection is switched. The order is intended to keep windows from holding the old
         ' database while it changes.
-        For Each nForm As frmWindow In oWindow
-            nForm.Close()
-            nForm.Dispose()
+        For Each oForm As frmWindow In oWindow
+            oForm.Close()
+            oForm.Dispose()
         Next
 
         nWindowCount = 0
@@ -373,8 +373,8 @@ Partial Public Class frmRemoteAdmin
         Dim sPath As String
 
         gPCName = String.Empty
-        For Each nForm As frmWindow In oWindow
-            nForm.Close()
+        For Each oForm As frmWindow In oWindow
+            oForm.Close()
         Next
 
         nWindowCount = 0

@@ -307,9 +307,9 @@ Partial Public Class frmSingleProp
                 Try
                     ' An end date in year 3004 or later is shown as "no end", with the end-date
                     ' picker disabled. The picker still receives the stored value further down.
-                    Dim d As Date = oRs("enddate").Value
+                    Dim dEndDate As Date = oRs("enddate").Value
 
-                    If d.Year >= 3004 Then
+                    If dEndDate.Year >= 3004 Then
                         ucUpdate.EndDate.Enabled = False
                         ucUpdate.chkNoEnd.Checked = True
                     End If

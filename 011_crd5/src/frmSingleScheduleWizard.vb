@@ -72,13 +72,13 @@ Public Class frmSingleScheduleWizard
 
             ofd.ShowDialog()
 
-            Dim sTemp As String
+            Dim sReportPath As String
 
-            sTemp = _CreateUNC(ofd.FileName)
+            sReportPath = _CreateUNC(ofd.FileName)
 
             ' An empty result from _CreateUNC ends the handler before any control or field on the
             ' form is changed.
-            If sTemp = "" Then Exit Sub
+            If sReportPath = "" Then Exit Sub
 
             Dim sFolder As String
 
@@ -88,9 +88,9 @@ Public Class frmSingleScheduleWizard
             ' ReportsLoc.
             gPath = sFolder
 
-            txtDBLoc.Text = sTemp
+            txtDBLoc.Text = sReportPath
 
-            oRpt = oApp.OpenReport(sTemp)
+            oRpt = oApp.OpenReport(sReportPath)
 
             txtName.Text = oRpt.ReportTitle
             txtDesc.Text = oRpt.ReportComments
@@ -104,36 +104,36 @@ Public Class frmSingleScheduleWizard
             txtFormula.Text = oRpt.RecordSelectionFormula
 
             If oRpt.ParameterFields.Count > 0 Then
-                Dim oitem As CRAXDRT.ParameterFieldDefinition
-                Dim x As ListViewItem
+                Dim oParField As CRAXDRT.ParameterFieldDefinition
+                Dim oItem As ListViewItem
 
-                For Each oitem In oRpt.ParameterFields
-                    x = lsvParameters.Items.Add(oitem.ParameterFieldName)
+                For Each oParField In oRpt.ParameterFields
+                    oItem = lsvParameters.Items.Add(oParField.ParameterFieldName)
 
                     ' The Tag keeps the parameter's discrete/range kind. The parameter editors
                     ' later copy it into sParType. Items are added in ParameterFields order, and
                     ' the editors rely on that order when they match list rows to fields.
-                    x.Tag = oitem.DiscreteOrRangeKind
+                    oItem.Tag = oParField.DiscreteOrRangeKind
                 Next
             End If
 
-            Dim oSec As CRAXDRT.Sections
+            Dim oSections As CRAXDRT.Sections
             Dim i As Integer
 
-            oSec = oRpt.Sections
+            oSections = oRpt.Sections
 
             lsvSections.Items.Clear()
 
             ' Sized to the section count. For example, a report with 5 sections gives indexes 0 to
             ' 4.
-            ReDim ReportRestore(0 To oSec.Count - 1)
+            ReDim ReportRestore(0 To oSections.Count - 1)
 
-            For i = 1 To oSec.Count
+            For i = 1 To oSections.Count
                 ' Rows are named Section1 to SectionN in report order and start unchecked. With
                 ' bursting on, an unchecked row means that section is suppressed.
                 lsvSections.Items.Add("Section" & i)
 
-                ReportRestore(i - 1) = oSec.Item(i).Suppress
+                ReportRestore(i - 1) = oSections.Item(i).Suppress
             Next
 
             cmdNext.Enabled = True
@@ -171,17 +171,17 @@ Public Class frmSingleScheduleWizard
 
         If lsvParameters.Items.Count = 0 Then Exit Sub
 
-        Dim oTemp As New frmParameters
+        Dim oPar As New frmParameters
 
-        oTemp.oRpt = oRpt
+        oPar.oRpt = oRpt
 
-        ReDim oTemp.sParName(lsvParameters.Items.Count - 1)
-        ReDim oTemp.sParValue(lsvParameters.Items.Count - 1)
-        ReDim oTemp.sParType(lsvParameters.Items.Count - 1)
-        ReDim oTemp.sParValue2(lsvParameters.Items.Count - 1)
+        ReDim oPar.sParName(lsvParameters.Items.Count - 1)
+        ReDim oPar.sParValue(lsvParameters.Items.Count - 1)
+        ReDim oPar.sParType(lsvParameters.Items.Count - 1)
+        ReDim oPar.sParValue2(lsvParameters.Items.Count - 1)
 
         For Each item As ListViewItem In lsvParameters.Items
-            oTemp.sParName(item.Index) = item.Text
+            oPar.sParName(item.Index) = item.Text
             Try
                 ' Before a value has been set, the row holds only its name. Reading SubItems(1)
                 ' then throws, and the Catch passes an empty value.
@@ -190,26 +190,26 @@ Public Class frmSingleScheduleWizard
                     ' example "1|10" passes "1" as sParValue and "10" as sParValue2. Any other
                     ' kind passes no value.
                     If oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
-                        oTemp.sParValue(item.Index) = item.SubItems(1).Text
+                        oPar.sParValue(item.Index) = item.SubItems(1).Text
                     ElseIf oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crRangeValue Then
-                        oTemp.sParValue(item.Index) = item.SubItems(1).Text.Split("|")(0)
-                        oTemp.sParValue2(item.Index) = item.SubItems(1).Text.Split("|")(1)
+                        oPar.sParValue(item.Index) = item.SubItems(1).Text.Split("|")(0)
+                        oPar.sParValue2(item.Index) = item.SubItems(1).Text.Split("|")(1)
                     End If
                 End If
             Catch
-                oTemp.sParValue(item.Index) = String.Empty
+                oPar.sParValue(item.Index) = String.Empty
             End Try
 
-            oTemp.sParType(item.Index) = item.Tag
+            oPar.sParType(item.Index) = item.Tag
 
             x += 1
         Next
 
         ' _SetParameters receives 99999 and the selected name, and returns one display string per
         ' parameter. Nothing ends the handler with the list left as it was.
-        Dim sTemp() As String = oTemp._SetParameters(99999, lsvParameters.SelectedItems(0).Text)
+        Dim sReturn() As String = oPar._SetParameters(99999, lsvParameters.SelectedItems(0).Text)
 
-        If sTemp Is Nothing Then Exit Sub
+        If sReturn Is Nothing Then Exit Sub
 
         For x = 0 To lsvParameters.Items.Count - 1
             Dim oItem As ListViewItem = lsvParameters.Items(x)
@@ -218,12 +218,12 @@ Public Class frmSingleScheduleWizard
                 ' Adds the value column when the row has none yet. Otherwise it overwrites the
                 ' value. The Catch covers rows where reading SubItems(1) throws.
                 If oItem.SubItems(1) Is Nothing Then
-                    oItem.SubItems.Add(sTemp(x))
+                    oItem.SubItems.Add(sReturn(x))
                 Else
-                    oItem.SubItems(1).Text = sTemp(x)
+                    oItem.SubItems(1).Text = sReturn(x)
                 End If
             Catch
-                oItem.SubItems.Add(sTemp(x))
+                oItem.SubItems.Add(sReturn(x))
             End Try
         Next
     End Sub
@@ -241,9 +241,9 @@ Public Class frmSingleScheduleWizard
             oRpt.RecordSelectionFormula = oParse._ParseString(txtFormula.Text)
 
 
-            Dim oTest As New frmPreview
+            Dim oPreview As New frmPreview
 
-            oTest._PreviewReport(oRpt, True)
+            oPreview._PreviewReport(oRpt, True)
 
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
@@ -799,16 +799,16 @@ eInsert:
     ''' formula is left unchanged.
     ''' </summary>
     Private Sub cmdAdvanced_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdvanced.Click
-        Dim sVal As String
+        Dim sFormula As String
 
-        Dim oItem As New frmReportAdvanced
+        Dim oForm As New frmReportAdvanced
 
-        oItem.oRpt = oRpt
+        oForm.oRpt = oRpt
 
-        sVal = oItem.GetFormula(txtFormula.Text, False, Nothing)
+        sFormula = oForm.GetFormula(txtFormula.Text, False, Nothing)
 
-        If Not sVal Is Nothing Then
-            txtFormula.Text = sVal
+        If Not sFormula Is Nothing Then
+            txtFormula.Text = sFormula
         End If
     End Sub
 
@@ -825,52 +825,52 @@ eInsert:
             Exit Sub
         End If
 
-        Dim oTemp As New frmParameters
+        Dim oPar As New frmParameters
 
-        oTemp.oRpt = oRpt
+        oPar.oRpt = oRpt
 
-        ReDim oTemp.sParName(lsvParameters.Items.Count - 1)
-        ReDim oTemp.sParValue(lsvParameters.Items.Count - 1)
-        ReDim oTemp.sParType(lsvParameters.Items.Count - 1)
-        ReDim oTemp.sParValue2(lsvParameters.Items.Count - 1)
+        ReDim oPar.sParName(lsvParameters.Items.Count - 1)
+        ReDim oPar.sParValue(lsvParameters.Items.Count - 1)
+        ReDim oPar.sParType(lsvParameters.Items.Count - 1)
+        ReDim oPar.sParValue2(lsvParameters.Items.Count - 1)
 
 
         For Each item As ListViewItem In lsvParameters.Items
-            oTemp.sParName(item.Index) = item.Text
+            oPar.sParName(item.Index) = item.Text
 
             Try
                 If Not item.SubItems(1) Is Nothing Then
                     If oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
-                        oTemp.sParValue(item.Index) = item.SubItems(1).Text
+                        oPar.sParValue(item.Index) = item.SubItems(1).Text
                     ElseIf oRpt.ParameterFields.Item(x).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crRangeValue Then
-                        oTemp.sParValue(item.Index) = item.SubItems(1).Text.Split("|")(0)
-                        oTemp.sParValue2(item.Index) = item.SubItems(1).Text.Split("|")(1)
+                        oPar.sParValue(item.Index) = item.SubItems(1).Text.Split("|")(0)
+                        oPar.sParValue2(item.Index) = item.SubItems(1).Text.Split("|")(1)
                     End If
                 End If
             Catch
-                oTemp.sParValue(item.Index) = String.Empty
+                oPar.sParValue(item.Index) = String.Empty
             End Try
 
-            oTemp.sParType(item.Index) = item.Tag
+            oPar.sParType(item.Index) = item.Tag
 
             x += 1
         Next
 
-        Dim sTemp() As String = oTemp._SetParameters(99999, "")
+        Dim sReturn() As String = oPar._SetParameters(99999, "")
 
-        If sTemp Is Nothing Then Return
+        If sReturn Is Nothing Then Return
 
         For x = 0 To lsvParameters.Items.Count - 1
             Dim oItem As ListViewItem = lsvParameters.Items.Item(x)
 
             Try
                 If oItem.SubItems(1) Is Nothing Then
-                    oItem.SubItems.Add(sTemp(x))
+                    oItem.SubItems.Add(sReturn(x))
                 Else
-                    oItem.SubItems(1).Text = sTemp(x)
+                    oItem.SubItems(1).Text = sReturn(x)
                 End If
             Catch
-                oItem.SubItems.Add(sTemp(x))
+                oItem.SubItems.Add(sReturn(x))
             End Try
         Next
     End Sub
@@ -900,13 +900,13 @@ eInsert:
     ''' SubReportLogin rows to the new report ID.
     ''' </summary>
     Private Sub cmdSubreports_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSubreports.Click
-        Dim oItem As New clsSubReports
+        Dim oSub As New clsSubReports
 
-        If oItem._HasSubReports(oRpt) = True Then
-            Dim oSub As New frmSubReports
+        If oSub._HasSubReports(oRpt) = True Then
+            Dim oSubForm As New frmSubReports
 
-            oSub.oRpt = oRpt
-            oSub._SetUpSubReports(txtDBLoc.Text, 99999)
+            oSubForm.oRpt = oRpt
+            oSubForm._SetUpSubReports(txtDBLoc.Text, 99999)
         Else
             MessageBox.Show("This report does not have any subreports", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
@@ -926,7 +926,7 @@ eInsert:
 
             oRpt.RecordSelectionFormula = oParse._ParseString(txtFormula.Text)
 
-            Dim oTest As New frmPreview
+            Dim oPreview As New frmPreview
 
             If UcLogin.chkLogin.Checked = True Then
                 ' Database.Tables is one-based. The same user ID and password are written to every
@@ -959,7 +959,7 @@ eInsert:
                 Next
             End If
 
-            oTest._PreviewReport(oRpt, True)
+            oPreview._PreviewReport(oRpt, True)
         Catch ex As Exception
             _ErrorHandle(ex.Message, Err.Number, Reflection.MethodBase.GetCurrentMethod.Name, _GetLineNumber(ex.StackTrace), "", False)
         End Try
