@@ -2,7 +2,7 @@
 ''' Drives the migration wizard. Two browse buttons put the older and newer system file paths into
 ''' read-only boxes, and Start is enabled only once both are filled. Start enlarges the window,
 ''' gives clsMain the paths, the progress list, the bar and the form, and runs it. The same button
-''' then reads Stop; confirming cancellation aborts the thread held in oT and resets the progress
+''' then reads Stop; confirming cancellation aborts the thread held in oThread and resets the progress
 ''' display.
 ''' </summary>
 Public Class Form1
@@ -10,7 +10,7 @@ Public Class Form1
     ''' <summary>
     ''' The thread the Stop branch aborts; it is not assigned anywhere in this class.
     ''' </summary>
-    Private oT As System.Threading.Thread
+    Private oThread As System.Threading.Thread
 
     Public Sub New()
         MyBase.New()
@@ -106,21 +106,21 @@ Public Class Form1
             ' bar at 352.
             Me.Height = 408
             Me.cmdStart.Text = "Stop"
-            Dim cU As New Migrator.clsMain
-            cU._CheckVersion(Me.txtcrd4.Text)
-            cU.crd4path = Me.txtcrd4.Text
-            cU.crd5path = Me.txtcrd5.Text
-            cU._Connect()
-            cU.lsv = Me.lsvProgress
-            cU.pb = Me.ProgressBar1
-            cU.o = Me
-            cU._Action()
+            Dim oMain As New Migrator.clsMain
+            oMain._CheckVersion(Me.txtcrd4.Text)
+            oMain.crd4path = Me.txtcrd4.Text
+            oMain.crd5path = Me.txtcrd5.Text
+            oMain._Connect()
+            oMain.lsv = Me.lsvProgress
+            oMain.pb = Me.ProgressBar1
+            oMain.o = Me
+            oMain._Action()
         Else
             ' Choosing No leaves the operation running and the caption as Stop.
             If MessageBox.Show("Cancel the current operation?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
 
                 Try
-                    oT.Abort()
+                    oThread.Abort()
                     Me.ProgressBar1.Value = 0
                     Me.Text = "CRD Migration Wizard"
                     Me.lsvProgress.Items.Add("Operation cancelled by user...")

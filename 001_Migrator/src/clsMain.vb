@@ -146,7 +146,7 @@ Partial Public Class clsMain
             Dim oRStrue As New ADODB.Recordset
             Dim ParentID As Int32
             Dim folderID As Int32
-            Dim FolderPath, FolderName, SQL, sFolders, sFolderValues As String
+            Dim sCols, FolderName, SQL, sFolders, sFolderValues As String
 
             lsv.Items.Clear()
             _Status("Importing directory structure...")
@@ -195,10 +195,10 @@ Partial Public Class clsMain
                 ' Old root folders have Parent 0; moving them under the import folder keeps the
                 ' whole imported tree inside that one folder.
                 If ParentID = 0 Then ParentID = folderID
-                FolderPath = "FolderID,FolderName,Parent"
+                sCols = "FolderID,FolderName,Parent"
                 sFolderValues = oRS("folderid").Value & ",'" & SQLPrepare(FolderName) & "'," & ParentID
 
-                SQL = "INSERT INTO Folders (" & FolderPath & ") VALUES (" & sFolderValues & ")"
+                SQL = "INSERT INTO Folders (" & sCols & ") VALUES (" & sFolderValues & ")"
                 ' A failed insert only skips that folder; the loop goes on with the next row.
                 Try
                     ocrd5.Execute(SQL)
@@ -508,11 +508,11 @@ Partial Public Class clsMain
         Dim newKey As String = "Software\SelreTor\CRD"
         Dim X As RegistryKey
         Dim sMailPassword As String
-        Dim oMail As New clsMarsSecurity
+        Dim oSecurity As New clsMarsSecurity
 
         X = Registry.LocalMachine
 
-        Dim FROM_CRD_SMTPPassword As String
+        Dim sSMTPPassword As String
 
         ' The source path comes from replacing the database file name in the lowercased path, so
         ' it only changes when the file carries exactly this name. The target is defmsg.crd in the
@@ -568,7 +568,7 @@ Partial Public Class clsMain
         sMailPassword = Decrypt(_ReadRegistry(X, oldKey, "MAPI_Password", ""), "chookoo")
 
         If sMailPassword Is Nothing = False Then
-            _SaveRegistry(X, newKey, "MAPIPassword", oMail._Encrypt(sMailPassword))
+            _SaveRegistry(X, newKey, "MAPIPassword", oSecurity._Encrypt(sMailPassword))
         End If
 
         _SaveRegistry(X, newKey, "MAPIProfile", _ReadRegistry(X, oldKey, "MAPI_Profile", ""))
@@ -587,10 +587,10 @@ Partial Public Class clsMain
         _SaveRegistry(X, newKey, "MailType", _ReadRegistry(X, oldKey, "MailType", ""))
         _SaveRegistry(X, newKey, "SMTPSenderName", _ReadRegistry(X, oldKey, "SenderName", ""))
         _SaveRegistry(X, newKey, "SMTPSenderAddress", _ReadRegistry(X, oldKey, "SMTP_User", ""))
-        FROM_CRD_SMTPPassword = Decrypt(_ReadRegistry(X, oldKey, "SMTP_Password", ""), "chookoo")
+        sSMTPPassword = Decrypt(_ReadRegistry(X, oldKey, "SMTP_Password", ""), "chookoo")
 
-        If FROM_CRD_SMTPPassword Is Nothing = False Then
-            _SaveRegistry(X, newKey, "SMTPPassword", oMail._Encrypt(FROM_CRD_SMTPPassword))
+        If sSMTPPassword Is Nothing = False Then
+            _SaveRegistry(X, newKey, "SMTPPassword", oSecurity._Encrypt(sSMTPPassword))
         End If
 
         _SaveRegistry(X, newKey, "SMTPProfile", _ReadRegistry(X, oldKey, "SMTP_Profile", ""))
@@ -763,7 +763,7 @@ Partial Public Class clsMain
 
         Dim oRS2 As New Recordset
         Dim SQL, sCols, sVals As String
-        Dim AlertTo, SQL2 As String
+        Dim sAfterType, SQL2 As String
         Dim sWhere As String = " AND AlertID =" & OldID
         _Status("Importing custom actions...")
         Application.DoEvents()
@@ -776,11 +776,11 @@ Partial Public Class clsMain
                 Do While oRS2.EOF = False
                     ' AfterType mapping used by every block: "delivered" in any case becomes
                     ' Delivery, and any other value becomes Production.
-                    AlertTo = SQLPrepare(oRS2("aftertype").Value)
-                    If AlertTo.ToLower = "delivered" Then
-                        AlertTo = "Delivery"
+                    sAfterType = SQLPrepare(oRS2("aftertype").Value)
+                    If sAfterType.ToLower = "delivered" Then
+                        sAfterType = "Delivery"
                     Else
-                        AlertTo = "Production"
+                        sAfterType = "Production"
                     End If
 
                     ' Email tasks become SendMail. Attachments go to FileList, and ProgramPath is
@@ -794,7 +794,7 @@ Partial Public Class clsMain
                     SQLPrepare(oRS2("subject").Value) & "'," & _
                     oRS2("orderid").Value & ",'" & _
                     SQLPrepare(oRS2("executewhen").Value) & "','" & _
-                    AlertTo & "','" & "TEXT','" & _
+                    sAfterType & "','" & "TEXT','" & _
                     SQLPrepare(oRS2("attach").Value) & "'"
 
                     SQL2 = "INSERT INTO Tasks (" & sCols & ") VALUES (" & sVals & ")"
@@ -817,11 +817,11 @@ Partial Public Class clsMain
                 oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 Do While oRS2.EOF = False
-                    AlertTo = SQLPrepare(oRS2("aftertype").Value)
-                    If AlertTo.ToLower = "delivered" Then
-                        AlertTo = "Delivery"
+                    sAfterType = SQLPrepare(oRS2("aftertype").Value)
+                    If sAfterType.ToLower = "delivered" Then
+                        sAfterType = "Delivery"
                     Else
-                        AlertTo = "Production"
+                        sAfterType = "Production"
                     End If
 
                     sCols = "TaskID,ScheduleID,TaskType,TaskName,ProgramPath,ProgramParameters,WindowStyle,OrderID,RunWhen,AfterType"
@@ -829,7 +829,7 @@ Partial Public Class clsMain
                     "','" & SQLPrepare(oRS2("apppath").Value) & _
                     "','" & SQLPrepare(oRS2("argument").Value) & "','Normal'," & oRS2("orderid").Value & ",'" & _
                     SQLPrepare(oRS2("executewhen").Value) & "','" & _
-                    AlertTo & "'"
+                    sAfterType & "'"
                     SQL2 = "INSERT INTO Tasks (" & sCols & ") VALUES (" & sVals & ")"
                     ocrd5.Execute(SQL2)
 
@@ -849,11 +849,11 @@ Partial Public Class clsMain
                 oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 Do While oRS2.EOF = False
-                    AlertTo = SQLPrepare(oRS2("aftertype").Value)
-                    If AlertTo.ToLower = "delivered" Then
-                        AlertTo = "Delivery"
+                    sAfterType = SQLPrepare(oRS2("aftertype").Value)
+                    If sAfterType.ToLower = "delivered" Then
+                        sAfterType = "Delivery"
                     Else
-                        AlertTo = "Production"
+                        sAfterType = "Production"
                     End If
 
 
@@ -863,7 +863,7 @@ Partial Public Class clsMain
                     "','" & SQLPrepare(oRS2("body").Value) & _
                     "'," & oRS2("orderid").Value & ",'" & _
                     SQLPrepare(oRS2("executewhen").Value) & "','" & _
-                    AlertTo & "'"
+                    sAfterType & "'"
 
 
                     SQL2 = "INSERT INTO Tasks (" & sCols & ") VALUES (" & sVals & ")"
@@ -880,11 +880,11 @@ Partial Public Class clsMain
                 If oRS2.State <> ObjectStateEnum.adStateClosed Then oRS2.Close()
                 oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
                 Do While oRS2.EOF = False
-                    AlertTo = SQLPrepare(oRS2("aftertype").Value)
-                    If AlertTo.ToLower = "delivered" Then
-                        AlertTo = "Delivery"
+                    sAfterType = SQLPrepare(oRS2("aftertype").Value)
+                    If sAfterType.ToLower = "delivered" Then
+                        sAfterType = "Delivery"
                     Else
-                        AlertTo = "Production"
+                        sAfterType = "Production"
                     End If
 
 
@@ -894,7 +894,7 @@ Partial Public Class clsMain
                     oRS2("taskdelay").Value & "," & _
                     oRS2("orderid").Value & ",'" & _
                     SQLPrepare(oRS2("executewhen").Value) & "','" & _
-                    AlertTo & "'"
+                    sAfterType & "'"
 
                     SQL2 = "INSERT INTO Tasks (" & sCols & ") VALUES (" & sVals & ")"
                     ocrd5.Execute(SQL2)
@@ -912,11 +912,11 @@ Partial Public Class clsMain
                 oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 Do While oRS2.EOF = False
-                    AlertTo = SQLPrepare(oRS2("aftertype").Value)
-                    If AlertTo.ToLower = "delivered" Then
-                        AlertTo = "Delivery"
+                    sAfterType = SQLPrepare(oRS2("aftertype").Value)
+                    If sAfterType.ToLower = "delivered" Then
+                        sAfterType = "Delivery"
                     Else
-                        AlertTo = "Production"
+                        sAfterType = "Production"
                     End If
 
                     Dim iReplace As Integer
@@ -936,7 +936,7 @@ Partial Public Class clsMain
                     SQLPrepare(oRS2("body").Value) & "'," & _
                     oRS2("orderid").Value & ",'" & _
                     SQLPrepare(oRS2("executewhen").Value) & "','" & _
-                    AlertTo & "'"
+                    sAfterType & "'"
 
 
                     SQL2 = "INSERT INTO Tasks (" & sCols & ") VALUES (" & sVals & ")"
@@ -956,11 +956,11 @@ Partial Public Class clsMain
                 oRS2.Open(SQL, ocrd4, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 Do While oRS2.EOF = False
-                    AlertTo = SQLPrepare(oRS2("aftertype").Value)
-                    If AlertTo.ToLower = "delivered" Then
-                        AlertTo = "Delivery"
+                    sAfterType = SQLPrepare(oRS2("aftertype").Value)
+                    If sAfterType.ToLower = "delivered" Then
+                        sAfterType = "Delivery"
                     Else
-                        AlertTo = "Production"
+                        sAfterType = "Production"
                     End If
 
                     ' Takes the second space-separated word of the body; for example, "run
@@ -989,7 +989,7 @@ Partial Public Class clsMain
                     SQLPrepare(oRS2("body").Value) & "','',"
                     sVals = sVals & oRS2("orderid").Value & ",'" & _
                     SQLPrepare(oRS2("executewhen").Value) & "','" & _
-                    AlertTo & "'"
+                    sAfterType & "'"
 
 
                     SQL2 = "INSERT INTO Tasks (" & sCols & ") VALUES (" & sVals & ")"

@@ -48,9 +48,9 @@ Public Class clsExcelMan
     ''' Finds processes by image name EXCEL and kills the one started by this class.
     ''' </summary>
     Private Function _KillExcel()
-        Dim p() As Process = System.Diagnostics.Process.GetProcessesByName("EXCEL")
-        For Each Process As Process In p
-            If Process.Id = _xlPid Then Process.Kill()
+        Dim oProcs() As Process = System.Diagnostics.Process.GetProcessesByName("EXCEL")
+        For Each oProc As Process In oProcs
+            If oProc.Id = _xlPid Then oProc.Kill()
         Next
     End Function
     ''' <summary>

@@ -30,7 +30,7 @@ Public Class clsMain
         Application.DoEvents()
         Dim sCRVersion As String
         Dim frmMapper As New frmDataStorage
-        Dim oClass As New clsMain
+        Dim oMain As New clsMain
         Dim result As DialogResult
 
         Dim commands() As String = Environment.GetCommandLineArgs()
@@ -52,13 +52,13 @@ Public Class clsMain
 
         ' Processes and services are stopped before crd5.exe is overwritten and crdlive.dat is
         ' compacted, and they are started again only after both steps.
-        oClass._StopServices()
+        oMain._StopServices()
 
         Dim sAppPath As String = Application.StartupPath
         If Not sAppPath.EndsWith("\") Then sAppPath += "\"
 
         'Get the CR version
-        sCRVersion = oClass._GetCRVersion
+        sCRVersion = oMain._GetCRVersion
 
         result = MessageBox.Show("The installer has determined that you are using Crystal Reports " & sCRVersion & "." & vbCrLf & "If this is correct, then please press 'Yes', or to manually select your Crystal Reports version, select 'No'", "Crystal Versions", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
         If result = DialogResult.Yes Then
@@ -97,15 +97,15 @@ Public Class clsMain
 
         Else
             'User need to specify Crystal version.
-            Dim f As New Form1
+            Dim oForm As New Form1
             ' Application.Run blocks until Form1 closes, and Form1 does the same copying for the
             ' version the user picks.
-            System.Windows.Forms.Application.Run(f)
+            System.Windows.Forms.Application.Run(oForm)
         End If
         ' Compaction and restart run on both paths, even when the copy made by Form1 failed.
-        oClass._CompactSystem()
+        oMain._CompactSystem()
 
-        oClass._StartServices()
+        oMain._StartServices()
 
         Try
             ' File.Move throws if the source is missing or the target already exists, and either
@@ -179,11 +179,11 @@ Public Class clsMain
     ''' </summary>
     Public Sub _CompactSystem()
         Dim sAppPath As String = Application.StartupPath
-        Dim oWorkspace As DAO.DBEngine
+        Dim oEngine As DAO.DBEngine
         If Not sAppPath.EndsWith("\") Then sAppPath += "\"
 
         Try
-            oWorkspace = New DAO.DBEngine
+            oEngine = New DAO.DBEngine
 
             ' Leftovers from an earlier run are removed because File.Copy without overwrite throws
             ' when the target exists, and CompactDatabase needs its destination to be absent.
@@ -202,7 +202,7 @@ Public Class clsMain
             IO.File.Copy(sAppPath & "crdlive.dat", sAppPath & "crdlive.bak")
             IO.File.Copy(sAppPath & "crdlive.dat", sAppPath & "temp.tmp")
 
-            oWorkspace.CompactDatabase(sAppPath & "temp.tmp", sAppPath & "temp1.tmp")
+            oEngine.CompactDatabase(sAppPath & "temp.tmp", sAppPath & "temp1.tmp")
 
 
             IO.File.Delete(sAppPath & "temp.tmp")
@@ -223,21 +223,21 @@ Public Class clsMain
         ' When a service is missing or fails to start, On Error Resume Next moves on to the next
         ' statement.
         On Error Resume Next
-        Dim sOS As String, oServices As ServiceProcess.ServiceController, s As String
+        Dim sService As String, oService As ServiceProcess.ServiceController, s As String
 
-        sOS = _ReadRegistry(LocalMachine, sKey, "CRDService", "NONE")
+        sService = _ReadRegistry(LocalMachine, sKey, "CRDService", "NONE")
 
-        Select Case sOS.ToLower
+        Select Case sService.ToLower
             Case "windowsapp"
                 Process.Start(Application.StartupPath & IO.Path.DirectorySeparatorChar & "crd5app.exe")
             Case "windowsnt"
-                oServices = New ServiceProcess.ServiceController("CRD5")
-                If oServices.Status <> ServiceProcess.ServiceControllerStatus.Running Then
-                    oServices.Start()
+                oService = New ServiceProcess.ServiceController("CRD5")
+                If oService.Status <> ServiceProcess.ServiceControllerStatus.Running Then
+                    oService.Start()
                 End If
-                oServices = New ServiceProcess.ServiceController("CRD5 Monitor")
-                If oServices.Status <> ServiceProcess.ServiceControllerStatus.Running Then
-                    oServices.Start()
+                oService = New ServiceProcess.ServiceController("CRD5 Monitor")
+                If oService.Status <> ServiceProcess.ServiceControllerStatus.Running Then
+                    oService.Start()
                 End If
 
         End Select
@@ -249,25 +249,25 @@ Public Class clsMain
     ''' </summary>
     Private Sub _StopServices()
         On Error Resume Next
-        Dim oProcesses() As Process, mProcess As Process, oServices As ServiceProcess.ServiceController
+        Dim oProcesses() As Process, oProcess As Process, oService As ServiceProcess.ServiceController
 
         oProcesses = Process.GetProcessesByName("crd5")
-        For Each mProcess In oProcesses
-            mProcess.Kill()
+        For Each oProcess In oProcesses
+            oProcess.Kill()
         Next
 
         oProcesses = Process.GetProcessesByName("crd5app")
-        For Each mProcess In oProcesses
-            mProcess.Kill()
+        For Each oProcess In oProcesses
+            oProcess.Kill()
         Next
 
-        oServices = New ServiceProcess.ServiceController("CRD5")
-        If oServices.Status = ServiceProcess.ServiceControllerStatus.Running Then
-            oServices.Stop()
+        oService = New ServiceProcess.ServiceController("CRD5")
+        If oService.Status = ServiceProcess.ServiceControllerStatus.Running Then
+            oService.Stop()
         End If
-        oServices = New ServiceProcess.ServiceController("CRD5 Monitor")
-        If oServices.Status = ServiceProcess.ServiceControllerStatus.Running Then
-            oServices.Stop()
+        oService = New ServiceProcess.ServiceController("CRD5 Monitor")
+        If oService.Status = ServiceProcess.ServiceControllerStatus.Running Then
+            oService.Stop()
         End If
 
     End Sub

@@ -5,13 +5,13 @@ Public Class Form1
         InitializeComponent()
     End Sub
 
-    Private oShow As Boolean
+    Private bShow As Boolean
     Public Property ProgressShow() As Boolean
         Get
-            Return oShow
+            Return bShow
         End Get
         Set(ByVal Value As Boolean)
-            oShow = Value
+            bShow = Value
         End Set
     End Property
 
@@ -21,7 +21,7 @@ Public Class Form1
     ''' </summary>
     Sub _ShowProgress(ByVal sMsg As String)
 
-        If oShow = False Then
+        If bShow = False Then
             Exit Sub
         Else
             Show()

@@ -11,21 +11,21 @@ Private sKey As String = "Software\SelreTor\CRD"
     '/// </summary>
     <STAThread()> Public Shared Sub Main()
 
-    Dim oBj As New clsMain
+    Dim oMain As New clsMain
         
         ' Element 0 of the argument array is the executable path, so a length of 1 means no
         ' arguments were given; only then is progress shown, and any argument runs it silently.
         If Environment.GetCommandLineArgs.Length = 1 Then
-            oBj._Action(True)
+            oMain._Action(True)
         Else
-            oBj._Action(False)
+            oMain._Action(False)
         End If
     
     End Sub
 
     Public Sub _Action(Progress As Boolean)
     Dim oProcess As System.Diagnostics.Process
-    Dim CRDKiller As Boolean = False
+    Dim bCRDKilled As Boolean = False
     Dim sHome As String
     Dim sVersion As String
     Dim sMajor As String
@@ -33,10 +33,10 @@ Private sKey As String = "Software\SelreTor\CRD"
     Dim sInteropNew As String
     Dim frmProgress As Form1
     Dim oFVI As System.Diagnostics.FileVersionInfo
-    Dim pName As String
+    Dim sService As String
     ' Set only when a scheduler process or service was actually killed or stopped, so the restart
     ' step brings back only what was running before.
-    Dim bSCMDo As Boolean
+    Dim bSchedulerStopped As Boolean
     Dim sCRD5 As System.ServiceProcess.ServiceController
     Dim sCRD5Monitor As System.ServiceProcess.ServiceController
 
@@ -54,11 +54,11 @@ Private sKey As String = "Software\SelreTor\CRD"
         frmProgress._ShowProgress("Stopping the CRD scheduler...")
         ' The default "NONE" matches neither case below, so nothing is stopped here and nothing is
         ' restarted later.
-        pName = _ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CRDService", "NONE")
-        Select Case pName.ToLower
+        sService = _ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "CRDService", "NONE")
+        Select Case sService.ToLower
             Case "windowsapp"
                 For Each oProcess In System.Diagnostics.Process.GetProcessesByName("crd5app")
-                    bSCMDo = True
+                    bSchedulerStopped = True
                     oProcess.Kill()
                 Next
             Case "windowsnt"
@@ -66,12 +66,12 @@ Private sKey As String = "Software\SelreTor\CRD"
                 ' The monitor service is stopped before CRD5, and the restart below starts them in
                 ' the reverse order. Stop is only requested here and is not awaited.
                 If sCRD5Monitor.Status <> ServiceProcess.ServiceControllerStatus.Stopped Then
-                    bSCMDo = True
+                    bSchedulerStopped = True
                     sCRD5Monitor.Stop()
                 End If
                 sCRD5 = New System.ServiceProcess.ServiceController("CRD5")
                 If sCRD5.Status <> ServiceProcess.ServiceControllerStatus.Stopped Then
-                    bSCMDo = True
+                    bSchedulerStopped = True
                     sCRD5.Stop()
                 End If
         End Select
@@ -79,7 +79,7 @@ Private sKey As String = "Software\SelreTor\CRD"
         '/// Stopping CRD
         frmProgress._ShowProgress("Stopping CRD...")
         For Each oProcess In System.Diagnostics.Process.GetProcessesByName("crd5")
-            CRDKiller = True
+            bCRDKilled = True
             oProcess.Kill()
         Next
 
@@ -148,9 +148,9 @@ Private sKey As String = "Software\SelreTor\CRD"
 
         ' Restarting CRD5 before its monitor reverses the stop order. Each service is started only
         ' if it reports Stopped at this moment.
-        If bSCMDo = True Then
+        If bSchedulerStopped = True Then
             frmProgress._ShowProgress("Restarting CRD scheduler...")
-            Select Case pName.ToLower
+            Select Case sService.ToLower
                 Case "windowsapp"
                     System.Diagnostics.Process.Start(sHome & "crd5app.exe")
                 Case "windowsnt"
@@ -167,7 +167,7 @@ Private sKey As String = "Software\SelreTor\CRD"
 
         ' The main program is restarted from the newly copied crd5.exe, and only if instances were
         ' killed earlier.
-        If CRDKiller = True Then
+        If bCRDKilled = True Then
             '/// Re-Start
             frmProgress._ShowProgress("Restarting CRD...")
             System.Diagnostics.Process.Start(sHome & "crd5.exe")

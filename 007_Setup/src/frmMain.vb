@@ -84,10 +84,10 @@ Public Class frmMain
             ' The CRD5 service is waited for until it has finished stopping.
             Try
                 ' stop the service, were it running as such
-                Using c As New System.ServiceProcess.ServiceController("CRD5")
-                    If c.Status() = ServiceControllerStatus.Running Then
-                        c.Stop()
-                        c.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
+                Using oService As New System.ServiceProcess.ServiceController("CRD5")
+                    If oService.Status() = ServiceControllerStatus.Running Then
+                        oService.Stop()
+                        oService.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
                     End If
                 End Using
             Catch
@@ -96,9 +96,9 @@ Public Class frmMain
 
             Try
                 ' stop the monitor, were it running as such
-                Using c As New System.ServiceProcess.ServiceController("CRD5 Monitor")
-                    If c.Status() = ServiceControllerStatus.Running Then
-                        c.Stop()
+                Using oService As New System.ServiceProcess.ServiceController("CRD5 Monitor")
+                    If oService.Status() = ServiceControllerStatus.Running Then
+                        oService.Stop()
                     End If
                 End Using
             Catch
@@ -118,9 +118,9 @@ Public Class frmMain
             ' ignore failure here, we are putting on the nice installer.
         End Try
 
-        Dim t As New clsMain
+        Dim oMain As New clsMain
         ' The work runs off the UI thread so the form stays responsive while msiexec is awaited.
-        Dim installThread As Thread = New Thread(AddressOf t.InitInstaller)
+        Dim installThread As Thread = New Thread(AddressOf oMain.InitInstaller)
         installThread.Start()
 
         ' prevent a second invocation
