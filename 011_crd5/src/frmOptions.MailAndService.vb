@@ -18,10 +18,10 @@ Partial Public Class frmOptions
     ''' </summary>
     Sub SaveMailSettingsToSlaves()
         Dim oSec As New clsMarsSecurity
-        Dim sCrap As Object
+        Dim oValue As Object
         Dim sPCName As String
         Dim oLvw As ListViewItem
-        Dim sTemp As String
+        Dim sErrorHandle As String
         Dim oTextBox As TextBox
         Dim oComboBox As ComboBox
         Dim i As Int32
@@ -41,43 +41,43 @@ Partial Public Class frmOptions
                 'ERROR LOGGING
 
                 'first we set the stuff that's generic to all mail types
-                sCrap = "25"
+                oValue = "25"
                 ' PrintPage gets the fixed value "25" for every PC, whatever the form shows.
-                oUI._SaveRegistry(oReg, sKey, "PrintPage", sCrap)
+                oUI._SaveRegistry(oReg, sKey, "PrintPage", oValue)
                 oTextBox = txtErrorAlertWho
-                sCrap = oTextBox.Text
+                oValue = oTextBox.Text
                 ' Each setting follows the same round trip: the control's text is copied into the
-                ' Object sCrap, saved, then written back to the same control through CStr. The
+                ' Object oValue, saved, then written back to the same control through CStr. The
                 ' control ends up with the text it already had.
-                oUI._SaveRegistry(oReg, sKey, "AlertWho", sCrap)
-                oTextBox.Text = CStr(sCrap)
+                oUI._SaveRegistry(oReg, sKey, "AlertWho", oValue)
+                oTextBox.Text = CStr(oValue)
 
                 oComboBox = cmbMailType
-                sCrap = oComboBox.Text
+                oValue = oComboBox.Text
                 ' The MailType value saved here comes from the combo text. The branch below is
                 ' chosen by the MailType variable instead.
-                oUI._SaveRegistry(oReg, sKey, "MailType", sCrap)
-                oComboBox.Text = CStr(sCrap)
+                oUI._SaveRegistry(oReg, sKey, "MailType", oValue)
+                oComboBox.Text = CStr(oValue)
 
                 oTextBox = txtSMTPServer
-                sCrap = oTextBox.Text
-                oUI._SaveRegistry(oReg, sKey, "SMTPServer", sCrap)
-                oTextBox.Text = CStr(sCrap)
+                oValue = oTextBox.Text
+                oUI._SaveRegistry(oReg, sKey, "SMTPServer", oValue)
+                oTextBox.Text = CStr(oValue)
 
                 oTextBox = txtSMTPSenderName
-                sCrap = oTextBox.Text
-                oUI._SaveRegistry(oReg, sKey, "SMTPSenderName", sCrap)
-                oTextBox.Text = CStr(sCrap)
+                oValue = oTextBox.Text
+                oUI._SaveRegistry(oReg, sKey, "SMTPSenderName", oValue)
+                oTextBox.Text = CStr(oValue)
 
                 ' Only the settings of the active mail type are written. The other types' keys on
                 ' the target PC are left as they were.
                 Select Case MailType
                     Case gMailType.MAPI
                         oComboBox = cmbMAPIProfile
-                        sCrap = oComboBox.Text
+                        oValue = oComboBox.Text
 
-                        oUI._SaveRegistry(oReg, sKey, "MAPIProfile", sCrap)
-                        oComboBox.Text = CStr(sCrap)
+                        oUI._SaveRegistry(oReg, sKey, "MAPIProfile", oValue)
+                        oComboBox.Text = CStr(oValue)
 
                         ' The MAPI password is stored only in the form returned by
                         ' clsMarsSecurity._Encrypt. The profile name is stored as plain text.
@@ -85,9 +85,9 @@ Partial Public Class frmOptions
 
                     Case "SMTP"
                         oTextBox = txtSMTPUserID
-                        sCrap = oTextBox.Text
-                        oUI._SaveRegistry(oReg, sKey, "SMTPUserID", sCrap)
-                        oTextBox.Text = CStr(sCrap)
+                        oValue = oTextBox.Text
+                        oUI._SaveRegistry(oReg, sKey, "SMTPUserID", oValue)
+                        oTextBox.Text = CStr(oValue)
 
                         ' The SMTP password is encrypted the same way before storing. The user ID,
                         ' sender address and timeout are stored as plain text.
@@ -95,38 +95,38 @@ Partial Public Class frmOptions
                             oSec._Encrypt(txtSMTPPassword.Text))
 
                         oTextBox = txtSMTPSenderAddress
-                        sCrap = oTextBox.Text
-                        oUI._SaveRegistry(oReg, sKey, "SMTPSenderAddress", sCrap)
-                        oTextBox.Text = CStr(sCrap)
+                        oValue = oTextBox.Text
+                        oUI._SaveRegistry(oReg, sKey, "SMTPSenderAddress", oValue)
+                        oTextBox.Text = CStr(oValue)
 
                         oComboBox = cmbSMTPTimeout
-                        sCrap = oComboBox.Text
-                        oUI._SaveRegistry(oReg, sKey, "SMTPTimeout", sCrap)
-                        oComboBox.Text = CStr(sCrap)
+                        oValue = oComboBox.Text
+                        oUI._SaveRegistry(oReg, sKey, "SMTPTimeout", oValue)
+                        oComboBox.Text = CStr(oValue)
 
                     Case "CRD Mail"
                         oTextBox = txtCRDSender
-                        sCrap = oTextBox.Text
-                        oUI._SaveRegistry(oReg, sKey, "CRDSender", sCrap)
-                        oTextBox.Text = CStr(sCrap)
+                        oValue = oTextBox.Text
+                        oUI._SaveRegistry(oReg, sKey, "CRDSender", oValue)
+                        oTextBox.Text = CStr(oValue)
 
                         oTextBox = txtCRDAddress
-                        sCrap = oTextBox.Text
-                        oUI._SaveRegistry(oReg, sKey, "CRDAddress", sCrap)
-                        oTextBox.Text = CStr(sCrap)
+                        oValue = oTextBox.Text
+                        oUI._SaveRegistry(oReg, sKey, "CRDAddress", oValue)
+                        oTextBox.Text = CStr(oValue)
                 End Select
 
                 ' Neither log nor mail selected falls through to "Both". This is also what happens
                 ' when a third option is the one checked.
                 If optErrorLog.Checked = True Then
-                    sTemp = "Log"
+                    sErrorHandle = "Log"
                 ElseIf optErrorMail.Checked = True Then
-                    sTemp = "Email"
+                    sErrorHandle = "Email"
                 Else
-                    sTemp = "Both"
+                    sErrorHandle = "Both"
                 End If
 
-                oUI._SaveRegistry(oReg, sKey, "ErrorHandle", sTemp)
+                oUI._SaveRegistry(oReg, sKey, "ErrorHandle", sErrorHandle)
             Catch ex As Exception
                 gPCName = String.Empty
                 _ErrorHandle(ex.Message, Err.Number, System.Reflection.MethodInfo.GetCurrentMethod.Name, _

@@ -893,8 +893,8 @@ Public Class frmPackedReport
     ''' the per-format options dialog. Formats not listed, such as "XML (*.xml)", get no dialog.
     ''' </summary>
     Private Sub cmbFormat_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbFormat.SelectedIndexChanged, cmdProps.Click
-        Dim Path As String
-        Dim oT As frmRptOptions
+        Dim sOutputName As String
+        Dim oOpt As frmRptOptions
 
         Try
             If Me.optNaming.Checked = True And Me.cmbFormat.Text.Length > 0 Then
@@ -906,38 +906,38 @@ Public Class frmPackedReport
         ' The output name passed on is the custom name when one is typed, else the report name.
         ' Only the two Excel cases use it.
         If txtCustomName.Text.Length = 0 Then
-            Path = Me.txtReportName.Text
+            sOutputName = Me.txtReportName.Text
         Else
-            Path = Me.txtCustomName.Text
+            sOutputName = Me.txtCustomName.Text
         End If
 
         ' Setting cmbFormat.Text while _EditReport loads fires this before ShowDialog. This check
         ' keeps the options dialog from popping up then.
         If Me.Visible = False Then Return
 
-        oT = New frmRptOptions
+        oOpt = New frmRptOptions
 
         Select Case cmbFormat.Text
             Case "Acrobat Format (*.pdf)"
                 ' Passes only the text before "(", so "Acrobat Format (*.pdf)" becomes "Acrobat
                 ' Format".
-                oT.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
+                oOpt.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
             Case "CSV (*.csv)"
-                oT.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
+                oOpt.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
             Case "HTML (*.htm)"
-                oT.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
+                oOpt.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
             Case "MS Excel - Data Only (*.xls)"
-                oT.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, Path)
+                oOpt.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, sOutputName)
             Case "MS Excel 97-2000 (*.xls)"
-                oT.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, Path)
+                oOpt.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, sOutputName)
             Case "MS Word (*.doc)"
-                oT.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
+                oOpt.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
             Case "ODBC (*.odbc)"
-                oT.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
+                oOpt.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
             Case "Rich Text Format (*.rtf)"
-                oT.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
+                oOpt.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
             Case "Text (*.txt)"
-                oT.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
+                oOpt.ReportOptions(Me.cmbFormat.Text.Split("(")(0).Trim, "Packed", Me.oRpt, Me.ReportID, 99999, False, "")
         End Select
     End Sub
 

@@ -92,7 +92,7 @@ Public Class frmParameters
     ''' </summary>
     Private Function _SaveParameters(ByVal oRpt As CRAXDRT.Report) As Boolean
         Dim oReport As New clsMarsReport
-        Dim oPar As New clsMarsParser
+        Dim oParse As New clsMarsParser
         Dim I As Integer
         Dim J As Integer
 
@@ -123,7 +123,7 @@ Public Class frmParameters
                         Case CRAXDRT.CRFieldValueType.crStringField
                             If .Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                                 If .Item(I).EnableMultipleValues = False Then
-                                    .Item(I).AddCurrentValue(oPar._ParseString(sParValue(I - 1)))
+                                    .Item(I).AddCurrentValue(oParse._ParseString(sParValue(I - 1)))
                                 Else
                                     ' Multi-value entries are pipe-joined with a trailing pipe.
                                     ' For example, "A|B|" splits into "A", "B" and "". The empty
@@ -132,7 +132,7 @@ Public Class frmParameters
 
                                     For Each sVal As String In sVals
                                         If sVal.Length > 0 Then
-                                            .Item(I).AddCurrentValue(oPar._ParseString(sVal))
+                                            .Item(I).AddCurrentValue(oParse._ParseString(sVal))
                                         End If
                                     Next
                                 End If
@@ -144,31 +144,31 @@ Public Class frmParameters
                                 If chkLBoundInc.Checked = True And chkUBoundInc.Checked = True Then
                                     'both bounds inlcuded
                                     J = 111
-                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(oParse._ParseString(sParValue(I - 1)), oParse._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = False Then
                                     'no bounds included
                                     J = 100
-                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
+                                    .Item(I).AddCurrentRange(oParse._ParseString(sParValue(I - 1)), oParse._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
                                 ElseIf chkLBoundInc.Checked = True And chkUBoundInc.Checked = False Then
                                     'Lower bound only is incldued
                                     J = 110
-                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
+                                    .Item(I).AddCurrentRange(oParse._ParseString(sParValue(I - 1)), oParse._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = True Then
                                     'upper bound only is included
                                     J = 101
-                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(oParse._ParseString(sParValue(I - 1)), oParse._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 End If
                             End If
                         Case CRAXDRT.CRFieldValueType.crDateTimeField, CRAXDRT.CRFieldValueType.crTimeField
                             If .Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                                 If .Item(I).EnableMultipleValues = False Then
-                                    .Item(I).AddCurrentValue(Convert.ToDateTime(oPar._ParseString(sParValue(I - 1))))
+                                    .Item(I).AddCurrentValue(Convert.ToDateTime(oParse._ParseString(sParValue(I - 1))))
                                 Else
                                     Dim sVals() As String = sParValue(I - 1).Split("|")
 
                                     For Each sVal As String In sVals
                                         If sVal.Length > 0 Then
-                                            .Item(I).AddCurrentValue(Convert.ToDateTime(oPar._ParseString(sVal)))
+                                            .Item(I).AddCurrentValue(Convert.ToDateTime(oParse._ParseString(sVal)))
                                         End If
                                     Next
                                 End If
@@ -176,31 +176,31 @@ Public Class frmParameters
                                 If chkLBoundInc.Checked = True And chkUBoundInc.Checked = True Then
                                     'both bounds inlcuded
                                     J = 111
-                                    .Item(I).AddCurrentRange(Convert.ToDateTime(oPar._ParseString(sParValue(I - 1))), Convert.ToDateTime(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(Convert.ToDateTime(oParse._ParseString(sParValue(I - 1))), Convert.ToDateTime(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = False Then
                                     'no bounds included
                                     J = 100
-                                    .Item(I).AddCurrentRange(Convert.ToDateTime(oPar._ParseString(sParValue(I - 1))), Convert.ToDateTime(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
+                                    .Item(I).AddCurrentRange(Convert.ToDateTime(oParse._ParseString(sParValue(I - 1))), Convert.ToDateTime(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
                                 ElseIf chkLBoundInc.Checked = True And chkUBoundInc.Checked = False Then
                                     'Lower bound only is incldued
                                     J = 110
-                                    .Item(I).AddCurrentRange(Convert.ToDateTime(oPar._ParseString(sParValue(I - 1))), Convert.ToDateTime(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
+                                    .Item(I).AddCurrentRange(Convert.ToDateTime(oParse._ParseString(sParValue(I - 1))), Convert.ToDateTime(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = True Then
                                     'upper bound only is included
                                     J = 101
-                                    .Item(I).AddCurrentRange(Convert.ToDateTime(oPar._ParseString(sParValue(I - 1))), Convert.ToDateTime(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(Convert.ToDateTime(oParse._ParseString(sParValue(I - 1))), Convert.ToDateTime(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 End If
                             End If
                         Case CRAXDRT.CRFieldValueType.crNumberField
                             If .Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                                 If .Item(I).EnableMultipleValues = False Then
-                                    .Item(I).AddCurrentValue(Convert.ToDouble(oPar._ParseString(sParValue(I - 1))))
+                                    .Item(I).AddCurrentValue(Convert.ToDouble(oParse._ParseString(sParValue(I - 1))))
                                 Else
                                     Dim sVals() As String = sParValue(I - 1).Split("|")
 
                                     For Each sVal As String In sVals
                                         If sVal.Length > 0 Then
-                                            .Item(I).AddCurrentValue(Convert.ToDouble(oPar._ParseString(sVal)))
+                                            .Item(I).AddCurrentValue(Convert.ToDouble(oParse._ParseString(sVal)))
                                         End If
                                     Next
                                 End If
@@ -208,31 +208,31 @@ Public Class frmParameters
                                 If chkLBoundInc.Checked = True And chkUBoundInc.Checked = True Then
                                     'both bounds inlcuded
                                     J = 111
-                                    .Item(I).AddCurrentRange(Convert.ToDouble(oPar._ParseString(sParValue(I - 1))), Convert.ToDouble(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(Convert.ToDouble(oParse._ParseString(sParValue(I - 1))), Convert.ToDouble(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = False Then
                                     'no bounds included
                                     J = 100
-                                    .Item(I).AddCurrentRange(Convert.ToDouble(oPar._ParseString(sParValue(I - 1))), Convert.ToDouble(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
+                                    .Item(I).AddCurrentRange(Convert.ToDouble(oParse._ParseString(sParValue(I - 1))), Convert.ToDouble(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
                                 ElseIf chkLBoundInc.Checked = True And chkUBoundInc.Checked = False Then
                                     'Lower bound only is incldued
                                     J = 110
-                                    .Item(I).AddCurrentRange(Convert.ToDouble(oPar._ParseString(sParValue(I - 1))), Convert.ToDouble(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
+                                    .Item(I).AddCurrentRange(Convert.ToDouble(oParse._ParseString(sParValue(I - 1))), Convert.ToDouble(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = True Then
                                     'upper bound only is included
                                     J = 101
-                                    .Item(I).AddCurrentRange(Convert.ToDouble(oPar._ParseString(sParValue(I - 1))), Convert.ToDouble(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(Convert.ToDouble(oParse._ParseString(sParValue(I - 1))), Convert.ToDouble(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 End If
                             End If
                         Case CRAXDRT.CRFieldValueType.crBooleanField
                             If .Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                                 If .Item(I).EnableMultipleValues = False Then
-                                    .Item(I).AddCurrentValue(Convert.ToBoolean(oPar._ParseString(sParValue(I - 1))))
+                                    .Item(I).AddCurrentValue(Convert.ToBoolean(oParse._ParseString(sParValue(I - 1))))
                                 Else
                                     Dim sVals() As String = sParValue(I - 1).Split("|")
 
                                     For Each sVal As String In sVals
                                         If sVal.Length > 0 Then
-                                            .Item(I).AddCurrentValue(Convert.ToBoolean(oPar._ParseString(sVal)))
+                                            .Item(I).AddCurrentValue(Convert.ToBoolean(oParse._ParseString(sVal)))
                                         End If
                                     Next
                                 End If
@@ -240,31 +240,31 @@ Public Class frmParameters
                                 If chkLBoundInc.Checked = True And chkUBoundInc.Checked = True Then
                                     'both bounds inlcuded
                                     J = 111
-                                    .Item(I).AddCurrentRange(Convert.ToBoolean(oPar._ParseString(sParValue(I - 1))), Convert.ToBoolean(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(Convert.ToBoolean(oParse._ParseString(sParValue(I - 1))), Convert.ToBoolean(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = False Then
                                     'no bounds included
                                     J = 100
-                                    .Item(I).AddCurrentRange(Convert.ToBoolean(oPar._ParseString(sParValue(I - 1))), Convert.ToBoolean(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
+                                    .Item(I).AddCurrentRange(Convert.ToBoolean(oParse._ParseString(sParValue(I - 1))), Convert.ToBoolean(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
                                 ElseIf chkLBoundInc.Checked = True And chkUBoundInc.Checked = False Then
                                     'Lower bound only is incldued
                                     J = 110
-                                    .Item(I).AddCurrentRange(Convert.ToBoolean(oPar._ParseString(sParValue(I - 1))), Convert.ToBoolean(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
+                                    .Item(I).AddCurrentRange(Convert.ToBoolean(oParse._ParseString(sParValue(I - 1))), Convert.ToBoolean(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = True Then
                                     'upper bound only is included
                                     J = 101
-                                    .Item(I).AddCurrentRange(Convert.ToBoolean(oPar._ParseString(sParValue(I - 1))), Convert.ToBoolean(oPar._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(Convert.ToBoolean(oParse._ParseString(sParValue(I - 1))), Convert.ToBoolean(oParse._ParseString(sParValue2(I - 1))), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 End If
                             End If
                         Case CRAXDRT.CRFieldValueType.crOLEField
                             If .Item(I).DiscreteOrRangeKind = CRAXDRT.CRDiscreteOrRangeKind.crDiscreteValue Then
                                 If .Item(I).EnableMultipleValues = False Then
-                                    .Item(I).AddCurrentValue(oPar._ParseString(sParValue(I - 1)))
+                                    .Item(I).AddCurrentValue(oParse._ParseString(sParValue(I - 1)))
                                 Else
                                     Dim sVals() As String = sParValue(I - 1).Split("|")
 
                                     For Each sVal As String In sVals
                                         If sVal.Length > 0 Then
-                                            .Item(I).AddCurrentValue(oPar._ParseString(sVal))
+                                            .Item(I).AddCurrentValue(oParse._ParseString(sVal))
                                         End If
                                     Next
                                 End If
@@ -272,19 +272,19 @@ Public Class frmParameters
                                 If chkLBoundInc.Checked = True And chkUBoundInc.Checked = True Then
                                     'both bounds inlcuded
                                     J = 111
-                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(oParse._ParseString(sParValue(I - 1)), oParse._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = False Then
                                     'no bounds included
                                     J = 100
-                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
+                                    .Item(I).AddCurrentRange(oParse._ParseString(sParValue(I - 1)), oParse._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeBothBounds)
                                 ElseIf chkLBoundInc.Checked = True And chkUBoundInc.Checked = False Then
                                     'Lower bound only is incldued
                                     J = 110
-                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
+                                    .Item(I).AddCurrentRange(oParse._ParseString(sParValue(I - 1)), oParse._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeIncludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeExcludeUpperBound)
                                 ElseIf chkLBoundInc.Checked = False And chkUBoundInc.Checked = True Then
                                     'upper bound only is included
                                     J = 101
-                                    .Item(I).AddCurrentRange(oPar._ParseString(sParValue(I - 1)), oPar._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
+                                    .Item(I).AddCurrentRange(oParse._ParseString(sParValue(I - 1)), oParse._ParseString(sParValue2(I - 1)), CRAXDRT.CRRangeInfo.crRangeExcludeLowerBound Or CRAXDRT.CRRangeInfo.crRangeIncludeUpperBound)
                                 End If
                             End If
                     End Select

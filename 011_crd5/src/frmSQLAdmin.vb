@@ -186,7 +186,7 @@ Public Class frmSQLAdmin
         Dim sAccCon As String
         Dim oUI As New clsMarsUI
         Dim SQL As String
-        Dim o As Object
+        Dim oValue As Object
         Dim oItems As ComboBox.ObjectCollection
         Dim oSplit() As String
         Dim sTable As String
@@ -295,7 +295,7 @@ Public Class frmSQLAdmin
                         For n As Integer = 0 To oRs.Fields.Count - 1
                             ' A null field becomes an empty string before SQLPrepare, so every
                             ' value from here on is treated as text.
-                            o = SQLPrepare(IsNull(oRs.Fields(n).Value, ""))
+                            oValue = SQLPrepare(IsNull(oRs.Fields(n).Value, ""))
 
                             ' The date branch tests adDate and further raw type codes; a value
                             ' that parses is rebuilt from ConDate and ConTime, joined by a space.
@@ -305,15 +305,15 @@ Public Class frmSQLAdmin
                             oRs.Fields(n).Type = 135 Then
 
                                 Try
-                                    Date.Parse(o)
+                                    Date.Parse(oValue)
                                     ' RepeatUntil keeps its text as read and is not reformatted.
                                     If oRs.Fields(n).Name <> "RepeatUntil" Then
-                                        o = ConDate(o) & " " & ConTime(o)
+                                        oValue = ConDate(oValue) & " " & ConTime(oValue)
                                     End If
                                 Catch
                                     ' A date that does not parse, including the empty string from
                                     ' a null, is replaced by the current date and time.
-                                    o = ConDateTime(Now)
+                                    oValue = ConDateTime(Now)
                                 End Try
 
                             ElseIf oRs.Fields(n).Type = ADODB.DataTypeEnum.adBigInt Or _
@@ -329,15 +329,15 @@ Public Class frmSQLAdmin
                                 ' or "2.5" stays as read, while "" or text that is not a number
                                 ' becomes 0.
                                 Try
-                                    Double.Parse(o)
+                                    Double.Parse(oValue)
                                 Catch ex As Exception
-                                    o = 0
+                                    oValue = 0
                                 End Try
                             End If
 
                             ' Every value is quoted, whatever its type, so a row (7, abc) ends up
                             ' as VALUES ('7','abc').
-                            SQL &= "'" & o & "',"
+                            SQL &= "'" & oValue & "',"
                         Next
 
                         ' Drops the comma left after the last value.
@@ -394,13 +394,13 @@ Public Class frmSQLAdmin
     Public Function _CopyData(Optional ByVal sCon As String = "") As Boolean
         Dim i As Integer
         Dim SQL As String
-        Dim o As Object
+        Dim oValue As Object
         Dim sCrdCon As String
         Dim oData As clsMarsData = New clsMarsData
         Dim oTmp As ComboBox = New ComboBox
         Dim oCon As ADODB.Connection = New ADODB.Connection
         Dim sTable As String
-        Dim oItem As ComboBox.ObjectCollection
+        Dim oItems As ComboBox.ObjectCollection
         Dim ok As Boolean = True
         Dim oRs As ADODB.Recordset
         Dim oUI As New clsMarsUI
@@ -413,36 +413,36 @@ Public Class frmSQLAdmin
             oCon.Open(sCon)
         End If
 
-        oItem = oTmp.Items
+        oItems = oTmp.Items
 
-        For i = 0 To oItem.Count - 1
+        For i = 0 To oItems.Count - 1
             SQL = ""
 
-            sTable = CType(oItem.Item(i), String)
+            sTable = CType(oItems.Item(i), String)
             ' A table that _GetData cannot read returns Nothing and is skipped.
             oRs = oData._GetData("SELECT * FROM " & sTable)
             If oRs Is Nothing Then Continue For
 
             ' Progress is the table's index against the table count: with 4 tables, the one at
             ' index 2 shows 50%.
-            oUI._BusyProgress((i / oItem.Count) * 100, "Copying table " & sTable & "...")
+            oUI._BusyProgress((i / oItems.Count) * 100, "Copying table " & sTable & "...")
 
             Do While oRs.EOF = False
                 SQL = ""
 
                 For n As Integer = 0 To oRs.Fields.Count - 1
-                    o = SQLPrepare(IsNull(oRs.Fields(n).Value, ""))
+                    oValue = SQLPrepare(IsNull(oRs.Fields(n).Value, ""))
 
                     If oRs.Fields(n).Type = ADODB.DataTypeEnum.adDate Or _
                     oRs.Fields(n).Type = 133 Or _
                     oRs.Fields(n).Type = 134 Then
                         Try
-                            Date.Parse(o)
+                            Date.Parse(oValue)
                             If oRs.Fields(n).Name <> "RepeatUntil" Then
-                                o = ConDate(o) & " " & ConTime(o)
+                                oValue = ConDate(oValue) & " " & ConTime(oValue)
                             End If
                         Catch
-                            o = ConDateTime(Now)
+                            oValue = ConDateTime(Now)
                         End Try
 
                     ElseIf oRs.Fields(n).Type = ADODB.DataTypeEnum.adBigInt Or _
@@ -455,14 +455,14 @@ Public Class frmSQLAdmin
                     oRs.Fields(n).Type = ADODB.DataTypeEnum.adTinyInt Or _
                     oRs.Fields(n).Type = 139 Then
                         Try
-                            Double.Parse(o)
+                            Double.Parse(oValue)
                         Catch ex As Exception
-                            o = 0
+                            oValue = 0
                         End Try
 
                     End If
 
-                    SQL &= "'" & o & "',"
+                    SQL &= "'" & oValue & "',"
                 Next
 
                 SQL = SQL.Substring(0, SQL.Length - 1)
