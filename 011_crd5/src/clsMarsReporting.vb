@@ -163,7 +163,7 @@ Partial Public Class clsMarsReport
                 ' after SQLPrepare; for example 42 on column Region gives {Region} = 42, while
                 ' North gives {Region} = 'North'.
                 Try
-                    Dim foo As Integer = Integer.Parse(groupValue)
+                    Integer.Parse(groupValue)
                     strCmdFormula = "{" & groupName & "} = " & groupValue
                 Catch ex As Exception
                     strCmdFormula = "{" & groupName & "} = '" & _
