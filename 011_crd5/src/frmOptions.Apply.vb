@@ -324,18 +324,18 @@ Partial Public Class frmOptions
                 On Error GoTo L0
 
                 Dim oWinNT As ActiveDs.IADsFileService
-                Dim oFile As ActiveDs.IADsFileShare
+                Dim oShare As ActiveDs.IADsFileShare
 
                 ' The ADSI WinNT provider binds to the lanmanserver service on the local
                 ' machine; Create adds a share named CRD, and SetInfo commits it.
                 oWinNT = GetObject("WinNT://" & Environment.MachineName & "/lanmanserver")
 
-                oFile = oWinNT.Create("fileshare", "CRD")
+                oShare = oWinNT.Create("fileshare", "CRD")
                 ' The share points at the process's current directory, which may differ from
                 ' sAppPath.
-                oFile.Path = Environment.CurrentDirectory
-                oFile.SetInfo()
-                oFile = Nothing
+                oShare.Path = Environment.CurrentDirectory
+                oShare.SetInfo()
+                oShare = Nothing
 
 ' Control also reaches L0 when the share was created without error, so the steps below run on both
 ' paths.

@@ -21,7 +21,7 @@ Public Class frmReportTables
     Dim oData As New clsMarsData
     Dim nReportID As Integer = 99999
     Private oRpt As CRAXDRT.Report
-    Dim sxName As String
+    Dim sSubReportName As String
     ''' <summary>
     ''' Set only by the subreport overload; it selects SubReportTable over ReportTable for reloads,
     ''' edits and deletes.
@@ -62,7 +62,7 @@ Public Class frmReportTables
     Public Sub _SetTableLogins(ByVal sxSubReportName As String, ByVal xRpt As CRAXDRT.Report, Optional ByVal xReportID As Integer = 99999)
         nReportID = xReportID
         oRpt = xRpt
-        sxName = sxSubReportName
+        sSubReportName = sxSubReportName
         Me.IsSubReport = True
         _LoadAll(sxSubReportName)
         Me.ShowDialog()
@@ -225,9 +225,9 @@ Public Class frmReportTables
                 _LoadAll()
             End If
         Else
-            If oSet._SaveLoginInfo(sxName, nReportID, lsvTables.SelectedItems(0).Text, _
+            If oSet._SaveLoginInfo(sSubReportName, nReportID, lsvTables.SelectedItems(0).Text, _
            CInt(lsvTables.SelectedItems(0).Tag)) = True Then
-                _LoadAll(sxName)
+                _LoadAll(sSubReportName)
             End If
         End If
 
@@ -268,7 +268,7 @@ Public Class frmReportTables
             If IsSubReport = False Then
                 _LoadAll()
             Else
-                _LoadAll(sxName)
+                _LoadAll(sSubReportName)
             End If
         End If
     End Sub
