@@ -1,14 +1,14 @@
 ''' <summary>
 ''' Drives the migration wizard. Two browse buttons put the older and newer system file paths into
 ''' read-only boxes, and Start is enabled only once both are filled. Start enlarges the window,
-''' gives clsMain the paths, the progress list, the bar and the form, and runs it. The same button
-''' then reads Stop; confirming cancellation aborts the thread held in oThread and resets the progress
+''' gives clsMain the paths, the progress list, the bar and the form, and runs it on oThread. The
+''' same button then reads Stop; confirming cancellation aborts that thread and resets the progress
 ''' display.
 ''' </summary>
 Public Class Form1
 
     ''' <summary>
-    ''' The thread the Stop branch aborts; it is not assigned anywhere in this class.
+    ''' The thread Start runs the migration on, and the Stop branch aborts.
     ''' </summary>
     Private oThread As System.Threading.Thread
 
@@ -114,7 +114,8 @@ Public Class Form1
             oMain.lsv = Me.lsvProgress
             oMain.pb = Me.ProgressBar1
             oMain.o = Me
-            oMain._Action()
+            oThread = New System.Threading.Thread(AddressOf oMain._Action)
+            oThread.Start()
         Else
             ' Choosing No leaves the operation running and the caption as Stop.
             If MessageBox.Show("Cancel the current operation?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then

@@ -42,6 +42,10 @@ Public Class Migration
         Wizard.txtcrd5.Text = Db.NewPath
         Application.DoEvents()
         Wizard.cmdStart.PerformClick()
+        ' The migration runs on its own thread; the button reads Start again once it is done.
+        Do While Wizard.cmdStart.Text <> "Start"
+            Application.DoEvents()
+        Loop
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -160,6 +164,24 @@ Public Class FailureTests
         End Using
         Assert.Empty(db.Values("SELECT ReportID FROM ReportAttr"))
         Assert.Empty(db.Values("SELECT ParID FROM ReportParameter"))
+    End Sub
+
+    <Fact>
+    Public Sub StopCancelsTheRunningMigration()
+        Dim db As New Databases(Databases.OldSchema & ";INSERT INTO ReportAttr VALUES (1, 0, 0, 'Monthly sales', 'sales.rpt', '')")
+        Using answers As New Answerer, wizard As New Migrator.Form1
+            wizard.Show()
+            wizard.txtcrd4.Text = db.OldPath
+            wizard.txtcrd5.Text = db.NewPath
+            wizard.cmdStart.PerformClick()
+            wizard.cmdStart.PerformClick()
+            Dim until As Date = Now.AddSeconds(3)
+            Do While Now < until
+                Application.DoEvents()
+            Loop
+            Assert.Contains("Operation cancelled by user...", wizard.lsvProgress.Items.Cast(Of String))
+            Assert.DoesNotContain("Migration completed", answers.Shown)
+        End Using
     End Sub
 
     <Fact>
