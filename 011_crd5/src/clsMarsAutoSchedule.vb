@@ -116,21 +116,30 @@ Public Class clsMarsAutoSchedule
         "FTPDirectory,RunWhen,AfterType"
 
         ' Each copied task row is attached to the new schedule nSchedID, while its TaskID comes
-        ' from an ID created here.
-        sVals = oData._CreateDataID & "," & _
-        nSchedID & "," & _
-        "TaskType,TaskName," & _
-        "ProgramPath,ProgramParameters," & _
-        "WindowStyle," & _
-        "PrinterName,FileList,PauseInt,ReplaceFiles,Msg,SendTo,CC," & _
-        "Bcc,Subject,OrderID,FTPServer,FTPPort,FTPUser,FTPPassword," & _
-        "FTPDirectory,RunWhen,AfterType"
+        ' from an ID created here. Tasks are copied one row at a time so that each copy gets its
+        ' own new TaskID.
+        oRs = oData._GetData("SELECT TaskID FROM Tasks WHERE ScheduleID = " & nSource, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        SQL = "INSERT INTO Tasks (" & sCols & ") SELECT " & sVals & " FROM Tasks" & " WHERE ScheduleID = " & nSource
+        Do While oRs.EOF = False
+            sVals = oData._CreateDataID & "," & _
+            nSchedID & "," & _
+            "TaskType,TaskName," & _
+            "ProgramPath,ProgramParameters," & _
+            "WindowStyle," & _
+            "PrinterName,FileList,PauseInt,ReplaceFiles,Msg,SendTo,CC," & _
+            "Bcc,Subject,OrderID,FTPServer,FTPPort,FTPUser,FTPPassword," & _
+            "FTPDirectory,RunWhen,AfterType"
 
-        bResult = oData._WriteData(SQL)
+            SQL = "INSERT INTO Tasks (" & sCols & ") SELECT " & sVals & " FROM Tasks" & " WHERE TaskID = " & oRs(0).Value
 
-        If bResult = False Then Exit Function
+            bResult = oData._WriteData(SQL)
+
+            If bResult = False Then Exit Function
+
+            oRs.MoveNext()
+        Loop
+
+        oRs.Close()
 
 
         Dim oProp As New frmAutoProp

@@ -76,12 +76,21 @@ Label1:
                 sCols = "ID,EventID,ScheduleID,ScheduleType"
                 ' Each linked schedule row is duplicated with the same ScheduleID and
                 ' ScheduleType but pointing at the new EventID, so the copy fires the same
-                ' reports, packages or automation schedules.
-                vals = oData._CreateDataID & "," & nNewID & ",ScheduleID,ScheduleType"
+                ' reports, packages or automation schedules. Rows are copied one at a time so
+                ' that each copy gets its own new ID.
+                oRs = oData._GetData("SELECT ID FROM EventSchedule WHERE EventID = " & gClipboard(1), ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-                SQL = "INSERT INTO EventSchedule (" & sCols & ") SELECT " & vals & " FROM EventSchedule WHERE EventID = " & gClipboard(1)
+                Do While oRs.EOF = False
+                    vals = oData._CreateDataID & "," & nNewID & ",ScheduleID,ScheduleType"
 
-                oData._WriteData(SQL)
+                    SQL = "INSERT INTO EventSchedule (" & sCols & ") SELECT " & vals & " FROM EventSchedule WHERE ID = " & oRs(0).Value
+
+                    oData._WriteData(SQL)
+
+                    oRs.MoveNext()
+                Loop
+
+                oRs.Close()
 
                 ' HasDataChanged reads its baseline from Cached Data\<name>\data.xml, so the
                 ' copy is given the source's baseline under the new name. Without it, the
@@ -598,8 +607,6 @@ Label1:
 
                 Try
                     While oRs.EOF = False
-                        nID = oRs("eventid").Value
-
                         Dim oNode1 As New TreeNode
 
                         oNode1.Text = oRs("eventname").Value

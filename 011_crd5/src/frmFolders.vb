@@ -2,8 +2,8 @@
 ''' Shows the application's folder tree in a modal dialog and returns the chosen node's path and ID
 ''' from _GetFolder. Each node's Tag is read as colon-separated fields: the first is the node type,
 ''' which decides whether OK is enabled, and the second is the ID that is returned. isCancel, set
-''' only by the Cancel button, tells _GetFolder after ShowDialog returns which of the two results to
-''' build.
+''' only by the Cancel button, and the node chosen with OK tell _GetFolder after ShowDialog returns
+''' which of the two results to build.
 ''' </summary>
 Public Class frmFolders
     Inherits System.Windows.Forms.Form
@@ -43,9 +43,10 @@ Public Class frmFolders
 
         Me.ShowDialog()
 
-        ' Esc also runs this path, since cmdCancel is the form's CancelButton; the flag is reset
-        ' so a reused instance starts clean, and the ID slot reads "0" after conversion.
-        If isCancel = True Then
+        ' Esc also runs this path, since cmdCancel is the form's CancelButton, and so does the
+        ' title-bar close box, which leaves no node chosen; the flag is reset so a reused instance
+        ' starts clean, and the ID slot reads "0" after conversion.
+        If isCancel = True Or oChosen Is Nothing Then
             ret(0) = ""
             ret(1) = 0
             Me.Close()

@@ -373,6 +373,23 @@ Public Class ScheduleTests
             Assert.Equal({"On File refused"}, opened.ToArray)
             Assert.Equal("10|1|admin", db.Value("SELECT Parent || '|' || Status || '|' || Owner FROM EventAttr WHERE EventName = 'On Mail'"))
             Assert.Equal(2, db.Values("SELECT EventID FROM EventAttr").Count)
+
+            ' A pasted copy gets a link of its own to each schedule of the event, and the history
+            ' tree lists the events of every type.
+            db.Execute("UPDATE EventAttr SET EventType = 'File exists' WHERE EventID = 60;" &
+                "UPDATE EventAttr SET EventType = 'Window is present' WHERE EventID <> 60;" &
+                "INSERT INTO EventSchedule (ID, EventID, ScheduleID, ScheduleType) VALUES (1, 60, 30, 'Report');" &
+                "INSERT INTO EventSchedule (ID, EventID, ScheduleID, ScheduleType) VALUES (2, 60, 31, 'Package')")
+            TestDatabase.SetGlobal("gClipboard", New String() {"Event", "60"})
+            Using answers As New Answerer
+                answers.Inputs.Enqueue("On File 2")
+                answers.Closes.Add("frmEventProp")
+                Call New clsMarsEvent().PasteSchedule()
+            End Using
+            Assert.Equal(2, db.Values("SELECT DISTINCT ID FROM EventSchedule WHERE EventID = (SELECT EventID FROM EventAttr WHERE EventName = 'On File 2')").Count)
+            Dim tree As New TreeView
+            Call New clsMarsEvent().DrawEventHistory(tree)
+            Assert.Equal(3, tree.Nodes.Cast(Of TreeNode).Sum(Function(n) n.Nodes.Count))
         End Using
     End Sub
 End Class

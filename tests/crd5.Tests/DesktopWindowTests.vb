@@ -134,7 +134,8 @@ Public Class DesktopWindowTests
     <Fact>
     Public Sub CopyAndPasteAnAutomationSchedule()
         Using db As New TestDatabase, answers As New Answerer
-            db.Execute(Contents)
+            db.Execute(Contents & ";INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, OrderID) VALUES (70, 32, 'Pause', 'Wait', 1);" &
+                "INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, OrderID) VALUES (71, 32, 'Pause', 'Wait again', 2)")
             answers.Inputs.Enqueue("Cleanup 2")
             answers.Closes.Add("frmAutoProp")
             Dim w As frmWindow = OpenWindow("Folder:10")
@@ -144,6 +145,8 @@ Public Class DesktopWindowTests
 
             Dim copy As Object = db.Value("SELECT AutoID FROM AutomationAttr WHERE AutoName = 'Cleanup 2' AND Parent = 10")
             Assert.Equal("Daily", db.Value("SELECT Frequency FROM ScheduleAttr WHERE AutoID = " & copy))
+            ' Each copied task has an ID of its own.
+            Assert.Equal(2, db.Values("SELECT DISTINCT TaskID FROM Tasks WHERE ScheduleID = (SELECT ScheduleID FROM ScheduleAttr WHERE AutoID = " & copy & ")").Count)
             w.Close()
         End Using
     End Sub
@@ -159,6 +162,11 @@ Public Class DesktopWindowTests
 
             Assert.Equal(12L, CLng(db.Value("SELECT Parent FROM Folders WHERE FolderID = 11")))
             w.Close()
+
+            ' The picker closed with its close box gives no folder.
+            Dim picker As New frmFolders
+            AddHandler picker.Shown, Sub() picker.Close()
+            Assert.Equal({"", "0"}, picker._GetFolder())
         End Using
     End Sub
 
