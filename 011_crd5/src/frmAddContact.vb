@@ -244,13 +244,13 @@ Public Class frmAddContact
                     Do While oRs.EOF = False
                         nDest = oRs("destinationid").Value
 
-                        ' Only text immediately followed by ">" is replaced. For example, with old
-                        ' name Sales and new name Support, "x;Sales>" becomes "x;Support>", while
-                        ' a bare "Sales" is left as it is. The results go straight into the quoted
-                        ' literals below.
-                        sendTo = SQLPrepare(oRs("sendto").Value).Replace(sOldName & ">", SQLPrepare(txtGroupName.Text) & ">")
-                        cc = SQLPrepare(oRs("cc").Value).Replace(sOldName & ">", SQLPrepare(txtGroupName.Text) & ">")
-                        bcc = SQLPrepare(oRs("bcc").Value).Replace(sOldName & ">", SQLPrepare(txtGroupName.Text) & ">")
+                        ' Only the whole name of a reference, between "]" and ">", is replaced. For
+                        ' example, with old name Sales and new name Support, "<[a]Sales>" becomes
+                        ' "<[a]Support>", while "<[a]EastSales>" or a bare "Sales" is left as it is.
+                        ' The results go straight into the quoted literals below.
+                        sendTo = SQLPrepare(oRs("sendto").Value).Replace("]" & sOldName & ">", "]" & SQLPrepare(txtGroupName.Text) & ">")
+                        cc = SQLPrepare(oRs("cc").Value).Replace("]" & sOldName & ">", "]" & SQLPrepare(txtGroupName.Text) & ">")
+                        bcc = SQLPrepare(oRs("bcc").Value).Replace("]" & sOldName & ">", "]" & SQLPrepare(txtGroupName.Text) & ">")
 
                         SQL = "UPDATE DestinationAttr SET SendTo = '" & sendTo & "'," & _
                         "Cc = '" & cc & "'," & _
@@ -266,18 +266,18 @@ Public Class frmAddContact
             Else
                 ' One statement per column updates every destination row at once. CAST limits each
                 ' value written back to 1000 characters.
-                SQL = "UPDATE DestinationAttr SET SendTo = REPLACE(CAST(SendTo AS VARCHAR(1000)),'" & _
-                      SQLPrepare(sOldName) & ">','" & SQLPrepare(txtGroupName.Text) & ">')"
+                SQL = "UPDATE DestinationAttr SET SendTo = REPLACE(CAST(SendTo AS VARCHAR(1000)),']" & _
+                      SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtGroupName.Text) & ">')"
 
                 oData._WriteData(SQL, True, False)
 
-                SQL = "UPDATE DestinationAttr SET Cc = REPLACE(CAST(Cc AS VARCHAR(1000)),'" & _
-                      SQLPrepare(sOldName) & ">','" & SQLPrepare(txtGroupName.Text) & ">')"
+                SQL = "UPDATE DestinationAttr SET Cc = REPLACE(CAST(Cc AS VARCHAR(1000)),']" & _
+                      SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtGroupName.Text) & ">')"
 
                 oData._WriteData(SQL, True, False)
 
-                SQL = "UPDATE DestinationAttr SET Bcc = REPLACE(CAST(Bcc AS VARCHAR(1000)),'" & _
-                      SQLPrepare(sOldName) & ">','" & SQLPrepare(txtGroupName.Text) & ">')"
+                SQL = "UPDATE DestinationAttr SET Bcc = REPLACE(CAST(Bcc AS VARCHAR(1000)),']" & _
+                      SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtGroupName.Text) & ">')"
 
                 oData._WriteData(SQL, True, False)
             End If
@@ -354,7 +354,7 @@ Public Class frmAddContact
 
         'update the references in schedules
         If gConType = "DAT" Then
-            ' Same per-row replacement of "oldname>" as in EditGroup, applied to SendTo, Cc and
+            ' Same per-row replacement of "]oldname>" as in EditGroup, applied to SendTo, Cc and
             ' Bcc.
             Dim sendTo As String
             Dim cc As String
@@ -368,9 +368,9 @@ Public Class frmAddContact
                 Do While oRs.EOF = False
                     nDest = oRs("destinationid").Value
 
-                    sendTo = SQLPrepare(oRs("sendto").Value).Replace(sOldName & ">", SQLPrepare(txtName.Text) & ">")
-                    cc = SQLPrepare(oRs("cc").Value).Replace(sOldName & ">", SQLPrepare(txtName.Text) & ">")
-                    bcc = SQLPrepare(oRs("bcc").Value).Replace(sOldName & ">", SQLPrepare(txtName.Text) & ">")
+                    sendTo = SQLPrepare(oRs("sendto").Value).Replace("]" & sOldName & ">", "]" & SQLPrepare(txtName.Text) & ">")
+                    cc = SQLPrepare(oRs("cc").Value).Replace("]" & sOldName & ">", "]" & SQLPrepare(txtName.Text) & ">")
+                    bcc = SQLPrepare(oRs("bcc").Value).Replace("]" & sOldName & ">", "]" & SQLPrepare(txtName.Text) & ">")
 
                     SQL = "UPDATE DestinationAttr SET SendTo = '" & sendTo & "'," & _
                     "Cc = '" & cc & "'," & _
@@ -384,18 +384,18 @@ Public Class frmAddContact
                 oRs.Close()
             End If
         Else
-            SQL = "UPDATE DestinationAttr SET SendTo = REPLACE(CAST(SendTo AS VARCHAR(1000)),'" & _
-                  SQLPrepare(sOldName) & ">','" & SQLPrepare(txtName.Text) & ">')"
+            SQL = "UPDATE DestinationAttr SET SendTo = REPLACE(CAST(SendTo AS VARCHAR(1000)),']" & _
+                  SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtName.Text) & ">')"
 
             oData._WriteData(SQL, True, False)
 
-            SQL = "UPDATE DestinationAttr SET Cc = REPLACE(CAST(Cc AS VARCHAR(1000)),'" & _
-                  SQLPrepare(sOldName) & ">','" & SQLPrepare(txtName.Text) & ">')"
+            SQL = "UPDATE DestinationAttr SET Cc = REPLACE(CAST(Cc AS VARCHAR(1000)),']" & _
+                  SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtName.Text) & ">')"
 
             oData._WriteData(SQL, True, False)
 
-            SQL = "UPDATE DestinationAttr SET Bcc = REPLACE(CAST(Bcc AS VARCHAR(1000)),'" & _
-                  SQLPrepare(sOldName) & ">','" & SQLPrepare(txtName.Text) & ">')"
+            SQL = "UPDATE DestinationAttr SET Bcc = REPLACE(CAST(Bcc AS VARCHAR(1000)),']" & _
+                  SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtName.Text) & ">')"
 
             oData._WriteData(SQL, True, False)
         End If

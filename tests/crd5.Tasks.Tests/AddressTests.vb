@@ -39,6 +39,19 @@ Public Class AddressTests
                 "INSERT INTO ContactDetail (DetailID, ContactID, EmailAddress) VALUES (15, 2, 'Team')")
             Assert.Equal("ann@example.com;bob@example.com;", mail.ResolveEmailAddress("<[a]Team>"))
             Assert.Equal("ann@example.com;x;", mail.ResolveEmailAddress("<[a]Ann>;x"))
+
+            ' Renaming a contact rewrites the markers of that name alone.
+            db.Execute("INSERT INTO ContactAttr (ContactID, ContactName, ContactType) VALUES (4, 'EastAnn', 'contact');" &
+                "INSERT INTO DestinationAttr (DestinationID, SendTo, Cc, Bcc) VALUES (5, '<[a]Ann>' || char(59) || '<[a]EastAnn>', '', '')")
+            Dim edit As New frmAddContact
+            AddHandler edit.Shown, Sub()
+                                       TaskTests.Part(Of TextBox)(edit, "txtName").Text = "Anne"
+                                       TaskTests.Part(Of Button)(edit, "cmdOK").PerformClick()
+                                   End Sub
+            Using answers As New Answerer
+                edit.EditContact(1)
+            End Using
+            Assert.Equal("<[a]Anne>;<[a]EastAnn>", db.Value("SELECT SendTo FROM DestinationAttr WHERE DestinationID = 5"))
         End Using
     End Sub
 
