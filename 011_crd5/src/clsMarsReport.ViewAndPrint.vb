@@ -70,6 +70,14 @@ Partial Public Class clsMarsReport
                 ' login is turned on.
                 _SetTableLogin(oRpt, nReportID)
 
+                Try
+                    ' If this field cannot be read, UseSavedData is False, so saved data is
+                    ' discarded and all settings are applied again.
+                    UseSavedData = oRs("UseSavedData").Value
+                Catch ex As Exception
+                    UseSavedData = False
+                End Try
+
                 Dim oSub As New clsSubReports
 
                 ' ReportAttr has now been fully read; oRs is reused below for the DynamicAttr
@@ -125,14 +133,6 @@ Partial Public Class clsMarsReport
                     End If
                 End If
 
-
-                Try
-                    ' If this field cannot be read, UseSavedData is False, so saved data is
-                    ' discarded and all settings are applied again.
-                    UseSavedData = oRs("UseSavedData").Value
-                Catch ex As Exception
-                    UseSavedData = False
-                End Try
 
                 ' The order is discard saved data, clear parameters, set report parameters,
                 ' sections, subreport parameters and subreport logins. The first step that returns

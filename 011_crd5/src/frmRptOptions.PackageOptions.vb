@@ -26,39 +26,38 @@ Partial Public Class frmRptOptions
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         Try
-            ' With no saved row, or with the PDF security flag off, every control keeps its form
-            ' default. The Excel columns are never read back here.
+            ' With no saved row, every control keeps its form default.
             If oRs.EOF = False Then
-                If Convert.ToBoolean(oRs("pdfsecurity").Value) = True Then
-                    chkPDFSecurity.Checked = True
-                    'decrypt the values
-                    txtOwnerPassword.Text = MarsCommon.IsNull(_DecryptDBValue(oRs("pdfpassword").Value), "")
-                    txtUserPassword.Text = MarsCommon.IsNull(_DecryptDBValue(oRs("userpassword").Value), "")
+                chkPDFSecurity.Checked = Convert.ToBoolean(oRs("pdfsecurity").Value)
+                'decrypt the values
+                txtOwnerPassword.Text = MarsCommon.IsNull(_DecryptDBValue(oRs("pdfpassword").Value), "")
+                txtUserPassword.Text = MarsCommon.IsNull(_DecryptDBValue(oRs("userpassword").Value), "")
 
-                    txtWatermark.Text = IsNull(oRs("pdfwatermark").Value, "")
-                    chkPrint.Checked = Convert.ToBoolean(oRs("canprint").Value)
-                    chkCopy.Checked = Convert.ToBoolean(oRs("cancopy").Value)
-                    chkEdit.Checked = Convert.ToBoolean(oRs("canedit").Value)
-                    chkNotes.Checked = Convert.ToBoolean(oRs("cannotes").Value)
-                    chkFill.Checked = Convert.ToBoolean(oRs("canfill").Value)
-                    chkAccess.Checked = Convert.ToBoolean(oRs("canaccess").Value)
-                    chkAssemble.Checked = Convert.ToBoolean(oRs("canassemble").Value)
-                    chkFullRes.Checked = Convert.ToBoolean(oRs("canprintfull").Value)
+                txtWatermark.Text = IsNull(oRs("pdfwatermark").Value, "")
+                chkPrint.Checked = Convert.ToBoolean(oRs("canprint").Value)
+                chkCopy.Checked = Convert.ToBoolean(oRs("cancopy").Value)
+                chkEdit.Checked = Convert.ToBoolean(oRs("canedit").Value)
+                chkNotes.Checked = Convert.ToBoolean(oRs("cannotes").Value)
+                chkFill.Checked = Convert.ToBoolean(oRs("canfill").Value)
+                chkAccess.Checked = Convert.ToBoolean(oRs("canaccess").Value)
+                chkAssemble.Checked = Convert.ToBoolean(oRs("canassemble").Value)
+                chkFullRes.Checked = Convert.ToBoolean(oRs("canprintfull").Value)
 
-                    txtInfoTitle.Text = IsNull(oRs("infotitle").Value, "")
-                    txtInfoAuthor.Text = IsNull(oRs("infoauthor").Value, "")
-                    txtInfoSubject.Text = IsNull(oRs("infosubject").Value, "")
-                    txtInfoKeywords.Text = IsNull(oRs("infokeywords").Value, "")
-                    txtInfoProducer.Text = IsNull(oRs("infoproducer").Value, "")
+                txtInfoTitle.Text = IsNull(oRs("infotitle").Value, "")
+                txtInfoAuthor.Text = IsNull(oRs("infoauthor").Value, "")
+                txtInfoSubject.Text = IsNull(oRs("infosubject").Value, "")
+                txtInfoKeywords.Text = IsNull(oRs("infokeywords").Value, "")
+                txtInfoProducer.Text = IsNull(oRs("infoproducer").Value, "")
+                chkExcelPass.Checked = Convert.ToBoolean(oRs("protectexcel").Value)
+                txtExcelPass.Text = _DecryptDBValue(IsNull(oRs("excelpassword").Value, ""))
 
-                    ' A null or out-of-range stored date cannot go into a DateTimePicker, so the
-                    ' current time is used instead.
-                    Try
-                        txtInfoCreated.Value = oRs("infocreated").Value
-                    Catch ex As Exception
-                        txtInfoCreated.Value = Now
-                    End Try
-                End If
+                ' A null or out-of-range stored date cannot go into a DateTimePicker, so the
+                ' current time is used instead.
+                Try
+                    txtInfoCreated.Value = oRs("infocreated").Value
+                Catch ex As Exception
+                    txtInfoCreated.Value = Now
+                End Try
             End If
 
             ' If any read above throws, for example Convert.ToBoolean on a null flag, the

@@ -118,6 +118,14 @@ Public Class DeliveryTests
                    "INSERT INTO DestinationAttr (DestinationID,ReportID,PackID,DestinationType,DestinationName,OutputFormat,OutputPath,AppendDateTime,HTMLSplit,IncludeAttach,Compress,Embed) VALUES (20,0,2,'Disk','Package','Text (*.txt)','" & sDir & "package/',0,0,1,0,0)")
         Assert.True(New crd5.clsMarsReport()._RunPackageSchedule(2), CStr(TestDatabase.GetGlobal("gErrorDesc")))
         Assert.Contains("Parameter Region = East", File.ReadAllText(sDir & "package/Packed.txt"))
+
+        ' OK in the package's options keeps what was saved with PDF security off.
+        db.Execute("INSERT INTO PackageOptions (OptionID,PackID,PDFSecurity,PDFPassword,UserPassword,CanPrint,CanCopy,CanEdit,CanNotes,CanFill,CanAccess,CanAssemble,CanPrintFull,InfoTitle,ProtectExcel,ExcelPassword) VALUES (5,2,0,'','',0,0,0,0,0,0,0,0,'Q4',1,'" & Encrypted("secret") & "')")
+        TestDatabase.SetGlobal("gnEdition", [Enum].Parse(GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsGlobal+gEdition"), "ENTERPRISEPROPLUS"))
+        Dim options As New crd5.frmRptOptions
+        AddHandler options.Shown, Sub() CType(options.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+        options.PackageOptions("XLS", 2)
+        Assert.Equal("Q4|1|" & Encrypted("secret"), db.Value("SELECT InfoTitle || '|' || ProtectExcel || '|' || ExcelPassword FROM PackageOptions WHERE PackID = 2"))
     End Sub
 
     ''' <summary>A compressed destination delivers the export zipped, under the export's name.</summary>

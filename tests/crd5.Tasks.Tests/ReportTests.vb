@@ -43,6 +43,22 @@ Public Class ReportTests
         End Using
     End Sub
     <Fact>
+    Public Sub PreviewKeepsTheSavedValuesOfAReportThatUsesItsSavedData()
+        Using db As New TestDatabase
+            Open(db, "sales", "title: Sales" & vbLf & "parameter: Region | string" & vbLf & "value: Region | North")
+            db.Execute("INSERT INTO ReportAttr (ReportID, ReportTitle, CachePath, Dynamic, UseLogin, UseSavedData) VALUES (20, 'Sales', '" & Path.Combine(db.Folder, "sales.rpt") & "', 0, 0, 1);" &
+                "INSERT INTO ReportParameter (ParID, ReportID, ParName, ParValue, ParType) VALUES (1, 20, 'Region', 'South', 0)")
+            TestDatabase.SetGlobal("oApp", New CRAXDRT.Application)
+
+            Call New clsMarsReport()._ViewReport(20)
+
+            Dim preview As frmPreview = Application.OpenForms.OfType(Of frmPreview).Single
+            Assert.Equal("North", TaskTests.Part(Of CRAXDRT.Report)(preview, "oCrystal").ParameterFields(1).Value)
+            preview.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub KeyParameterOffersTheReportsDefaultValues()
         Using db As New TestDatabase
             Dim rpt As CRAXDRT.Report = Open(db, "sales", "title: Sales" & vbLf & "parameter: Region | string | discrete | single | North; South" & vbLf & "parameter: Year | number | discrete | single | 2025")
