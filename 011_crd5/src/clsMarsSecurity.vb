@@ -164,13 +164,14 @@ ByRef phToken As IntPtr) As Integer
 
     Public Sub _EncryptDBValuesOnce()
         'this routine encrypts the passwords/usernames in the db that need encryption just once
+        Dim rptID As Integer
+
         Try
             Dim IsDone As Boolean = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "IProtect", 0)
 
             If IsDone = False Then
 
                 Dim oData As New clsMarsData
-                Dim rptID As Integer
                 Dim SQL As String
                 Dim oRs As ADODB.Recordset
 
@@ -250,7 +251,11 @@ ByRef phToken As IntPtr) As Integer
 
                 oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "IProtect", 1)
             End If
-        Catch : End Try
+        Catch
+            ' Once a row has been read, the rows written before the error are encrypted already;
+            ' without the flag the next start would encrypt them a second time.
+            If rptID <> 0 Then oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "IProtect", 1)
+        End Try
 
     End Sub
 End Class

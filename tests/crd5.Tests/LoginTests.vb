@@ -13,7 +13,7 @@ Public Class LoginTests
 
     Public Sub New()
         Using k = Registry.LocalMachine.CreateSubKey(sKey)
-            For Each n In {"FirstRun", "WindowViewStyle", "LastUserID"}
+            For Each n In {"FirstRun", "WindowViewStyle", "LastUserID", "IProtect"}
                 oSaved(n) = k.GetValue(n)
             Next
             ' Not the first run: the options dialog of a first run is not wanted here.
@@ -71,6 +71,23 @@ Public Class LoginTests
             DesktopWindowTests.Part(Of Button)(s, "cmdOK").PerformClick()
             Assert.True(s.IsValidated)
             Assert.Equal("boss", TestDatabase.GetGlobal("gUser"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The start's one pass that encrypts the stored passwords, where a table it reads is missing,
+    ''' does not encrypt them a second time.
+    ''' </summary>
+    <Fact>
+    Public Sub StoredPasswordsAreEncryptedOnceWhereATableIsMissing()
+        Using db As New TestDatabase
+            db.Execute("INSERT INTO ReportAttr (ReportID, ReportTitle, RptPassword) VALUES (1, 'Sales', 'secret');DROP TABLE PackageOptions")
+            Registry.LocalMachine.CreateSubKey(sKey).DeleteValue("IProtect", False)
+            Dim security As New clsMarsSecurity
+            security._EncryptDBValuesOnce()
+            security._EncryptDBValuesOnce()
+            Dim decrypt = GetType(clsMarsData).Assembly.GetType("crd5.MarsCommon").GetMethod("_DecryptDBValue")
+            Assert.Equal("secret", decrypt.Invoke(Nothing, {db.Value("SELECT RptPassword FROM ReportAttr")}))
         End Using
     End Sub
 
