@@ -165,7 +165,8 @@ Public Class crd5svc
                         oProcess.Kill()
                     Next
                     ' Under Mono the name lookup does not find crd5.exe, which runs as mono-sgen.
-                    If Not oCRDProc.HasExited Then oCRDProc.Kill()
+                    ' Kill throws when the editor has exited or never started.
+                    Try : oCRDProc.Kill() : Catch : End Try
 
                     oUI._CompactSystem()
 
@@ -176,9 +177,14 @@ Public Class crd5svc
             tmMailer.Enabled = True
         End Try
 
-        If oCRDProc.HasExited = True Then
-            oCRDProc.Start()
-        End If
+        ' HasExited throws when the editor never started, so it is started afresh.
+        Try
+            If oCRDProc.HasExited = True Then
+                oCRDProc.Start()
+            End If
+        Catch
+            Init()
+        End Try
 
         Kill_Bill()
 

@@ -156,6 +156,16 @@ Public Class ServiceTests
         Assert.EndsWith(" -hide", Starts()(0))
     End Sub
 
+    ''' <summary>An editor that could not be started at the service's start is started by a later poll.</summary>
+    <Fact>
+    Public Sub StartsTheEditorOnceItCanBeStarted()
+        File.Move(Path.Combine(sDir, "crd5.exe"), Path.Combine(sDir, "crd5.bin"))
+        StartService()
+        Threading.Thread.Sleep(3000)
+        File.Move(Path.Combine(sDir, "crd5.bin"), Path.Combine(sDir, "crd5.exe"))
+        Assert.True(WaitFor(Function() Starts().Length = 1))
+    End Sub
+
     <Fact>
     Public Sub CompactsTheLiveDatabaseWhenDueAndMovesTheDueTimeOnADay()
         Dim sFile = Path.Combine(sDir, "crdlive.dat")
