@@ -595,6 +595,7 @@ Public Class clsCommandLines
                     SQLVals = nNewDestID & ",'Disk','" & SQLPrepare(destinationName) & "','" & SQLPrepare(outputPath) & "'"
                 Case "printer"
                     SQLCols &= "Printername,Copies,"
+                    SQLVals = nNewDestID & ",'Printer','" & SQLPrepare(destinationName) & "','',1"
                 ' The FTP password is stored as passed, not run through _EncryptDBValue as the
                 ' report password is.
                 Case "ftp"

@@ -836,21 +836,24 @@ Public Class clsMarsTask
 
         sFile = String.Empty
 
-        For Each s As String In sFiles
-            sFile = s
+        ' The original default is put back even when a file fails to start.
+        Try
+            For Each s As String In sFiles
+                sFile = s
 
-            If sFile.Length > 0 Then
-                Dim oProc As New Process
+                If sFile.Length > 0 Then
+                    Dim oProc As New Process
 
-                oProc.StartInfo.FileName = sFile
-                oProc.StartInfo.Verb = "Print"
-                oProc.StartInfo.CreateNoWindow = True
-                oProc.Start()
+                    oProc.StartInfo.FileName = sFile
+                    oProc.StartInfo.Verb = "Print"
+                    oProc.StartInfo.CreateNoWindow = True
+                    oProc.Start()
 
-            End If
-        Next
-
-        oPrint.SetDefaultPrinter(strCurrentDefault)
+                End If
+            Next
+        Finally
+            oPrint.SetDefaultPrinter(strCurrentDefault)
+        End Try
     End Sub
 
     ''' <summary>

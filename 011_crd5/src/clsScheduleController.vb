@@ -160,8 +160,9 @@ Public Class clsServiceController
 
         oUI._BusyProgress(50, "Installing service...")
         'install
-        product = " /username=" & sDomain & "\" & sUser
-        product &= " /password=" & sPassword
+        ' The account values are quoted so that spaces in them stay within their argument.
+        product = " /username=" & sChar & sDomain & "\" & sUser & sChar
+        product &= " /password=" & sChar & sPassword & sChar
         product &= " " & sChar & sAppPath & "crd5svc.exe" & sChar
 
         InatallBin = sChar & sAppPath & "installutil.exe" & sChar & product

@@ -251,6 +251,9 @@ Public Class StartTests
         Assert.Equal("{Orders.Region} = ""North""", Query("SELECT SelectionFormula FROM ReportAttr WHERE ReportID = " & nID))
         Assert.Equal("2030-01-01 07:30:00", CDate(Query("SELECT NextRun FROM ScheduleAttr WHERE ReportID = " & nID)).ToString("yyyy-MM-dd HH:mm:ss"))
         Assert.Equal(sDir & "single/", Query("SELECT OutputPath FROM DestinationAttr WHERE ReportID = " & nID))
+
+        Run("-x ""schedulename=Printed;reportpath=" & sDir & "sales.rpt;frequency=Daily;runat=07:30;startdate=2030-01-01;enddate=2031-01-01;destination=printer;destinationname=Office;format=Acrobat Format (*.pdf)""", "create.exe")
+        Assert.Equal("Printer|Office", Query("SELECT DestinationType || '|' || DestinationName FROM DestinationAttr WHERE ReportID = (SELECT ReportID FROM ReportAttr WHERE ReportTitle = 'Printed')"))
     End Sub
 
     Public Shared Sub CreateSingleSchedule()
