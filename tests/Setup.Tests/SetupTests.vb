@@ -54,6 +54,11 @@ Public Class SetupTests
                     If Not p.HasExited Then p.Kill()
                 End Try
             End Using
+            ' Setup may end before the installer it started has run.
+            For i = 1 To 50
+                If File.Exists(Path.Combine(dir, "ran")) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
             Assert.True(File.Exists(Path.Combine(dir, "ran")), "installer.exe was not started")
         Finally
             RestoreValues(saved)
