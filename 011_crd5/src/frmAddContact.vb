@@ -264,19 +264,19 @@ Public Class frmAddContact
                     oRs.Close()
                 End If
             Else
-                ' One statement per column updates every destination row at once. CAST limits each
-                ' value written back to 1000 characters.
-                SQL = "UPDATE DestinationAttr SET SendTo = REPLACE(CAST(SendTo AS VARCHAR(1000)),']" & _
+                ' One statement per column updates every destination row at once. The CAST lets
+                ' REPLACE work on the text columns without cutting their values short.
+                SQL = "UPDATE DestinationAttr SET SendTo = REPLACE(CAST(SendTo AS VARCHAR(MAX)),']" & _
                       SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtGroupName.Text) & ">')"
 
                 oData._WriteData(SQL, True, False)
 
-                SQL = "UPDATE DestinationAttr SET Cc = REPLACE(CAST(Cc AS VARCHAR(1000)),']" & _
+                SQL = "UPDATE DestinationAttr SET Cc = REPLACE(CAST(Cc AS VARCHAR(MAX)),']" & _
                       SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtGroupName.Text) & ">')"
 
                 oData._WriteData(SQL, True, False)
 
-                SQL = "UPDATE DestinationAttr SET Bcc = REPLACE(CAST(Bcc AS VARCHAR(1000)),']" & _
+                SQL = "UPDATE DestinationAttr SET Bcc = REPLACE(CAST(Bcc AS VARCHAR(MAX)),']" & _
                       SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtGroupName.Text) & ">')"
 
                 oData._WriteData(SQL, True, False)
@@ -384,17 +384,17 @@ Public Class frmAddContact
                 oRs.Close()
             End If
         Else
-            SQL = "UPDATE DestinationAttr SET SendTo = REPLACE(CAST(SendTo AS VARCHAR(1000)),']" & _
+            SQL = "UPDATE DestinationAttr SET SendTo = REPLACE(CAST(SendTo AS VARCHAR(MAX)),']" & _
                   SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtName.Text) & ">')"
 
             oData._WriteData(SQL, True, False)
 
-            SQL = "UPDATE DestinationAttr SET Cc = REPLACE(CAST(Cc AS VARCHAR(1000)),']" & _
+            SQL = "UPDATE DestinationAttr SET Cc = REPLACE(CAST(Cc AS VARCHAR(MAX)),']" & _
                   SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtName.Text) & ">')"
 
             oData._WriteData(SQL, True, False)
 
-            SQL = "UPDATE DestinationAttr SET Bcc = REPLACE(CAST(Bcc AS VARCHAR(1000)),']" & _
+            SQL = "UPDATE DestinationAttr SET Bcc = REPLACE(CAST(Bcc AS VARCHAR(MAX)),']" & _
                   SQLPrepare(sOldName) & ">',']" & SQLPrepare(txtName.Text) & ">')"
 
             oData._WriteData(SQL, True, False)

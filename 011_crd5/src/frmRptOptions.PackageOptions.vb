@@ -120,7 +120,7 @@ SQLPrepare(txtInfoTitle.Text) & "','" & _
 SQLPrepare(txtInfoAuthor.Text) & "','" & _
 SQLPrepare(txtInfoSubject.Text) & "','" & _
 SQLPrepare(txtInfoKeywords.Text) & "','" & _
-SQLPrepare(txtInfoCreated.Value) & "','" & SQLPrepare(txtInfoProducer.Text) & "'," & _
+ConDateTime(txtInfoCreated.Value) & "','" & SQLPrepare(txtInfoProducer.Text) & "'," & _
 Convert.ToInt32(chkExcelPass.Checked) & ",'" & _
 SQLPrepare(_EncryptDBValue(txtExcelPass.Text)) & "'"
 

@@ -6,7 +6,7 @@
 // programs: Initial Catalog opens one, CREATE DATABASE and DROP DATABASE make and remove one, and
 // no catalogue (or master) serves those two alone. Any other server fails as one out of reach.
 // The Access and SQL Server forms the program's SQL holds (TOP n, Now(), GetDate(), DATEDIFF,
-// Year/Month/Day, & joining text, SELECT * INTO) are turned into SQLite's own.
+// Year/Month/Day, & joining text, SELECT * INTO, VARCHAR(MAX)) are turned into SQLite's own.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -160,6 +160,7 @@ namespace ADODB
                 sql = sql.Substring(0, top.Index) + "SELECT " + top.Groups[1].Value + sql.Substring(top.Index + top.Length).TrimEnd().TrimEnd(';') +
                     " LIMIT " + top.Groups[2].Value;
             sql = Regex.Replace(sql, @"'(?:[^']|'')*'|&", m => m.Value == "&" ? "||" : m.Value);
+            sql = Regex.Replace(sql, @"\bVARCHAR\s*\(\s*MAX\s*\)", "TEXT", RegexOptions.IgnoreCase);
             return Regex.Replace(sql, @"\bDATEDIFF\s*\(\s*([A-Za-z]+)\s*,", "DATEDIFF('$1',", RegexOptions.IgnoreCase);
         }
     }

@@ -120,12 +120,12 @@ Public Class DeliveryTests
         Assert.Contains("Parameter Region = East", File.ReadAllText(sDir & "package/Packed.txt"))
 
         ' OK in the package's options keeps what was saved with PDF security off.
-        db.Execute("INSERT INTO PackageOptions (OptionID,PackID,PDFSecurity,PDFPassword,UserPassword,CanPrint,CanCopy,CanEdit,CanNotes,CanFill,CanAccess,CanAssemble,CanPrintFull,InfoTitle,ProtectExcel,ExcelPassword) VALUES (5,2,0,'','',0,0,0,0,0,0,0,0,'Q4',1,'" & Encrypted("secret") & "')")
+        db.Execute("INSERT INTO PackageOptions (OptionID,PackID,PDFSecurity,PDFPassword,UserPassword,CanPrint,CanCopy,CanEdit,CanNotes,CanFill,CanAccess,CanAssemble,CanPrintFull,InfoTitle,InfoCreated,ProtectExcel,ExcelPassword) VALUES (5,2,0,'','',0,0,0,0,0,0,0,0,'Q4','2026-03-04 05:06:07',1,'" & Encrypted("secret") & "')")
         TestDatabase.SetGlobal("gnEdition", [Enum].Parse(GetType(crd5.clsMarsData).Assembly.GetType("crd5.MarsGlobal+gEdition"), "ENTERPRISEPROPLUS"))
         Dim options As New crd5.frmRptOptions
         AddHandler options.Shown, Sub() CType(options.Controls.Find("cmdOK", True)(0), Button).PerformClick()
         options.PackageOptions("XLS", 2)
-        Assert.Equal("Q4|1|" & Encrypted("secret"), db.Value("SELECT InfoTitle || '|' || ProtectExcel || '|' || ExcelPassword FROM PackageOptions WHERE PackID = 2"))
+        Assert.Equal("Q4|2026-03-04 05:06:07|1|" & Encrypted("secret"), db.Value("SELECT InfoTitle || '|' || InfoCreated || '|' || ProtectExcel || '|' || ExcelPassword FROM PackageOptions WHERE PackID = 2"))
     End Sub
 
     ''' <summary>A compressed destination delivers the export zipped, under the export's name.</summary>
